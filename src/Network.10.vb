@@ -1,0 +1,632 @@
+#Region "Imports"
+
+Imports System.Text
+Imports System.IO
+
+#End Region ' Imports
+
+Partial Public Class Network
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+#Region "Local Variables - Data ACCESSED Globally"
+
+    ' node arrow starts from
+    ' node arrow travels to
+
+#End Region ' Local Variables - Data ACCESSED Globally
+
+#Region "Local methods"
+
+    Private Function s_NodeShortURL(ByVal iNode As Integer) As String
+        Dim iPoint As Integer
+        Dim sURL As String
+        If sgNodeName(iNode) = "" Then
+            s_NodeShortURL = ""
+            Exit Function
+        Else
+            ' A node name is a URL, optionally followed by a TAB and a label. Only the URL part is
+            ' used.
+            If sgNodeName(iNode).IndexOf(vbTab) >= 0 Then
+                ' cut off any terminal TAB AND Comment
+                sURL = sgNodeName(iNode).Substring(0, sgNodeName(iNode).IndexOf(vbTab))
+            Else
+                sURL = sgNodeName(iNode)
+            End If
+            ' cut off www. and everything before it, or all before http://
+            iPoint = sURL.IndexOf("http://www.")
+            If (iPoint >= 0) Then
+                s_NodeShortURL = sURL.Substring(iPoint + 10)
+                Exit Function
+            End If
+            iPoint = sURL.IndexOf("http://")
+            If (iPoint >= 0) Then
+                s_NodeShortURL = sURL.Substring(iPoint + 7)
+                Exit Function
+            End If
+            ' Text with no dot, or with a dot followed by a space (a sentence rather than an
+            ' address), gives an empty short URL.
+            If sURL.IndexOf(".") >= 0 AndAlso sURL.IndexOf(". ") < 0 Then
+                If sgNodeName(iNode).IndexOf("www.") = 0 Then
+                    s_NodeShortURL = sURL.Substring(3)
+                Else
+                    s_NodeShortURL = sURL
+                End If
+            Else
+                s_NodeShortURL = ""
+            End If
+        End If
+    End Function
+
+    Private Sub mnuDownloadSelectedNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDownloadSelectedNode.Click
+        DownloadSelectedNodes(1, "", "")
+        ShowGraphInfo()
+    End Sub
+
+    Private Sub mnuSelectAllNodesOfAColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelectAllNodesOfAColour.Click
+        ' Select all nodes of a particular colour
+        cdgColor.AnyColor = False
+        If cdgColor.ShowDialog = DialogResult.OK Then
+            For iNode = 1 To igNodeCount
+                ' Matching is by Color.Name, so a known named colour and the same ARGB value built
+                ' from numbers have different names and do not match.
+                If cgNodeFill(iNode).Name = cdgColor.Color.Name Then
+                    bgNodeSelected(iNode) = True
+                Else
+                    bgNodeSelected(iNode) = False
+                End If
+            Next iNode
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuSelectAllNodesWithSameColourAsSelectedNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelectAllNodesWithSameColourAsSelectedNode.Click
+        ' Select all nodes of same colour as a selected node
+        Dim sWantColour As String
+        For iNode = 1 To igNodeCount
+            If bgNodeSelected(iNode) Then
+                ' Only the first selected node decides the colour.
+                sWantColour = cgNodeFill(iNode).Name
+                Exit For
+            End If
+        Next iNode
+        ' sWantColour stays Nothing when no node is selected. VB compares Nothing as equal to "",
+        ' so nothing changes then.
+        If sWantColour <> "" Then
+            For iNode = 1 To igNodeCount
+                If cgNodeFill(iNode).Name = sWantColour Then
+                    bgNodeSelected(iNode) = True
+                Else
+                    bgNodeSelected(iNode) = False
+                End If
+            Next iNode
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuArrowsHaveDifferentWidths_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuArrowsHaveDifferentWidths.Click
+        If mnuArrowsHaveDifferentWidths.Checked Then
+            mnuArrowsHaveDifferentWidths.Checked = False
+        Else
+            mnuArrowsHaveDifferentWidths.Checked = True
+        End If
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuChangeArrowColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeArrowColour.Click
+        If cdgColor.ShowDialog() = DialogResult.OK Then
+            cgDefaultArrowColour = cdgColor.Color
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuSetXCoord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetXCoord.Click
+        Dim sXCoord As String
+        Dim iXCoord As Integer
+        Dim iNode, iNodeCountSelected, iNodeTotalSelectedX As Integer
+
+        ' Informational nodes are stored after the network nodes, so the loop runs to igNodeCount
+        ' + igInformationalNodes.
+        For iNode = 1 To igNodeCount + igInformationalNodes
+            If bgNodeSelected(iNode) Then
+                iNodeTotalSelectedX += igNodeX(iNode)
+                iNodeCountSelected += 1
+            End If
+        Next
+        If iNodeCountSelected > 0 Then
+            sXCoord = InputBox("Enter new X coordinate for ALL selected nodes (av. is " & iNodeTotalSelectedX / iNodeCountSelected & "), or -1 to cancel", , "-1")
+        Else
+            sXCoord = InputBox("Enter new X coordinate for ALL selected nodes, or -1 to cancel", , "-1")
+        End If
+        ' Any negative entry cancels. Val reads only a leading number, so text that does not start
+        ' with one gives 0.
+        iXCoord = Val(sXCoord)
+        If iXCoord >= 0 Then
+            For iNode = 1 To igNodeCount + igInformationalNodes
+                If bgNodeSelected(iNode) Then
+                    igNodeX(iNode) = iXCoord
+                End If
+            Next
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuDeleteWholeNetwork_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeleteWholeNetwork.Click
+        If MsgBox("Are you sure you want to delete the whole network?" & vbNewLine & vbNewLine & "This will remove all nodes and arrows/arcs between them and leave an empty network!", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
+            ' Delete whole network
+            For iNode = 1 To igNodeCount
+                bgNodeSelected(iNode) = True
+            Next
+            RemoveSelectedNodesAndArrows()
+            ShowGraphInfo()
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuOnlineHelpManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOnlineHelpManual.Click
+        Try
+            System.Diagnostics.Process.Start("http://docs.example/networkhelp/")
+        Catch mException As Exception
+            MessageBox.Show("Unable to open help link http://docs.example/networkhelp/")
+        End Try
+    End Sub
+
+    Private Sub mnuMoveAllSelectedNodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMoveAllSelectedNodes.Click
+        Dim sMoveHorizontal, sMoveVertical As String
+        Dim iNode, iMoveHorizontal, iMoveVertical As Integer
+        sMoveHorizontal = InputBox("Enter pixels to move in the x direction (+ve=right), 0 for no move, or 999 to cancel", , "999")
+        sMoveVertical = InputBox("Enter pixels to move in the y direction (+ve=down), 0 for no move, or 999 to cancel", , "999")
+        iMoveHorizontal = Val(sMoveHorizontal)
+        iMoveVertical = Val(sMoveVertical)
+        ' 999 in either box cancels the whole move. An empty entry reads as 0, meaning no move on
+        ' that axis.
+        If iMoveHorizontal <> 999 And iMoveVertical <> 999 Then
+            For iNode = 1 To igNodeCount + igInformationalNodes
+                If bgNodeSelected(iNode) Then
+                    igNodeX(iNode) += iMoveHorizontal
+                    igNodeY(iNode) += iMoveVertical
+                End If
+            Next
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuStretchSelectedNodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStretchSelectedNodes.Click
+        Dim sStretchHorizontal, sStretchVertical As String
+        Dim iNode, iXMin, iYMin, iXMax, iYMax As Integer
+        Dim iStretchHorizontal, iStretchVertical As Double
+        sStretchHorizontal = InputBox("Enter factor to stretch in the x direction, 1 for no stretch, or -1 to cancel", , "-1")
+        sStretchVertical = InputBox("Enter factor to stretch in the y direction, 1 for no stretch, or -1 to cancel", , "-1")
+        iStretchHorizontal = Val(sStretchHorizontal)
+        iStretchVertical = Val(sStretchVertical)
+        ' An iXMin still at 1000 after the loop is read as no selected node.
+        iXMin = 1000 : iYMin = 1000
+        ' A horizontal factor must be above 0. A vertical factor of 0 is allowed and flattens the
+        ' selection onto the row y = iYMin.
+        If iStretchHorizontal > 0 And iStretchVertical >= 0 Then
+            For iNode = 1 To igNodeCount + igInformationalNodes
+                If bgNodeSelected(iNode) Then
+                    If iXMin > igNodeX(iNode) Then iXMin = igNodeX(iNode)
+                    If iYMin > igNodeY(iNode) Then iYMin = igNodeY(iNode)
+                    If iXMax < igNodeX(iNode) Then iXMax = igNodeX(iNode)
+                    If iYMax < igNodeY(iNode) Then iYMax = igNodeY(iNode)
+                End If
+            Next
+            If iXMin = 1000 Then
+                ' no nodes selected!
+                Exit Sub
+            End If
+            ' The stretch is anchored at the selection's top-left corner, so the new right edge is
+            ' iXMin + factor*(iXMax-iXMin), checked against the form width less a 50-pixel margin.
+            If iXMin + iStretchHorizontal * (iXMax - iXMin) > Me.Width - 50 Then
+                If MsgBox("The x coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iXMin + iStretchHorizontal * (iXMax - iXMin)).ToString & "=new height: Screen height=" & CInt(Me.Width - 50).ToString) <> MsgBoxResult.Yes Then
+                    ' don't want to stretch!
+                    Exit Sub
+                End If
+            End If
+            If iYMin + iStretchVertical * (iYMax - iYMin) > Me.Height - 50 Then
+                If MsgBox("The Y coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iYMin + iStretchVertical * (iYMax - iYMin)).ToString & "=new height: Screen height=" & CInt(Me.Height - 50).ToString) <> MsgBoxResult.Yes Then
+                    ' don't want to stretch!
+                    Exit Sub
+                End If
+            End If
+            For iNode = 1 To igNodeCount
+                If bgNodeSelected(iNode) Then
+                    ' For example, iXMin 100, node x 150 and factor 2 give 100 + 2*50 = 200. The
+                    ' Double result is rounded when stored in the Integer array.
+                    igNodeX(iNode) = iXMin + iStretchHorizontal * (igNodeX(iNode) - iXMin)
+                    igNodeY(iNode) = iYMin + iStretchVertical * (igNodeY(iNode) - iYMin)
+                End If
+            Next
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuSetNewYCoordSelectedNodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetNewYCoordSelectedNodes.Click
+        Dim sYCoord As String
+        Dim iYCoord As Integer
+        Dim iNode, iNodeCountSelected, iNodeTotalSelectedY As Integer
+
+        For iNode = 1 To igNodeCount + igInformationalNodes
+            If bgNodeSelected(iNode) Then
+                iNodeTotalSelectedY += igNodeY(iNode)
+                iNodeCountSelected += 1
+            End If
+        Next
+        If iNodeCountSelected > 0 Then
+            sYCoord = InputBox("Enter new Y coordinate for ALL selected nodes (av. is " & iNodeTotalSelectedY / iNodeCountSelected & "), or -1 to cancel", , "-1")
+        Else
+            sYCoord = InputBox("Enter new Y coordinate for ALL selected nodes, or -1 to cancel", , "-1")
+        End If
+        iYCoord = Val(sYCoord)
+        ' As with X, a negative entry cancels and non-numeric text gives 0.
+        If iYCoord >= 0 Then
+            For iNode = 1 To igNodeCount + igInformationalNodes
+                If bgNodeSelected(iNode) Then
+                    igNodeY(iNode) = iYCoord
+                End If
+            Next
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuShowScreenAndNetworkDimensions2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowScreenAndNetworkDimensions2.Click
+        Dim iMinXOfNetwork, iMaxXOfNetwork, iMinCurrentX, iMaxCurrentX As Integer
+        Dim iMinYOfNetwork, iMaxYOfNetwork, iMinCurrentY, iMaxCurrentY As Integer
+        Dim iExtraWidthNeeded As Integer
+        GetScreenDimensions(iMinCurrentX, iMinCurrentY, iMaxCurrentX, iMaxCurrentY, False)
+        GetNetworkDimensionsRelativeToScreen(iMinXOfNetwork, iMinYOfNetwork, iMaxXOfNetwork, iMaxYOfNetwork, iExtraWidthNeeded)
+        MsgBox("Form Width (dots) " & Me.Width & "Form Height (dots) " & Me.Height & vbNewLine & "SCREEN     Min x (dots) " & iMinCurrentX & " Max x (dots) " & iMaxCurrentX & " Min y (dots) " & iMinCurrentY & " Max y (dots) " & iMaxCurrentY & vbNewLine & "NETWORK  Min x (dots) " & iMinXOfNetwork & " Max x (dots) " & iMaxXOfNetwork & " Min y (dots) " & iMinYOfNetwork & " Max y (dots) " & iMaxYOfNetwork & vbNewLine & "WIDTH DUE TO TEXT  Extra x (dots) " & iExtraWidthNeeded)
+    End Sub
+
+    Private Sub mnuLoadPajekPartition_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLoadPajekPartition.Click
+        ' Load Partition File
+        Dim iPartnNodeLocations(), iNumLinesReadFromFile, iNumOfClusters, iPartitionNodeNumber As Integer
+        Dim sPartitionNodeNumber, sOldFilterSetting As String
+        Dim srReadFile As StreamReader
+        Dim eException As Exception
+        If igNodeCount = 0 Then
+            MsgBox("A network must be loaded before the cluster file!") : Exit Sub
+        End If
+        ReDim iPartnNodeLocations(igNodeCount)
+        ofdOpen.Title = "Select Pajek partition to load (automatically coloured by partition)"
+        sOldFilterSetting = ofdOpen.Filter
+        ofdOpen.Filter = "Pajek Partition (*.clu)|*.clu"
+        ' Jumping to the label still puts back the caller's filter when the dialog is cancelled.
+        If ofdOpen.ShowDialog <> DialogResult.OK OrElse ofdOpen.FileName = "" Then GoTo LoadClusterFileFinished
+        Try
+            srReadFile = New StreamReader(ofdOpen.FileName)
+        Catch eException
+            MsgBox("Can't read from file " & ofdOpen.FileName)
+            Exit Sub
+        End Try
+        ' skip first line
+        sPartitionNodeNumber = srReadFile.ReadLine
+        If Not (sPartitionNodeNumber Is Nothing) Then
+            sPartitionNodeNumber = srReadFile.ReadLine
+        End If
+        While Not (sPartitionNodeNumber Is Nothing)
+            If sPartitionNodeNumber <> "" Then
+                iPartitionNodeNumber = Val(sPartitionNodeNumber)
+                ' Only positive values use up a node slot, so blank lines and lines reading 0 or
+                ' non-numbers do not advance iNumLinesReadFromFile.
+                If iPartitionNodeNumber > 0 Then
+                    iNumLinesReadFromFile += 1
+                    If iNumLinesReadFromFile > igNodeCount Then
+                        MsgBox("More nodes in partition than in network! Giving up!") : Exit Sub
+                    End If
+                    iPartnNodeLocations(iNumLinesReadFromFile) = iPartitionNodeNumber
+                    ' The cluster count is the highest partition number read, not the number of
+                    ' distinct values.
+                    If iPartitionNodeNumber > iNumOfClusters Then iNumOfClusters = iPartitionNodeNumber
+                End If
+            End If
+            sPartitionNodeNumber = srReadFile.ReadLine
+        End While
+        srReadFile.Close()
+        If iNumOfClusters <= 1 Then
+            MsgBox("Less than 2 partitions, nothing to do!")
+        ElseIf iNumOfClusters = 1 AndAlso MsgBox("There are 2 partitions - do you wish to use shapes instead of colours?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+            ShapeNodes(iPartnNodeLocations, iNumOfClusters)
+        Else
+            If MsgBox("Do you wish to colour the edges of the nodes instead of the centres?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                ColourNodeBoundaries(iPartnNodeLocations, iNumOfClusters)
+            Else
+                ColourNodes(iPartnNodeLocations, iNumOfClusters)
+            End If
+        End If
+        Me.Invalidate()
+LoadClusterFileFinished:
+        ofdOpen.Filter = sOldFilterSetting
+    End Sub
+
+    Private Sub mnuCountArrowsWithinAndBetweenGroups_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCountArrowsWithinAndBetweenGroups.Click
+        Dim sOldSetting As String
+        sfdSave.Title = "Enter text file name for results"
+        sOldSetting = sfdSave.Filter
+        sfdSave.Filter = "Text file (*.txt)|*.txt"
+        If sfdSave.ShowDialog <> DialogResult.OK OrElse sfdSave.FileName = "" Then GoTo SaveNodeDegreeFinished
+        ' The wait cursor covers the counting and the writing of the file.
+        Me.Cursor = Cursors.WaitCursor
+        CountArrowsByNodeColour(sfdSave.FileName)
+        Me.Cursor = Cursors.Default
+SaveNodeDegreeFinished:
+        sfdSave.Filter = sOldSetting
+    End Sub
+
+    Private Sub CountArrowsByNodeColour(ByVal sOutput As String)
+        Dim iNewNumberOfColours As Integer
+        Dim sSourceNode, sTargetNode As String
+        Dim iSourceNode, iTargetNode As Integer
+        Dim bNewNode As Boolean
+        Dim iDifColourNumbers As Integer
+        Dim iNumOfNodesOfCol() As Integer
+        Dim sDifColours(40) As String
+        Dim iArrowTypeCount(,) As Integer
+        Dim iCounter As Integer
+        Dim srWriteStats As StreamWriter
+        Dim eException As Exception
+        ReDim iNumOfNodesOfCol(40)
+        ReDim iArrowTypeCount(40, 40)
+        ' Colours get numbers in the order first met, starting with arrow endpoints. sDifColours,
+        ' iNumOfNodesOfCol and iArrowTypeCount are all sized 40, so at most 40 distinct colours
+        ' fit.
+        For iArrow = 1 To igArrowCount
+            ' work out colour of source
+            sSourceNode = cgNodeFill(igArrowSource(iArrow)).Name
+            bNewNode = False
+            For iCounter = 1 To iDifColourNumbers
+                ' Despite its name, bNewNode becomes True when the colour is already listed, and
+                ' iSourceNode then takes that colour's number.
+                If (sSourceNode = sDifColours(iCounter)) Then
+                    iSourceNode = iCounter
+                    bNewNode = True
+                End If
+            Next
+            If Not bNewNode Then
+                ' add a new colour to count
+                iDifColourNumbers += 1
+                sDifColours(iDifColourNumbers) = sSourceNode
+                iSourceNode = iDifColourNumbers
+            End If
+            sTargetNode = cgNodeFill(igArrowTarget(iArrow)).Name
+            bNewNode = False
+            For iCounter = 1 To iDifColourNumbers
+                If (sTargetNode = sDifColours(iCounter)) Then
+                    iTargetNode = iCounter
+                    bNewNode = True
+                End If
+            Next
+            If Not bNewNode Then
+                ' add a new colour to count
+                iDifColourNumbers += 1
+                sDifColours(iDifColourNumbers) = sTargetNode
+                iTargetNode = iDifColourNumbers
+            End If
+            iArrowTypeCount(iSourceNode, iTargetNode) += 1
+        Next
+        ' number of nodes of colour
+        For iCounter = 1 To igNodeCount
+            sTargetNode = cgNodeFill(iCounter).Name
+            bNewNode = False
+            For iNewNumberOfColours = 1 To iDifColourNumbers
+                If (sTargetNode = sDifColours(iNewNumberOfColours)) Then
+                    iNumOfNodesOfCol(iNewNumberOfColours) += 1
+                    bNewNode = True
+                End If
+            Next
+            If Not bNewNode Then
+                ' add a new colour to count
+                iDifColourNumbers += 1
+                sDifColours(iDifColourNumbers) = sTargetNode
+                iNumOfNodesOfCol(iDifColourNumbers) += 1
+            End If
+        Next
+
+        ' open file for writing
+        Try
+            ' Output is a colour legend with node counts, then a matrix of arrow counts, then a
+            ' matrix of densities, each tab separated with rows as source colour and columns as
+            ' target colour.
+            srWriteStats = New StreamWriter(sOutput)
+        Catch eException
+            MsgBox("Can't write to file! " & sOutput) : Exit Sub
+        End Try
+
+        ' Legend is List of colours and number of nodes of each colour
+        srWriteStats.WriteLine("Colour" & vbTab & "Nodes")
+
+        For iCounter = 1 To iDifColourNumbers
+            srWriteStats.WriteLine(sDifColours(iCounter) & vbTab & iNumOfNodesOfCol(iCounter))
+        Next
+
+        srWriteStats.WriteLine()
+
+        ' write header
+        srWriteStats.Write("From\To")
+        For iNewNumberOfColours = 1 To iDifColourNumbers
+            srWriteStats.Write(vbTab & sDifColours(iNewNumberOfColours))
+        Next
+        srWriteStats.WriteLine()
+
+        ' outer loop
+        For iSourceNode = 1 To iDifColourNumbers
+            srWriteStats.Write(sDifColours(iSourceNode))
+            For iTargetNode = 1 To iDifColourNumbers
+                srWriteStats.Write(vbTab & iArrowTypeCount(iSourceNode, iTargetNode))
+            Next
+            srWriteStats.WriteLine()
+        Next
+        srWriteStats.WriteLine()
+
+        ' write header
+        srWriteStats.Write("From\To")
+        For iNewNumberOfColours = 1 To iDifColourNumbers
+            srWriteStats.Write(vbTab & sDifColours(iNewNumberOfColours))
+        Next
+        srWriteStats.WriteLine()
+
+        ' outer loop
+        For iSourceNode = 1 To iDifColourNumbers
+            srWriteStats.Write(sDifColours(iSourceNode))
+            For iTargetNode = 1 To iDifColourNumbers
+                If iSourceNode <> iTargetNode Then
+                    ' Off the diagonal, density is arrows from one colour to another divided by
+                    ' every possible ordered pair between them, e.g. 6 arrows, 3 red and 4 blue
+                    ' nodes gives 6/(3*4) = 0.5000.
+                    srWriteStats.Write(vbTab & Format(iArrowTypeCount(iSourceNode, iTargetNode) / iNumOfNodesOfCol(iSourceNode) / iNumOfNodesOfCol(iTargetNode), "0.0000"))
+                Else
+                    ' On the diagonal, the divisor n^2-n counts ordered pairs of distinct nodes
+                    ' within one colour, e.g. 4 arrows among 3 red nodes gives 4/6 = 0.6667. A
+                    ' colour with a single node divides 0 by 0 in Double arithmetic, so no
+                    ' exception is raised.
+                    srWriteStats.Write(vbTab & Format(iArrowTypeCount(iTargetNode, iTargetNode) / ((iNumOfNodesOfCol(iTargetNode) ^ 2) - iNumOfNodesOfCol(iTargetNode)), "0.0000"))
+                End If
+            Next
+            srWriteStats.WriteLine()
+        Next
+        srWriteStats.WriteLine()
+        srWriteStats.Close()
+    End Sub
+
+    Private Sub mnuNodesCanHaveDifferentSizes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuNodesCanHaveDifferentSizes.Click
+        ' sets all nodes to same size depending on the menu item
+        mnuNodesCanHaveDifferentSizes.Checked = Not mnuNodesCanHaveDifferentSizes.Checked
+    End Sub
+
+    Private Sub cmdChangeNodeProperties_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdChangeNodeProperties.Click
+        ' update fields but don't search through web
+        UpdateNodeNameAndURL()
+    End Sub
+
+    Private Sub mnuDrawNodeURLs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDrawNodeURLs.Click
+        mnuDrawNodeURLs.Checked = Not mnuDrawNodeURLs.Checked
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuGetLabelsForNodesFromWebPageTitles_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuGetLabelsForNodesFromWebPageTitles.Click
+        GetLabelsForNodesFromWebPageTitles(False, False)
+        Me.Invalidate()
+    End Sub
+
+    Private Sub GetLabelsForNodesFromWebPageTitles(ByVal bOverrideCurrentLabel As Boolean, ByVal bDontGetLabelsIfAnyLabelExists As Boolean)
+        Dim iNode As Integer
+        Me.Cursor = Cursors.WaitCursor
+        ' When asked, a single existing label on any node stops the whole run.
+        If bDontGetLabelsIfAnyLabelExists Then
+            ' Don't do if any label exists
+            For iNode = 1 To igNodeCount
+                If s_NodeNameOnly(iNode) <> "" Then
+                    Exit Sub
+                End If
+            Next
+        End If
+        ' The bar advances once per node, including nodes with no name, so it ends exactly at its
+        ' maximum.
+        prgProgress.Maximum = igNodeCount
+        prgProgress.Value = 0
+        prgProgress.Visible = True
+        For iNode = 1 To igNodeCount
+            If sgNodeName(iNode) <> "" Then
+                GetLabelFromNodeFromWebPage(iNode, bOverrideCurrentLabel)
+            End If
+            prgProgress.Value += 1
+            ' Lets the form repaint the progress bar and respond between the page downloads, which
+            ' can each take a while.
+            Application.DoEvents()
+        Next
+        Me.Cursor = Cursors.Default
+        prgProgress.Visible = False
+    End Sub
+
+    Private Function b_NoLabelsExist() As Boolean
+        ' If all nodes have no labels then b_NoLabelsExist is true
+        Dim iNode As Integer
+        For iNode = 1 To igNodeCount
+            If (s_NodeNameOnly(iNode) <> "") Then Return False
+        Next
+        ' With no nodes this returns True.
+        Return True
+    End Function
+
+    Private Function b_NodeNamesAreWebAddresses() As Boolean
+        Dim iNode As Integer
+        For iNode = 1 To igNodeCount
+            ' A URL counts as a web address only if it has a dot after its first character, so a
+            ' leading dot fails. With no nodes this returns True.
+            If s_NodeURLOnly(iNode).IndexOf(".") < 1 Then Return False
+        Next
+        Return True
+    End Function
+
+    Private Sub GetLabelFromNodeFromWebPage(ByVal iNode As Integer, ByVal bOverrideCurrentLabel As Boolean)
+        Dim sWebPageTitle, sNodeURL, sFullURL As String
+        Dim eOldEncoding As System.Text.Encoding
+        ' An existing label is kept unless bOverrideCurrentLabel is set.
+        If Not bOverrideCurrentLabel AndAlso s_NodeNameOnly(iNode) <> "" Then Exit Sub
+        ' not got a name
+        sNodeURL = s_NodeURLOnly(iNode)
+        ' Without a URL can't get page title
+        If sNodeURL = "" Then Exit Sub
+        eOldEncoding = httpClass.egDownloadTextEncoding
+        ' Page titles are read as UTF-8. The previous encoding is put back on both exit paths
+        ' below.
+        httpClass.egDownloadTextEncoding = System.Text.Encoding.UTF8
+        sFullURL = zPARSEURL.s_GetFullURL(sNodeURL)
+        WebDownload.Download(sFullURL)
+        sWebPageTitle = WebDownload.s_PageTitle(50)
+        zPARSEURL.TidyCharactersInHTML(sWebPageTitle)
+        zPARSEURL.TidySpacesInHTML(sWebPageTitle)
+        PrunePageTitle(sWebPageTitle)
+        If sWebPageTitle <> "" Then
+            ' The result is stored as URL, TAB, title, the same layout s_NodeShortURL and the
+            ' other name helpers split on.
+            sgNodeName(iNode) = sNodeURL & vbTab & zPARSEURL.s_CleanTextFromNonASCII(sWebPageTitle)
+            httpClass.egDownloadTextEncoding = eOldEncoding
+            Exit Sub
+        End If
+        If (sNodeURL.IndexOf("/") < 0) AndAlso (sNodeURL.IndexOf("www.") < 0) Then
+            sFullURL = zPARSEURL.s_GetFullURL("www." & sNodeURL)
+            WebDownload.Download(sFullURL)
+            sWebPageTitle = WebDownload.s_PageTitle(50)
+            zPARSEURL.TidyCharactersInHTML(sWebPageTitle)
+            zPARSEURL.TidySpacesInHTML(sWebPageTitle)
+            PrunePageTitle(sWebPageTitle)
+            If sWebPageTitle <> "" Then sgNodeName(iNode) = sNodeURL & vbTab & zPARSEURL.s_CleanTextFromNonASCII(sWebPageTitle)
+        End If
+        httpClass.egDownloadTextEncoding = eOldEncoding
+    End Sub
+
+    Private Sub mnuChangeNodeNameColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeNodeNameColour.Click
+        If (cdgColor.ShowDialog() = DialogResult.OK) Then
+            cgDefaultNodeNameColour = cdgColor.Color
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuChangeURLColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeURLColour.Click
+        If (cdgColor.ShowDialog() = DialogResult.OK) Then
+            cgDefaultNodeURLColour = cdgColor.Color
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuAutoGetNodeNames_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAutoGetNodeNames.Click
+        mnuAutoGetNodeNames.Checked = Not mnuAutoGetNodeNames.Checked
+    End Sub
+
+    Private Sub txtNodeURL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNodeURL.KeyPress
+        ' Character 13 is the Enter key, which applies both text boxes at once.
+        If Asc(e.KeyChar) = 13 Then UpdateNodeNameAndURL()
+    End Sub
+
+    Private Sub txtNodeName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNodeName.KeyPress
+        If Asc(e.KeyChar) = 13 Then UpdateNodeNameAndURL()
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class Network
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents hsbVerticalMargin As System.Windows.Forms.HScrollBar
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents mnuChangeAllNodeColours As System.Windows.Forms.MenuItem
+    Friend WithEvents sfdSave As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents mnuPinNode As System.Windows.Forms.MenuItem
+    Friend WithEvents lblLastAction As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents mnuEdit As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRemoveLinesNarrowerThanNumber As System.Windows.Forms.MenuItem
+    Friend WithEvents txtFRvalue As System.Windows.Forms.TextBox
+    Friend WithEvents mnuSetPrintingOffsets As System.Windows.Forms.MenuItem
+    Friend WithEvents cmdUp As System.Windows.Forms.Button
+    Friend WithEvents cmdRight As System.Windows.Forms.Button
+    Friend WithEvents cmdLeft As System.Windows.Forms.Button
+    Friend WithEvents cmdDown As System.Windows.Forms.Button
+    Friend WithEvents txtPixelsToMove As System.Windows.Forms.TextBox
+    Friend WithEvents optMoveNodes As System.Windows.Forms.RadioButton
+    Friend WithEvents optStretchNodes As System.Windows.Forms.RadioButton
+    Friend WithEvents mnuPixelsPerInch As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuMoveNetworkToTopLeftCorner As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuStretchNetworkToFillScreen As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuUnpinNodes As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem14 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuDeleteSelectedNodes As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem16 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSelectCommunityOfSelectedNode As System.Windows.Forms.MenuItem
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents mnuSelectAllReachableNodes As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSelectCommunityOfSelectedNodeSymmetric As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem15 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuMakeSymmetricNetwork As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPartition As System.Windows.Forms.MenuItem
+    Friend WithEvents prgProgress As System.Windows.Forms.ProgressBar
+    Friend WithEvents mnuNewmanFullPartition As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuNewmanMax As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuNewman2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuNewman4 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuNewman8 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuNewmanN As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuNewmanThreshold As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem24 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSaveAsSocSciBotNetwork As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuChangeNodeShape As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuVisitWebPageOfOneSelectedNode As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem18 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuLoadPajekOrWebNetwork As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAddNewNode As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuAddNewArrow As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuRenameNode As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuChangeSizesOfSelectedNodes As System.Windows.Forms.MenuItem
+End Class
