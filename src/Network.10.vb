@@ -66,6 +66,61 @@ Partial Public Class Network
         ShowGraphInfo()
     End Sub
 
+    ''' <summary>
+    ''' Downloads the page of each selected node and adds each link on it as a node (a node with
+    ''' the same URL is reused, a new one is placed beside the page's node) and an arrow from the
+    ''' page's node. The nodes added are downloaded in turn, down to iDepth levels. Links are
+    ''' added only if they contain sURLMustContain and not sURLMustNotContain, when these are given.
+    ''' </summary>
+    Private Sub DownloadSelectedNodes(ByVal iDepth As Integer, ByVal sURLMustContain As String, ByVal sURLMustNotContain As String)
+        Dim bDownload(MAX_NODES) As Boolean
+        Dim iLevel, iNode, iLastNode, iLink, iTarget As Integer
+        Dim sFullURL, sLinkURL As String
+
+        For iNode = 1 To igNodeCount
+            bDownload(iNode) = bgNodeSelected(iNode)
+        Next iNode
+        For iLevel = 1 To iDepth
+            iLastNode = igNodeCount
+            For iNode = 1 To iLastNode
+                If bDownload(iNode) AndAlso s_NodeURLOnly(iNode) <> "" Then
+                    bDownload(iNode) = False
+                    sFullURL = zPARSEURL.s_GetFullURL(s_NodeURLOnly(iNode))
+                    WebDownload.Download(sFullURL)
+                    WebDownload.ListLinks(httpClass.sgHTML, sFullURL)
+                    For iLink = 1 To WebDownload.LinkCount
+                        sLinkURL = WebDownload.sgLink(iLink)
+                        If (sURLMustContain = "" OrElse InStr(sLinkURL, sURLMustContain, CompareMethod.Text) > 0) AndAlso _
+                           (sURLMustNotContain = "" OrElse InStr(sLinkURL, sURLMustNotContain, CompareMethod.Text) = 0) Then
+                            For iTarget = 1 To igNodeCount
+                                If LCase(zPARSEURL.s_GetFullURL(s_NodeURLOnly(iTarget))) = LCase(sLinkURL) Then Exit For
+                            Next iTarget
+                            If iTarget > igNodeCount Then
+                                If igNodeCount + igInformationalNodes >= MAX_NODES Then Exit For
+                                If Mid(sLinkURL, 1, 7) = "http://" Then sLinkURL = Mid(sLinkURL, 8)
+                                ' InsertNode puts a node after the network nodes among the
+                                ' informational ones, so the counts are moved to make it a network node.
+                                InsertNode(iTarget, sLinkURL, 10, igNodeX(iNode) + CInt(Rnd() * 100) - 50, igNodeY(iNode) + CInt(Rnd() * 100) - 50, Color.Red, 1, Color.Black)
+                                igInformationalNodes -= 1
+                                igNodeCount += 1
+                                bDownload(iTarget) = True
+                            End If
+                            If i_FindArrow(iNode, iTarget) = 0 AndAlso igArrowCount < MAX_ARROWS Then
+                                igArrowCount += 1
+                                igArrowSource(igArrowCount) = iNode
+                                igArrowTarget(igArrowCount) = iTarget
+                                fgArrowWidth(igArrowCount) = 1
+                                cgArrowColor(igArrowCount) = cgDefaultArrowColour
+                            End If
+                        End If
+                    Next iLink
+                End If
+            Next iNode
+        Next iLevel
+        bgArrowTwinsCalculated = False
+        Me.Invalidate()
+    End Sub
+
     Private Sub mnuSelectAllNodesOfAColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelectAllNodesOfAColour.Click
         ' Select all nodes of a particular colour
         cdgColor.AnyColor = False

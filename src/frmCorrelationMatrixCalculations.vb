@@ -55,7 +55,7 @@ Friend Class frmCorrelationMatrixCalculations
         Dim sDomainNetworksFileName, sDomainGroupsListDirecory As String
 
         ofdOpen.Title = "Enter the correlations file name"
-        ofdOpen.InitialDirectory = sgActiveProject
+        ofdOpen.InitialDirectory = sgProjectDirectory
         If ofdOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
             sFirstHrefFileName = ofdOpen.FileName()
             ofdOpen.FileName = ""

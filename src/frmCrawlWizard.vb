@@ -523,7 +523,7 @@ CannotCreateFolder:
         'Search For TEXT file
         FindAndDeleteMatchingFile(sgNewCrawlToDelete, sgCrawlerDataFolder & sgActiveProjectName & "text results\", "TEXT FILE")
         ' The program does not edit this file itself; it opens it in Notepad for the user.
-        sgDomainNamesFileName = sgCrawlerDataFolder & sgActiveProjectName & "info\domain_names.txt"
+        sgDomainNamesFileNameAndPath = sgCrawlerDataFolder & sgActiveProjectName & "info\domain_names.txt"
 
         If File.Exists(sgDomainNamesFileName) Then
             ' This uses the same button sum as the confirmations above, giving Yes, No and Cancel.
@@ -780,15 +780,15 @@ CannotKillDirectory:
         Dim sgNewestIndexFileDate As Date
         Dim sgNewestFileDate As Date
         Dim asSubDirectories() As String
-        sgActiveProject = sgCrawlerDataFolder & sgActiveProjectName
+        sgProjectDirectory = sgCrawlerDataFolder & sgActiveProjectName
         sgProjectName = sgActiveProjectName
-        sgLinkFileDirectory = sgActiveProject & "link results\"
-        sgBannedListFileName = sgActiveProject & "info\banned.txt"
-        sgDomainNamesFileName = sgActiveProject & "info\domain_names.txt"
-        sgInfoDirectory = sgActiveProject & "info\"
+        sgProjectLinkFileFolderAndPath = sgProjectDirectory & "link results\"
+        sgBannedListFileNameAndPath = sgProjectDirectory & "info\banned.txt"
+        sgDomainNamesFileNameAndPath = sgProjectDirectory & "info\domain_names.txt"
+        sgProjectMainInfoFolderAndPath = sgProjectDirectory & "info\"
 
         'Check if there are any index files at all!
-        If Dir(sgActiveProject & "System Files\*.bin") = "" Then
+        If Dir(sgProjectDirectory & "System Files\*.bin") = "" Then
             Select Case MsgBox("This project has not yet been indexed! Would you like to index it now? This takes a long time but is essential in order to use the search engine.", MsgBoxStyle.YesNoCancel)
                 Case MsgBoxResult.Yes
                     Me.Visible = False
@@ -798,16 +798,16 @@ CannotKillDirectory:
                     frmMakeFullSiteIndex.DefInstance.cmdMakeIndex_Click(frmMakeFullSiteIndex.DefInstance.cmdMakeIndex, New System.EventArgs())
             End Select
         Else
-            sgNewestFileDate = d_FindMostRecentFileDateInDirectory(sgActiveProject & "System Files\", "*.bin")
+            sgNewestFileDate = d_FindMostRecentFileDateInDirectory(sgProjectDirectory & "System Files\", "*.bin")
 
             'If there are index files then check if any crawl index is newer than the newest index file
-            asSubDirectories = Directory.GetDirectories(sgActiveProject, "*.*")
+            asSubDirectories = Directory.GetDirectories(sgProjectDirectory, "*.*")
             For Each sgSubDirectory In asSubDirectories
                 sgSubDirectory = Mid(sgSubDirectory, InStrRev(sgSubDirectory, "\") + 1)
                 ' Folders without index.txt, such as info, make FileDateTime fail. Resume Next
                 ' skips the assignment, so the date from the previous folder is kept.
                 On Error Resume Next
-                sgNewestIndexFileDate = FileDateTime(sgActiveProject & sgSubDirectory & "\index.txt")
+                sgNewestIndexFileDate = FileDateTime(sgProjectDirectory & sgSubDirectory & "\index.txt")
                 If sgNewestIndexFileDate > sgNewestFileDate Then
                     Select Case MsgBox("This project seems to have been updated or had another web site added to it since it was last indexed! Would you like to index it again? This takes a long time but is essential in order to use the search engine for the updated information.", MsgBoxStyle.YesNoCancel)
                         Case MsgBoxResult.Yes

@@ -449,7 +449,7 @@ Friend Class frmDataMiningSearch
     Private Sub frmDataMiningSearch_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' The search engine is initialised for the active project before any button can run a
         ' search.
-        InitialiseSearchEngine(sgActiveProject)
+        InitialiseSearchEngine(sgProjectDirectory)
         cboCol2.Items.Clear()
         cboCol2.Items.Add("Public")
         cboCol2.Items.Add("Private")

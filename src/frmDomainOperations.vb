@@ -147,9 +147,9 @@ Partial Friend Class frmDomainOperations
 	Private Sub LoadWordFrequencyInformationByDomain(ByRef iShowInListBox As Integer)
 		Dim i As Integer
 		
-		InitialiseSearchEngine((sgActiveProject & "\"))
+		InitialiseSearchEngine((sgProjectDirectory & "\"))
 		
-		LoadDomainNamesForCyclist((sgActiveProject & "\System Files\"))
+		LoadDomainNamesForCyclist((sgProjectDirectory & "\System Files\"))
 		
 		For i = 1 To igTotalNumberOfDomains
 			' Any nonzero value, such as -1, adds the names to the list box.
@@ -201,8 +201,8 @@ Partial Friend Class frmDomainOperations
         End If
 
         If chkIgnoreWordsInStopList.Checked Then
-            If Not System.IO.File.Exists(sgActiveProject & "\System Files\extended stopwords.txt") Then
-                MsgBox("Error! Cant find file " & sgActiveProject & "\System Files\extended stopwords.txt." & vbNewLine _
+            If Not System.IO.File.Exists(sgProjectDirectory & "\System Files\extended stopwords.txt") Then
+                MsgBox("Error! Cant find file " & sgProjectDirectory & "\System Files\extended stopwords.txt." & vbNewLine _
                        & vbNewLine & " Safely stopping procedure - please delete file or correct file name.")
                 Exit Sub
             End If
@@ -238,19 +238,19 @@ Partial Friend Class frmDomainOperations
 			
 			EnableAllButtons(0)
 			
-			MakeNormalisedDomainWordVectorModel(sgActiveProject, bMakeMatrix, chkIgnoreWordsInStopList.Checked, CInt(Val(Me.txtMinimumDomainSize.Text)), CInt(Val(Me.txtMinimumDomainsToUseWord.Text)), CInt(Val(Me.txtMinimumDomainsOutToUseWord.Text)), Me.txtDomainID.Text, Me.txtCorrelationID.Text, iTopPercentToAdd, iBottomPercentToAdd, Me.txtDomainNameGroupsList.Text, bIncludeFlawedDomains)
+			MakeNormalisedDomainWordVectorModel(sgProjectDirectory, bMakeMatrix, chkIgnoreWordsInStopList.Checked, CInt(Val(Me.txtMinimumDomainSize.Text)), CInt(Val(Me.txtMinimumDomainsToUseWord.Text)), CInt(Val(Me.txtMinimumDomainsOutToUseWord.Text)), Me.txtDomainID.Text, Me.txtCorrelationID.Text, iTopPercentToAdd, iBottomPercentToAdd, Me.txtDomainNameGroupsList.Text, bIncludeFlawedDomains)
 			Text = "Started " & Format(dtStartTime) & ". Made word vector model. Calculating correlations..."
 			
-			MakeCorrelationMatrix(DefInstance, Me.txtCorrelationFileName.Text, sgActiveProject & "\System Files\Domain" & Me.txtDomainID.Text & Me.txtCorrelationID.Text, Me.txtDomainNameGroupsList.Text)
+			MakeCorrelationMatrix(DefInstance, Me.txtCorrelationFileName.Text, sgProjectDirectory & "\System Files\Domain" & Me.txtDomainID.Text & Me.txtCorrelationID.Text, Me.txtDomainNameGroupsList.Text)
 			
 			dtEndTime = Now
 			dtEndTimeCorrelation = Now
 			
-			sMessage = "Correlations " & sgActiveProject & " to " & Me.txtCorrelationFileName.Text & ". Started " & Format(dtStartTime) & ", ended " & Format(dtEndTimeCorrelation)
+			sMessage = "Correlations " & sgProjectDirectory & " to " & Me.txtCorrelationFileName.Text & ". Started " & Format(dtStartTime) & ", ended " & Format(dtEndTimeCorrelation)
 			Me.Text = sMessage
 			' One line is appended to this fixed log on every pass of the loop.
 			FileOpen(1, "c:\search engine results log.txt", OpenMode.Append)
-			PrintLine(1, sgActiveProject & " " & sMessage)
+			PrintLine(1, sgProjectDirectory & " " & sMessage)
 			FileClose(1)
 			
 			If chkAutoIncrementDomainsIn.Checked Then
@@ -284,9 +284,9 @@ Partial Friend Class frmDomainOperations
 		Me.Text = "Word Frequency Analysis"
 		EnableAllButtons(0)
 		
-		InitialiseSearchEngine((sgActiveProject & "\"))
-		LoadDomainNamesForCyclist((sgActiveProject & "\System Files\"))
-		LoadDomainVocabularyCounts((sgActiveProject & "\System Files\"))
+		InitialiseSearchEngine((sgProjectDirectory & "\"))
+		LoadDomainNamesForCyclist((sgProjectDirectory & "\System Files\"))
+		LoadDomainVocabularyCounts((sgProjectDirectory & "\System Files\"))
 		
 		DomainFrequencyAnalysis()
 		WordFrequencyAnalysis()
@@ -348,11 +348,11 @@ Partial Friend Class frmDomainOperations
                 ByVal eventArgs As System.EventArgs _
             )
 		
-		If InStr(sgActiveProject, "System Files") > 0 Then
+		If InStr(sgProjectDirectory, "System Files") > 0 Then
 			MsgBox("Select the root folder of the site, not the System files folder or any of its subfolders!")
 		End If
 		
-		Me.chkIgnoreWordsInStopList.Text = "Ignore words: " & sgActiveProject & ("\System Files\extended stopwords.txt")
+		Me.chkIgnoreWordsInStopList.Text = "Ignore words: " & sgProjectDirectory & ("\System Files\extended stopwords.txt")
 		
 		MakeCorrelationFileName()
 
@@ -416,7 +416,7 @@ Partial Friend Class frmDomainOperations
         ' The index file starts with three Integers: unique word count, total words and maximum
         ' word frequency. It then holds one (word ID, frequency) Integer pair per unique word. The
         ' reads must keep this order.
-        FileOpen(1, sgActiveProject & "\" & sSiteName & "\domains0\domainindex" & Format(iDomainIDInSite) & ".bin", OpenMode.Binary, OpenAccess.Read)
+        FileOpen(1, sgProjectDirectory & "\" & sSiteName & "\domains0\domainindex" & Format(iDomainIDInSite) & ".bin", OpenMode.Binary, OpenAccess.Read)
         FileGet(1, iUniqueWordsInDomain)
         FileGet(1, iTotalWordsInDomain)
         FileGet(1, iMaxWordFreq)
@@ -437,7 +437,7 @@ Partial Friend Class frmDomainOperations
         Exit Sub
 
 ErrorHandler:
-        MsgBox("Error opening for input file  " & sgActiveProject & "\" & sSiteName & "\domains0\domainindex" & Format(iDomainIDInSite) & ".bin" & vbNewLine & "or for output file " & sSaveFileName)
+        MsgBox("Error opening for input file  " & sgProjectDirectory & "\" & sSiteName & "\domains0\domainindex" & Format(iDomainIDInSite) & ".bin" & vbNewLine & "or for output file " & sSaveFileName)
         ' Either file may not have been opened yet, so errors from closing are ignored.
         On Error Resume Next
         FileClose(2)
@@ -487,7 +487,7 @@ ErrorHandler:
 	Private Sub MakeCorrelationFileName()
 		' The first three characters of the project path give the drive root. Project "d:\crawl\p"
 		' with domain ID "0" and correlation ID "a 1-1" gives "d:\correlations0a 1-1.txt".
-		Me.txtCorrelationFileName.Text = Mid(sgActiveProject, 1, 3) & "correlations" & Me.txtDomainID.Text & Me.txtCorrelationID.Text & ".txt"
+		Me.txtCorrelationFileName.Text = Mid(sgProjectDirectory, 1, 3) & "correlations" & Me.txtDomainID.Text & Me.txtCorrelationID.Text & ".txt"
 	End Sub
 	
 	Private Sub txtMinimumDomainsOutToUseWord_TextChanged( _

@@ -32,6 +32,9 @@ Friend Class frmMakeFullSiteIndex
     Dim igPageCount As Integer
     Dim igOverWriteAllDirectories As Integer
     Dim igMaxTotalWordsInOneSite As Integer
+    ' Banned URLs of the site being indexed, without http://, in entries 1 to igBannedArrayCount
+    Dim sgBannedArray() As String
+    Dim igBannedArrayCount As Integer
 
     Public Sub cmdMakeDomainModelOnly_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMakeDomainModelOnly.Click
         Dim sResultString As String
@@ -48,19 +51,19 @@ Friend Class frmMakeFullSiteIndex
         System.Windows.Forms.Application.DoEvents()
         ' The vocabulary must be loaded first, because igVocabularyTotal sizes the per-word arrays
         ' used in the domain model.
-        LoadVocabularyNotAZ(sgActiveProject & "System Files\vocabulary.txt")
+        LoadVocabularyNotAZ(sgProjectDirectory & "System Files\vocabulary.txt")
         lstProgress.Items.Add("Vocabulary loaded of words: " & Str(igVocabularyTotal) & " (Max=" & Str(7000000) & ")")
         System.Windows.Forms.Application.DoEvents()
 
-        Me.Text = "Starting to make domain model index for " & sgActiveProject
-        MakeDomainModelIndex(sgActiveProject)
+        Me.Text = "Starting to make domain model index for " & sgProjectDirectory
+        MakeDomainModelIndex(sgProjectDirectory)
         dtEndTime = Now
 
-        sResultString = "Domain model " & sgActiveProject & ". From " & Format(dtStartTime, "General Date") & " to " & Format(dtEndTime, "General Date")
+        sResultString = "Domain model " & sgProjectDirectory & ". From " & Format(dtStartTime, "General Date") & " to " & Format(dtEndTime, "General Date")
         Me.Text = sResultString
         ' log result
         ' file might get deleted while running, so open each time
-        FileOpen(1, sgActiveProject & "System Files\search engine indexing log.txt", OpenMode.Append)
+        FileOpen(1, sgProjectDirectory & "System Files\search engine indexing log.txt", OpenMode.Append)
         PrintLine(1, sResultString)
         FileClose(1)
 
@@ -75,7 +78,7 @@ Friend Class frmMakeFullSiteIndex
 
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         Dim dtStartTime As Date
-        Me.Text = Format(Now) & ": Starting to make index for " & sgActiveProject
+        Me.Text = Format(Now) & ": Starting to make index for " & sgProjectDirectory
 
         dtStartTime = Now
 
@@ -84,19 +87,19 @@ Friend Class frmMakeFullSiteIndex
         ' max words in site
         igMaxTotalWordsInOneSite = Val(txtMaxTotalWordsInOneSite.Text)
 
-        MakeIndex(sgActiveProject)
+        MakeIndex(sgProjectDirectory)
 
         Dim dtEndTime As Date
         dtEndTime = Now
 
         Dim sResult As String
-        sResult = "Indexed " & sgActiveProject & ". From " & Format(dtStartTime, "General Date") & " to " & Format(dtEndTime, "General Date")
+        sResult = "Indexed " & sgProjectDirectory & ". From " & Format(dtStartTime, "General Date") & " to " & Format(dtEndTime, "General Date")
         Me.Text = sResult
 
         ' log result
         ' file might get deleted while running, so open each time
-        FileOpen(1, sgActiveProject & "System Files\search engine indexing log.txt", OpenMode.Append)
-        PrintLine(1, sgActiveProject & " " & sResult)
+        FileOpen(1, sgProjectDirectory & "System Files\search engine indexing log.txt", OpenMode.Append)
+        PrintLine(1, sgProjectDirectory & " " & sResult)
         FileClose(1)
 
         EnableAllButtons(-1)
@@ -1064,14 +1067,48 @@ Friend Class frmMakeFullSiteIndex
     Private Sub frmMakeFullSiteIndex_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' Checked only when the form loads. Creating System Files later does not enable the button
         ' until the next load.
-        If System.IO.Directory.Exists(sgActiveProject & "System Files") = True Then
+        If System.IO.Directory.Exists(sgProjectDirectory & "System Files") = True Then
             cmdMakeDomainModelOnly.Enabled = True
         Else
             cmdMakeDomainModelOnly.Enabled = False
         End If
 
-        txtBannedListFileName.Text = sgActiveProject & "info\banned.txt"
+        txtBannedListFileName.Text = sgProjectDirectory & "info\banned.txt"
     End Sub
+
+    ''' <summary>
+    ''' Reads the banned list file: the URLs under each "[domain end]" header line that is part of
+    ''' sSite go into sgBannedArray(1 To n), without http:// and any text after a TAB, and n
+    ''' is returned. A leading "#" (pattern) is dropped, as the caller matches anywhere in the URL.
+    ''' </summary>
+    Private Function i_InitialiseBannedArray(ByVal sFile As String, ByVal sSite As String) As Integer
+        Dim iFile As Integer
+        Dim sLine As String
+        Dim bSiteSection As Boolean
+
+        igBannedArrayCount = 0
+        ReDim sgBannedArray(0)
+        If Not File.Exists(sFile) Then Return 0
+        iFile = FreeFile()
+        FileOpen(iFile, sFile, OpenMode.Input)
+        Do While EOF(iFile) = False
+            sLine = Trim(LineInput(iFile))
+            If Mid(sLine, 1, 1) = "[" And InStr(sLine, "]") > 0 Then
+                bSiteSection = InStr(sSite, Mid(sLine, 2, InStr(sLine, "]") - 2), CompareMethod.Text) > 0
+            ElseIf bSiteSection Then
+                If InStr(sLine, vbTab) > 0 Then sLine = Mid(sLine, 1, InStr(sLine, vbTab) - 1)
+                If Mid(sLine, 1, 1) = "#" Then sLine = Mid(sLine, 2)
+                If LCase(Mid(sLine, 1, 7)) = "http://" Then sLine = Mid(sLine, 8)
+                If sLine <> "" Then
+                    igBannedArrayCount = igBannedArrayCount + 1
+                    ReDim Preserve sgBannedArray(igBannedArrayCount)
+                    sgBannedArray(igBannedArrayCount) = sLine
+                End If
+            End If
+        Loop
+        FileClose(iFile)
+        Return igBannedArrayCount
+    End Function
 
     Private Sub MakeIndex1FromIndex(ByRef sFolder As String, ByRef sSiteName As String)
         Static iStoreInitialBanList As Integer

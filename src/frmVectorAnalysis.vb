@@ -99,9 +99,9 @@ Friend Class frmVectorAnalysis
         dteStart = Now
 
         Me.Text = "Started " & Format(dteStart, "") & ". Reporting Word Weights For Set..."
-        sSystemFilesFolder = sgActiveProject & "System Files\"
+        sSystemFilesFolder = sgProjectDirectory & "System Files\"
 
-        sVectorSpaceDataFN = sgActiveProject
+        sVectorSpaceDataFN = sgProjectDirectory
         sFileList = txtSubsetOfDomains.Text
 
         Dim sDNFN As String = sVectorSpaceDataFN & "\Domain list.txt"
@@ -124,7 +124,7 @@ Friend Class frmVectorAnalysis
 
         'Log result
         FileOpen(1, "c:\search engine results log.txt", OpenMode.Append)
-        PrintLine(1, sgActiveProject & "System Files\ " & sResult)
+        PrintLine(1, sgProjectDirectory & "System Files\ " & sResult)
         FileClose(1)
         EnableAllButtons(-1)
         Me.Cursor = System.Windows.Forms.Cursors.Default
@@ -141,9 +141,9 @@ Friend Class frmVectorAnalysis
     Private Sub txtSubsetOfDomains_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSubsetOfDomains.TextChanged
         ' Needs more than 6 characters so that dropping 4 still leaves some of the path.
         If Len(Me.txtSubsetOfDomains.Text) > 6 Then
-            ' Drops the last 4 characters and appends the last 8 of sgActiveProject, e.g.
+            ' Drops the last 4 characters and appends the last 8 of sgProjectDirectory, e.g.
             ' "c:\groups.txt" becomes "c:\groups" followed by those 8 characters and ".freqs.txt".
-            Me.txtResultsFileName.Text = Mid(Me.txtSubsetOfDomains.Text, 1, Len(Me.txtSubsetOfDomains.Text) - 4) & Mid(sgActiveProject, Len(sgActiveProject) - 7) & ".freqs.txt"
+            Me.txtResultsFileName.Text = Mid(Me.txtSubsetOfDomains.Text, 1, Len(Me.txtSubsetOfDomains.Text) - 4) & Mid(sgProjectDirectory, Len(sgProjectDirectory) - 7) & ".freqs.txt"
         End If
     End Sub
 End Class

@@ -77,9 +77,9 @@ Friend Class frmVocabularySearch
         If Not sfdSaveFile.FileName = "" Then
 
             Me.Cursor = Windows.Forms.Cursors.WaitCursor
-            ' sgActiveProject is joined directly to the folder name, so it must already end with a
+            ' sgProjectDirectory is joined directly to the folder name, so it must already end with a
             ' path separator.
-            FileOpen(1, sgActiveProject & "System Files\vocabulary.txt", OpenMode.Input)
+            FileOpen(1, sgProjectDirectory & "System Files\vocabulary.txt", OpenMode.Input)
             FileOpen(2, sfdSaveFile.FileName, OpenMode.Output)
 
             Do While Not EOF(1)

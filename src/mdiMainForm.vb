@@ -113,8 +113,8 @@ mnuDomainOperations_Click_err:
     End Sub
 	Public Sub mnuFindWordsContainingSpecifiedText_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFindWordsContainingSpecifiedText.Click
 		
-		' Runs before the dialog on every call, so the search state matches sgActiveProject.
-		Call InitialiseSearchEngine(sgActiveProject)
+		' Runs before the dialog on every call, so the search state matches sgProjectDirectory.
+		Call InitialiseSearchEngine(sgProjectDirectory)
 		frmVocabularySearch.DefInstance.ShowDialog()
 	End Sub
 	
@@ -135,7 +135,7 @@ mnuDomainOperations_Click_err:
     End Sub
 	Public Sub mnuFullWordCountSummaryOfWholeProject_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuFullWordCountSummaryOfWholeProject.Click
 		
-		Call InitialiseSearchEngine(sgActiveProject)
+		Call InitialiseSearchEngine(sgProjectDirectory)
 		sfdSaveFile.Title = "Enter a filename for the vocabulary and word frequency information."
 		sfdSaveFile.Filter = "Text (*.txt)|*.txt"
 		sfdSaveFile.ShowDialog()
@@ -144,9 +144,9 @@ mnuDomainOperations_Click_err:
 			MsgBox("No file name entered - vocabulary not saved.", MsgBoxStyle.OkOnly)
             Exit Sub
         End If
-        ' sgActiveProject must end with a path separator, since the folder name is appended
+        ' sgProjectDirectory must end with a path separator, since the folder name is appended
         ' directly. ".txt" is always added, so "summary.txt" is saved as "summary.txt.txt".
-        FileCopy(sgActiveProject & "System Files\vocabulary.txt", sfdSaveFile.FileName & ".txt")
+        FileCopy(sgProjectDirectory & "System Files\vocabulary.txt", sfdSaveFile.FileName & ".txt")
     End Sub
     Public Sub mnuMakeIndex_Popup(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMakeIndex.Popup
         mnuMakeIndex_Click(eventSender, eventArgs)
@@ -170,7 +170,7 @@ mnuMakeIndex_Click_err:
 
     Public Sub mnuSavePageWordFrequencyFile_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSavePageWordFrequencyFile.Click
 
-        Call InitialiseSearchEngine(sgActiveProject)
+        Call InitialiseSearchEngine(sgProjectDirectory)
         sfdSaveFile.Title = "Enter a filename for the vocabulary and word frequency information."
         sfdSaveFile.Filter = "Text (*.txt)|*.txt"
         sfdSaveFile.ShowDialog()
@@ -245,7 +245,7 @@ mnuVectorAnalysis_Click_err:
         ' Starts at zero and sums indexes 1 to igVocabularyTotal. For example, counts 3, 5 and 2
         ' report 3 unique words and 10 in total. A sum above Integer.MaxValue raises an overflow.
         Dim igTempTotalWordCount As Integer
-        Call InitialiseSearchEngine(sgActiveProject)
+        Call InitialiseSearchEngine(sgProjectDirectory)
         For intI = 1 To igVocabularyTotal
             igTempTotalWordCount = igTempTotalWordCount + igVocabularyCount(intI)
         Next intI

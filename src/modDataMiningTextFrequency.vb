@@ -19,7 +19,7 @@ Module modDataMiningTextFrequency
         ' when get to it
         ReDim sgURLInSiteByID(iChunkSize)
         igURLInSiteLastID = -1
-        FileOpen(1, sgActiveProject & sgSiteName(iSite) & "\index1.txt", OpenMode.Input)
+        FileOpen(1, sgProjectDirectory & sgSiteName(iSite) & "\index1.txt", OpenMode.Input)
         While Not EOF(1)
             sThisLine = LineInput(1)
             If sThisLine <> "" Then
@@ -101,7 +101,7 @@ Module modDataMiningTextFrequency
             MsgBox("Sorry, CHECK_PAGE_URL_LIST not programmed yet")
         Else
             ' get last page ID
-            sProjectPath = sgActiveProject & sgSiteName(iSite) & "\"
+            sProjectPath = sgProjectDirectory & sgSiteName(iSite) & "\"
             FileOpen(1, sProjectPath & "index\last page ID.txt", OpenMode.Input)
             sThisLine = LineInput(1)
             FileClose(1)

@@ -177,6 +177,105 @@ Module modPorter
     End Function
 
 
+    Private Sub PorterAlgorithmStep1(ByRef sWord As String)
+        On Error Resume Next
+
+        Dim i As Integer
+        Dim s As String
+        Dim bEndingRemoved As Boolean
+
+        'Step 1(a): plurals. The first ending of the table found is replaced, so "sses" and "ies"
+        'come before "ss" and "s".
+        For i = 0 To 3
+            If b_WordEndsWith(sWord, step1a(i, 0)) Then
+                sWord = s_TrimWordEnd(sWord, Len(step1a(i, 0))) & step1a(i, 1)
+                Exit For
+            End If
+        Next i
+
+        'Step 1(b): -eed, -ed and -ing. When -eed is found, -ed is not tried.
+        If b_WordEndsWith(sWord, "eed") Then
+            s = s_TrimWordEnd(sWord, 3)
+            If i_VowelConsontantSwapCountMeasure(s) > 0 Then
+                sWord = s & "ee"
+            End If
+        ElseIf b_WordEndsWith(sWord, "ed") Then
+            s = s_TrimWordEnd(sWord, 2)
+            If b_WordContainsVowel(s) Then
+                sWord = s
+                bEndingRemoved = True
+            End If
+        ElseIf b_WordEndsWith(sWord, "ing") Then
+            s = s_TrimWordEnd(sWord, 3)
+            If b_WordContainsVowel(s) Then
+                sWord = s
+                bEndingRemoved = True
+            End If
+        End If
+
+        'After -ed or -ing is removed: at -> ate, bl -> ble, iz -> ize, a double consonant other
+        'than l, s or z is made single, and a short word ending consonant-vowel-consonant gets an e
+        If bEndingRemoved Then
+            If b_WordEndsWith(sWord, "at") Or b_WordEndsWith(sWord, "bl") Or b_WordEndsWith(sWord, "iz") Then
+                sWord = sWord & "e"
+            ElseIf b_WordEndsInDoubleConsonant(sWord) Then
+                If Not (b_WordEndsWith(sWord, "l") Or b_WordEndsWith(sWord, "s") Or b_WordEndsWith(sWord, "z")) Then
+                    sWord = s_TrimWordEnd(sWord, 1)
+                End If
+            ElseIf i_VowelConsontantSwapCountMeasure(sWord) = 1 Then
+                If b_WordEndsCVCSpecial(sWord) Then
+                    sWord = sWord & "e"
+                End If
+            End If
+        End If
+
+        'Step 1(c): a final y becomes i when the rest of the word contains a vowel
+        If b_WordEndsWith(sWord, "y") Then
+            s = s_TrimWordEnd(sWord, 1)
+            If b_WordContainsVowel(s) Then
+                sWord = s & "i"
+            End If
+        End If
+
+    End Sub
+
+    Private Sub PorterAlgorithmStep2(ByRef sWord As String)
+        On Error Resume Next
+
+        Dim i As Integer
+        Dim s As String
+
+        ' As in step 4, the first ending found stops the loop even when the measure test fails.
+        For i = 0 To 20
+            If b_WordEndsWith(sWord, step2(i, 0)) Then
+                s = s_TrimWordEnd(sWord, Len(step2(i, 0)))
+                If i_VowelConsontantSwapCountMeasure(s) > 0 Then
+                    sWord = s & step2(i, 1)
+                End If
+                Exit For
+            End If
+        Next i
+
+    End Sub
+
+    Private Sub PorterAlgorithmStep3(ByRef sWord As String)
+        On Error Resume Next
+
+        Dim i As Integer
+        Dim s As String
+
+        For i = 0 To 6
+            If b_WordEndsWith(sWord, step3(i, 0)) Then
+                s = s_TrimWordEnd(sWord, Len(step3(i, 0)))
+                If i_VowelConsontantSwapCountMeasure(s) > 0 Then
+                    sWord = s & step3(i, 1)
+                End If
+                Exit For
+            End If
+        Next i
+
+    End Sub
+
     Private Sub PorterAlgorithmStep4(ByRef sWord As String)
         On Error Resume Next
 

@@ -6,6 +6,8 @@ Module modVectorSpaceModel
     ' This module calculates cosine similarity measures and vector lengths for integers and doubles.
     ' It also calculates the number of occurrences of the most common word in a text.
 
+    ' Read by mdiMainForm on loading: True disables its Advanced Operations menu.
+    Public gbVectorAnalysisFunctionsDisabled As Boolean
 
     Public Function f_CosineSimilarityMeasureIntegers(ByRef iWordFrequency1() As Integer, ByRef iWordFrequency2() As Integer, ByRef fWordFrequency1Length As Double, ByRef fWordFrequency2Length As Double, ByRef iLastWord As Integer) As Double
         ' Returns the cosine similarity measure for the two vectors.

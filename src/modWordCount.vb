@@ -750,9 +750,9 @@ Public Sub ReportWordAndPageFrequenciesOfAllWords(ByRef sSaveFileName As String)
         
         'work out the name of the inverted index file
         c = iWordID \ 100
-        ' Integer division puts ids 1-99 in file 0, 100-199 in file 1, and so on. sgActiveProject
+        ' Integer division puts ids 1-99 in file 0, 100-199 in file 1, and so on. sgProjectDirectory
         ' is joined directly, so it must end with a path separator.
-        sInvertedIndexFileName = sgActiveProject & "System Files\invertedindex" & Format(c) & ".bin"
+        sInvertedIndexFileName = sgProjectDirectory & "System Files\invertedindex" & Format(c) & ".bin"
 
         If sInvertedIndexFileName <> sCurrentInvertedIndexFileName Then
             If sCurrentInvertedIndexFileName <> "" Then
