@@ -22,6 +22,11 @@ Public Module Ui
     ''' </summary>
     Public Function Run(ByVal aBody As Action, ByVal ParamArray sAnswers() As String) As List(Of String)
         If tUi Is Nothing Then
+            ' Folders named after the drives stand in for them in the working folder, as in the
+            ' start command (the code's fixed paths such as c:\del_dom_words.txt open there).
+            For Each sDrive In {"c:", "C:", "d:"}
+                IO.Directory.CreateDirectory(sDrive)
+            Next
             tUi = New Thread(Sub()
                                  For Each aWork In qWork.GetConsumingEnumerable()
                                      aWork()
