@@ -190,6 +190,8 @@ Module modSaveAndLoadNumerical
         Else
             iFileWriter = New StreamWriter(sgRootSavePath & sPath, False)
         End If
+        ' i_LoadPage counts CRLF line ends by position, whatever the platform's line end.
+        iFileWriter.NewLine = vbCrLf
         iFileWriter.WriteLine("<DOC>")
         iFileWriter.WriteLine("<DOCNO>" & Format(iID, "") & "</DOCNO>")
         ' General date follows the current culture settings, so the date text differs from machine
@@ -248,18 +250,19 @@ Err:
 
         'Parse file
         i = 1
-        ' Stops at the fourth '>' in the file. A file with fewer than four is rejected as corrupt.
+        ' Stops at the sixth '>' in the file, the end of <DOCHDR> after <DOC>, <DOCNO>, </DOCNO>,
+        ' <DOCDATE> and </DOCDATE>. A file with fewer than six is rejected as corrupt.
         For i = 1 To Len(sContents)
             If Mid(sContents, i, 1) = ">" Then
                 iChevCount += 1
-                If iChevCount = 4 Then
+                If iChevCount = 6 Then
                     Exit For
                 End If
             End If
         Next i
 
         'Do some basic anti-error checking
-        If iChevCount < 4 Then
+        If iChevCount < 6 Then
             'Contents not recorded - file is corrupted!
             Return -1
         Else
