@@ -315,7 +315,7 @@ InvalidProjectName:
     ''' </summary>
     Private Sub frmCrawlWizard_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         sgProgramLocation = System.Windows.Forms.Application.ExecutablePath
-        sgProgramLocation = Mid(sgProgramLocation, 1, InStrRev(sgProgramLocation, "\"))
+        sgProgramLocation = Mid(sgProgramLocation, 1, InStrRev(Replace(sgProgramLocation, "/", "\"), "\"))
         sgPajekLocation = "C:\Program Files\Pajek\Pajek.exe "
         sgExcelLocation = "C:\Program Files\Microsoft Office\Office\excel.exe "
         ' Candidate paths are tried in order and the first that exists is kept. If none exists,
@@ -472,7 +472,7 @@ CannotCreateFolder:
             asDirs = Directory.GetDirectories(sgCrawlerDataFolder)
             For Each sgDir In asDirs
                 ' Retrieve only the directory name
-                intPos = InStrRev(sgDir, "\")
+                intPos = InStrRev(Replace(sgDir, "/", "\"), "\")
                 If intPos > 0 Then
                     sgDir = Mid(sgDir, intPos + 1)
                 End If
@@ -523,7 +523,7 @@ CannotCreateFolder:
         'Search For TEXT file
         FindAndDeleteMatchingFile(sgNewCrawlToDelete, sgCrawlerDataFolder & sgActiveProjectName & "text results\", "TEXT FILE")
         ' The program does not edit this file itself; it opens it in Notepad for the user.
-        sgDomainNamesFileNameAndPath = sgCrawlerDataFolder & sgActiveProjectName & "info\domain_names.txt"
+        sgDomainNamesFileName = sgCrawlerDataFolder & sgActiveProjectName & "info\domain_names.txt"
 
         If File.Exists(sgDomainNamesFileName) Then
             ' This uses the same button sum as the confirmations above, giving Yes, No and Cancel.
@@ -533,7 +533,7 @@ CannotCreateFolder:
                 MsgBox("Please edit the file to remove only the line with the deleted project domain name.")
             End If
         End If
-        sgCrawlFilesFileName = sgCrawlerDataFolder & sgProjectName & "\info\CrawlFileNames.txt"
+        sgCrawlFilesFileName = sgCrawlerDataFolder & sgActiveProjectName & "info\CrawlFileNames.txt"
         If File.Exists(sgCrawlFilesFileName) Then
             MsgBox("Please edit the next file to remove only the line with the deleted project domain name.")
             Shell("Notepad """ & sgCrawlFilesFileName & """", AppWinStyle.NormalFocus)
@@ -549,8 +549,8 @@ CannotCreateFolder:
                 If MsgBox("All crawls have now been deleted, are you SURE that you wish to DELETE the whole project, including any remaining LINK and TEXT files??", MsgBoxStyle.OkCancel + MsgBoxStyle.Critical + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.SystemModal) = MsgBoxResult.Yes Then
                     KillDirectoryContents(sgCrawlerDataFolder & sgActiveProjectName)
                     Directory.Delete(sgCrawlerDataFolder & sgActiveProjectName)
-                    If File.Exists(sgCrawlerDataFolder & sgProjectName & "\info\CrawlFileNames.txt") Then
-                        File.Delete(sgCrawlerDataFolder & sgProjectName & "\info\CrawlFileNames.txt")
+                    If File.Exists(sgCrawlerDataFolder & sgActiveProjectName & "info\CrawlFileNames.txt") Then
+                        File.Delete(sgCrawlerDataFolder & sgActiveProjectName & "info\CrawlFileNames.txt")
                     End If
                     If File.Exists(sgCrawlerDataFolder & sgActiveProjectName & "info\domain_names.txt") Then
                         File.Delete(sgCrawlerDataFolder & sgActiveProjectName & "info\domain_names.txt")
@@ -624,7 +624,7 @@ CannotKillDirectory:
             asDirs = Directory.GetDirectories(sgCrawlerDataFolder & sgActiveProjectName)
             For Each sgDir In asDirs
                 ' Retrieve only the directory name
-                intPos = InStrRev(sgDir, "\")
+                intPos = InStrRev(Replace(sgDir, "/", "\"), "\")
                 If intPos > 0 Then
                     sgDir = Mid(sgDir, intPos + 1)
                 End If
@@ -855,7 +855,7 @@ CannotKillDirectory:
                     blCorrectName = False
                     For Each sgDir In asDirs
                         ' Retrieve only the directory name
-                        intPos = InStrRev(sgDir, "\")
+                        intPos = InStrRev(Replace(sgDir, "/", "\"), "\")
                         If intPos > 0 Then
                             sgDir = Mid(sgDir, intPos + 1)
                         End If

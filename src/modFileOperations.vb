@@ -21,7 +21,7 @@ Module modFileOperations
         End If
         ' Deletion is refused unless the path contains a "\savedir\" or "\crawler_data\" folder.
         ' The backslash added above lets a path that ends in one of those names pass this test.
-        If InStr(sFolder, "\savedir\") = 0 And InStr(sFolder, "\crawler_data\") = 0 Then
+        If InStr(Replace(sFolder, "/", "\"), "\savedir\") = 0 And InStr(Replace(sFolder, "/", "\"), "\crawler_data\") = 0 Then
             Exit Sub
         End If
         Kill(sFolder & "*.*")
