@@ -66,6 +66,185 @@ Partial Public Class Network
         ShowGraphInfo()
     End Sub
 
+    Private Sub mnuDownloadSelectedNodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDownloadSelectedNodes.Click
+        ' Val gives 0 for Cancel or text, and a depth below 1 downloads nothing.
+        Dim iDepth As Integer = CInt(Val(InputBox("How many levels of links to crawl from the selected node(s)?", , "2")))
+        If iDepth < 1 Then Exit Sub
+        Dim sURLMustContain As String = InputBox("Only add links containing this text (leave blank for all links)")
+        Dim sURLMustNotContain As String = InputBox("Do not add links containing this text (leave blank to add all)")
+        DownloadSelectedNodes(iDepth, sURLMustContain, sURLMustNotContain)
+        ShowGraphInfo()
+    End Sub
+
+    Private Sub mnuVisitWebPageOfOneSelectedNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVisitWebPageOfOneSelectedNode.Click
+        If i_NodesSelected() <> 1 Then
+            MsgBox("Sorry, exactly 1 node must be selected for this to work.")
+            Exit Sub
+        End If
+        Shell("explorer " & """" & zPARSEURL.s_GetFullURL(s_NodeURLOnly(i_SelectedNode())) & """", AppWinStyle.NormalFocus)
+    End Sub
+
+    Private Sub mnuAddNewNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddNewNode.Click
+        Dim iMinX, iMinY, iMaxX, iMaxY As Integer
+        Dim sName As String = InputBox("Enter the URL or name of the new node")
+        If sName = "" Then Exit Sub
+        GetScreenDimensions(iMinX, iMinY, iMaxX, iMaxY)
+        ' InsertNode puts a node after the network nodes among the informational ones, so the
+        ' counts are moved to make it a network node. It starts in the middle of the drawing area.
+        InsertNode(igNodeCount + 1, sName, 10, CInt((iMinX + iMaxX) / 2), CInt((iMinY + iMaxY) / 2), Color.Red, 1, Color.Black)
+        igInformationalNodes -= 1
+        igNodeCount += 1
+        ShowGraphInfo()
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuAddNewArrow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAddNewArrow.Click
+        Dim iSource, iTarget As Integer
+        ' Node numbers are shown on the Info tab for the last clicked node. The first selected node
+        ' is offered as the source.
+        iSource = CInt(Val(InputBox("Enter source node number of the new arrow", , CStr(i_SelectedNode()))))
+        If iSource < 1 Or iSource > igNodeCount Then Exit Sub
+        iTarget = CInt(Val(InputBox("Enter target node number of the new arrow")))
+        If iTarget < 1 Or iTarget > igNodeCount Then Exit Sub
+        igArrowCount += 1
+        igArrowSource(igArrowCount) = iSource
+        igArrowTarget(igArrowCount) = iTarget
+        fgArrowWidth(igArrowCount) = 1
+        cgArrowColor(igArrowCount) = cgDefaultArrowColour
+        bgArrowTwinsCalculated = False
+        ShowGraphInfo()
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuRemoveArrow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRemoveArrow.Click
+        ' The last clicked arrow is removed (clicks find arrows under Show Info On Clicked Arrows).
+        If igSelectedArrow < 1 OrElse igSelectedArrow > igArrowCount Then Exit Sub
+        Dim bDelArrow(igArrowCount) As Boolean
+        bDelArrow(igSelectedArrow) = True
+        RemoveSelectedArrows(bDelArrow)
+        igSelectedArrow = 0
+        bgArrowTwinsCalculated = False
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuRenameNode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRenameNode.Click
+        If i_NodesSelected() <> 1 Then
+            MsgBox("Sorry, exactly 1 node must be selected for this to work.")
+            Exit Sub
+        End If
+        Dim iNode As Integer = i_SelectedNode()
+        Dim sName As String = InputBox("Enter new name for " & s_NodeURLOnly(iNode), , s_NodeNameOnly(iNode))
+        ' Cancel gives "", which keeps the old name.
+        If sName = "" Then Exit Sub
+        lblNodeID.Text = CStr(iNode)
+        txtNodeURL.Text = s_NodeURLOnly(iNode)
+        txtNodeName.Text = sName
+        UpdateNodeNameAndURL()
+    End Sub
+
+    Private Sub mnuSelectAllNodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelectAllNodes.Click
+        For iNode = 1 To igNodeCount
+            bgNodeSelected(iNode) = True
+        Next iNode
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuSelectNodesMatchingText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSelectNodesMatchingText.Click
+        SelectNodesMatchingText(InputBox("Enter text to find in node descriptions (e.g. a web site domain name)"))
+        Me.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' Selects just the nodes whose name (URL and label) contains sText, case sensitive as in
+    ''' SelectNodesMatchingLinesInFile. Empty text selects none.
+    ''' </summary>
+    Private Sub SelectNodesMatchingText(ByVal sText As String)
+        For iNode = 1 To igNodeCount
+            bgNodeSelected(iNode) = sText <> "" AndAlso InStr(sgNodeName(iNode), sText) > 0
+        Next iNode
+    End Sub
+
+    Private Sub mnuColourAllNodesMatchingText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuColourAllNodesMatchingText.Click
+        SelectNodesMatchingText(InputBox("Enter text to find in node descriptions (e.g. a web site domain name)"))
+        If i_NodesSelected() > 0 Then mnuChangeColour_Click(sender, e)
+        UnselectAllNodes()
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuColourBordersOfAllNodesMatchingText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuColourBordersOfAllNodesMatchingText.Click
+        SelectNodesMatchingText(InputBox("Enter text to find in node descriptions (e.g. a web site domain name)"))
+        If i_NodesSelected() > 0 Then mnuChangeBorderColours_Click(sender, e)
+        UnselectAllNodes()
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuResizeBorderOfAllNodesMatchingText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuResizeBorderOfAllNodesMatchingText.Click
+        SelectNodesMatchingText(InputBox("Enter text to find in node descriptions (e.g. a web site domain name)"))
+        If i_NodesSelected() > 0 Then mnuChangeBorderWidthOfSelectedNodes_Click(sender, e)
+        UnselectAllNodes()
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuChangeBorderColours_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeBorderColours.Click
+        cdgColor.AnyColor = False
+        If cdgColor.ShowDialog = DialogResult.OK Then
+            For iNode = 1 To igNodeCount + igInformationalNodes
+                If bgNodeSelected(iNode) Then cgNodeBoundary(iNode) = cdgColor.Color
+            Next iNode
+            Me.Invalidate()
+        End If
+    End Sub
+
+    Private Sub mnuChangeBorderWidthOfSelectedNodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeBorderWidthOfSelectedNodes.Click
+        Dim sWidth As String = InputBox("Enter new border width (pixels) for the selected nodes", , "2")
+        ' Cancel gives "", which changes nothing.
+        If sWidth = "" Then Exit Sub
+        For iNode = 1 To igNodeCount + igInformationalNodes
+            If bgNodeSelected(iNode) Then igNodeBorderWidth(iNode) = CInt(Val(sWidth))
+        Next iNode
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuChangeSizesOfSelectedNodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeSizesOfSelectedNodes.Click
+        Dim sSize As String = InputBox("Enter new size for the selected nodes (drawn when nodes can have different sizes)", , "10")
+        If sSize = "" Then Exit Sub
+        For iNode = 1 To igNodeCount + igInformationalNodes
+            If bgNodeSelected(iNode) Then fgNodeSize(iNode) = CSng(Val(sSize))
+        Next iNode
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuChangeNodeShape_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeNodeShape.Click
+        Dim sShape As String
+        ' Nodes are drawn as squares or circles.
+        Select Case MsgBox("Make the selected nodes squares? (No makes them circles)", MsgBoxStyle.YesNoCancel)
+            Case MsgBoxResult.Yes
+                sShape = "Square"
+            Case MsgBoxResult.No
+                sShape = "Circle"
+            Case Else
+                Exit Sub
+        End Select
+        For iNode = 1 To igNodeCount + igInformationalNodes
+            If bgNodeSelected(iNode) Then sgNodeShape(iNode) = sShape
+        Next iNode
+        Me.Invalidate()
+    End Sub
+
+    Private Sub mnuHelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpAbout.Click
+        MsgBox("Network drawing and analysis" & vbCrLf & Application.ProductName & " version " & Application.ProductVersion & vbCrLf & vbCrLf & _
+               "Draws Pajek (.net) and web network (.web) files, lays them out, colours communities and calculates centralities.")
+    End Sub
+
+    Private Sub mnuHelpQuick_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpQuick.Click
+        MsgBox("Quick help" & vbCrLf & vbCrLf & _
+               "File: load a Pajek (.net) or web network (.web) file, or drop a .net file on the window; save, export and print." & vbCrLf & _
+               "Click a node to select it and see it on the Info tab; drag a box to select several nodes." & vbCrLf & _
+               "Press on a node and release the mouse elsewhere to move it; the arrow keys move and Delete deletes the selected nodes." & vbCrLf & _
+               "Right click for changes to the selected nodes, and to download their web pages." & vbCrLf & _
+               "Layout arranges the network (see the F-R tab), Partition colours nodes by group and Info gives statistics.")
+    End Sub
+
     ''' <summary>
     ''' Downloads the page of each selected node and adds each link on it as a node (a node with
     ''' the same URL is reused, a new one is placed beside the page's node) and an arrow from the

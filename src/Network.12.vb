@@ -577,7 +577,7 @@ Partial Public Class Network
             End If
         Next i
 
-        ColourNodes(iNodeInKey, iEndKeyEntry)
+        ColourNodes(iNodeInKey, iKeyCount)
 
         If MsgBox("Do you want to add a TLD key? This will override any existing key.", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
             ' The existing key is dropped, keeping only the title, before AddKey(True) builds the

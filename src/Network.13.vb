@@ -215,7 +215,7 @@ Partial Public Class Network
         Dim iArrow As Integer
 
         ' Set matrix
-        For iArrow = 1 To igArrowCount
+        For iArrow = 1 To iArrowCount
             ' When several arrows share a source and a target, the last one's width is kept, not
             ' the sum.
             fLinks(iArrowSource(iArrow), iArrowTarget(iArrow)) = fArrowWidth(iArrow)

@@ -611,7 +611,7 @@ Partial Public class Network
             Next
 
             ' colour nodes, adding key if requesteod
-            ColourNodes(iNodeRef, iTrieNumber)
+            ColourNodes(iNodeRef, iNextAvailableId)
             ' AndAlso means the key question is asked only for TLD colouring.
             If iLevelIn = 4 AndAlso _
                (MsgBox("Do you want to add a TLD key? This will override any existing key.", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes) Then

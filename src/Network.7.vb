@@ -645,11 +645,9 @@ error_Renamed:
     ' print network
     Private Sub prdPrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles prdPrintDocument.PrintPage
 
-        Dim i As Integer
-        i = 0
         ' Arrows are drawn before nodes so the nodes paint over the line ends.
-        DrawArrows(e.Graphics, i, igPrinterOffsetY)
-        DrawNodes(e.Graphics, i, igPrinterOffsetY)
+        DrawArrows(e.Graphics, igPrinterOffsetX, igPrinterOffsetY)
+        DrawNodes(e.Graphics, igPrinterOffsetX, igPrinterOffsetY)
 
 
     End Sub
@@ -742,6 +740,18 @@ error_Renamed:
 
             SaveMatrixAsPajekFileF(sfdSave.FileName, sgNodeName, igNodeX, igNodeY, fgNodeSize, cgNodeFill, cgNodeBoundary, sgNodeShape, igNodeCount, igArrowSource, igArrowTarget, fgArrowWidth, igArrowCount, mnuDrawArrowsOnLines.Checked, False, lsTitle_Key)
 
+        End If
+
+    End Sub
+
+
+    ' Save as web network file: a Pajek file whose node labels keep their URLs
+    Private Sub mnuSaveAsSocSciBotNetwork_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSaveAsSocSciBotNetwork.Click
+
+        sfdSave.Title = "Enter web network file name to save"
+        sfdSave.Filter = "Web Network (*.web)|*.web"
+        If sfdSave.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso sfdSave.FileName <> "" Then
+            SaveMatrixAsPajekFileF(sfdSave.FileName, sgNodeName, igNodeX, igNodeY, fgNodeSize, cgNodeFill, cgNodeBoundary, sgNodeShape, igNodeCount, igArrowSource, igArrowTarget, fgArrowWidth, igArrowCount, mnuDrawArrowsOnLines.Checked, True, igInformationalNodes > 0 AndAlso MsgBox("Save key and/or title with network?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes)
         End If
 
     End Sub

@@ -121,7 +121,7 @@ Partial Public Class Network
             ' node at x 500 is written as 0.5000. The screen width and height must be non-zero for
             ' the ratio to be finite.
             testWriter.WriteLine(Str(I) & " """ & sNodeText & sNodeShapeText _
-                & cgNodeFill(I).Name & " bc " & cNodeBoundary(I).Name _
+                & cNodeFill(I).Name & " bc " & cNodeBoundary(I).Name _
                 & " x_fact " & s_ConvertNumberToString(fNodeSize(I), 4) _
                 & " y_fact " & s_ConvertNumberToString(fNodeSize(I), 4) _
                 & " x " & s_ConvertNumberToString(CSng((iNodeX(I) - iMinScreenX) / iScreenWidth), 4) _
@@ -282,6 +282,7 @@ Partial Public Class Network
                 igArrowSource(J) = igArrowSource(I)
                 igArrowTarget(J) = igArrowTarget(I)
                 fgArrowWidth(J) = fgArrowWidth(I)
+                cgArrowColor(J) = cgArrowColor(I)
             Else
                 iNumberOfArcsToDelete = iNumberOfArcsToDelete + 1
             End If
