@@ -278,9 +278,9 @@ Partial Public Class Network
             ' QUICKER THAN KEEPING A RUNNING TOTAL
             iNodeCount = iNodeCount - iInformationalNodes
 
-            ' Arrowheads are turned off only for an *Edges section; *Arcs and matrix files keep
-            ' them.
-            If sLine.IndexOf("*Edges") < 0 Then
+            ' Arrowheads are turned off only for an *Edges section; *Arcs and matrix files, and
+            ' files of vertices only, keep them.
+            If sLine Is Nothing OrElse sLine.IndexOf("*Edges") < 0 Then
                 bArrows = True
             Else
                 bArrows = False
@@ -377,9 +377,8 @@ Partial Public Class Network
                         For iTargetNode = 0 To UBound(sTwoArrowsInOPL)
                             t = CSng(Val(sTwoArrowsInOPL(iTargetNode)))
 
-                            ' Zero cells make no arrow. The target is the zero-based column
-                            ' position, so a second row of "0 3 0" stores an arrow from 2 to 1
-                            ' with width 3.
+                            ' Zero cells make no arrow. The target is the column number, so a
+                            ' second row of "3 0 0" stores an arrow from 2 to 1 with width 3.
                             If t <> 0 Then
                                 iArrowCount = iArrowCount + 1
 
@@ -390,7 +389,7 @@ Partial Public Class Network
                                 End If
 
                                 iArrowSource(iArrowCount) = iSourceNode
-                                iArrowTarget(iArrowCount) = iTargetNode
+                                iArrowTarget(iArrowCount) = iTargetNode + 1
                                 fArrowWidth(iArrowCount) = t
 
                                 If bLoadDrawingInfo = True Then cArrowColor(iArrowCount) = cgDefaultArrowColour

@@ -1,0 +1,125 @@
+Imports System.IO
+Imports System.Drawing
+Imports CalvoLor
+Imports Xunit
+
+''' <summary>The network drawing window's jobs, through its menus on networks written here.</summary>
+Public Class NetworkTests
+
+    ' Four sites: a triangle plus one link out, with a key entry
+    Private Const sSmallNet As String = "*Vertices 5" & vbCrLf &
+        "1 ""www.alpha.ac.uk" & vbTab & "Alpha"" ellipse ic Red bc Black x_fact 4 y_fact 4 x 0.1 y 0.2" & vbCrLf &
+        "2 ""www.beta.de" & vbTab & "Beta"" box ic Blue bc Black x 0.5 y 0.5" & vbCrLf &
+        "3 ""www.gamma.com""" & vbCrLf &
+        "4 ""www.delta.ac.uk""" & vbCrLf &
+        "5 ""[KEY]Universities""" & vbCrLf &
+        "*Arcs" & vbCrLf & "1 2 1" & vbCrLf & "2 3 2" & vbCrLf & "3 1 1" & vbCrLf & "3 4 3" & vbCrLf
+
+    Private Shared Function s_Write(ByVal sFolder As String, ByVal sName As String, ByVal sText As String) As String
+        File.WriteAllText(sFolder & sName, sText)
+        Return sFolder & sName
+    End Function
+
+    ''' <summary>A shown network window with the given file loaded through File|Load (answers follow the Open answer).</summary>
+    Private Shared Function frm_Loaded(ByVal sFile As String) As Network
+        Dim frmNet As New Network
+        frmNet.Show()
+        o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
+        Return frmNet
+    End Function
+
+    Private Shared Function s_Names(ByVal frmNet As Network) As String()
+        Return CType(o_Field(frmNet, "sgNodeName"), String())
+    End Function
+
+    <Fact>
+    Public Sub N1_LoadsPajekAndWebNetworksFromTheFileMenu()
+        Dim sFolder As String = s_NewFolder("net-load")
+        Dim sNet As String = s_Write(sFolder, "sites.net", sSmallNet)
+        Dim sWeb As String = s_Write(sFolder, "sites.web", "*Vertices 2" & vbCrLf & "1 ""www.alpha.ac.uk" & vbTab & "Alpha University""" & vbCrLf &
+                                     "2 ""www.beta.de" & vbTab & "Beta""" & vbCrLf & "*Edges" & vbCrLf & "1 2 1" & vbCrLf)
+        File.WriteAllText(sFolder & "sites.NodeInfo.txt", "Beta" & vbTab & "A German site" & vbCrLf)
+        Dim lShown = Ui.Run(Sub()
+                                Dim frmNet As Network = frm_Loaded(sNet)
+                                Assert.Equal(4, frmNet.igNodeCount)
+                                Assert.Equal(4, frmNet.igArrowCount)
+                                Assert.Equal(1, o_Field(frmNet, "igInformationalNodes"))
+                                Assert.Equal("Universities", s_Names(frmNet)(5))
+                                Assert.Equal(Color.Blue.ToArgb(), CType(o_Field(frmNet, "cgNodeFill"), Color())(2).ToArgb())
+                                Assert.Equal("Square", CType(o_Field(frmNet, "sgNodeShape"), String())(2))
+                                Assert.Contains("4 nodes, 4 arrows", frmNet.lblAbout.Text)
+                                o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal(2, frmNet.igNodeCount)
+                                Assert.Equal(1, frmNet.igArrowCount)
+                                Assert.Equal("www.beta.de" & vbTab & "Beta", s_Names(frmNet)(2))
+                                Assert.False(frmNet.mnuDrawArrowsOnLines.Checked)
+                                Assert.Equal("A German site", CType(o_Field(frmNet, "sgNodeInfo"), String())(2))
+                                frmNet.Dispose()
+                            End Sub, "Open=" & sNet, "Open=" & sWeb)
+        Assert.Empty(lShown.Where(Function(s) Not s.StartsWith("Select Pajek")))
+    End Sub
+
+    <Fact>
+    Public Sub N2_SavesAsPajekAndWebNetworkExportsMatrixAndImageMapAndPrintsAtTheOffsets()
+        Dim sFolder As String = s_NewFolder("net-save")
+        Dim sNet As String = s_Write(sFolder, "sites.net", sSmallNet)
+        Ui.Run(Sub()
+                   Dim frmNet As Network = frm_Loaded(sNet)
+                   o_Call(frmNet, "mnuSaveAsPajek_Click", Nothing, EventArgs.Empty)
+                   o_Call(frmNet, "mnuSaveAsSocSciBotNetwork_Click", Nothing, EventArgs.Empty)
+                   o_Call(frmNet, "mnuExportNetworkToTextMatrix_Click", Nothing, EventArgs.Empty)
+                   o_Call(frmNet, "mnuSaveHTMLImageMap_Click", Nothing, EventArgs.Empty)
+                   o_Call(frmNet, "mnuSetPrintingOffsets_Click", Nothing, EventArgs.Empty)
+                   Dim iX As Integer = CType(o_Field(frmNet, "igNodeX"), Integer())(1)
+                   Dim iY As Integer = CType(o_Field(frmNet, "igNodeY"), Integer())(1)
+                   Using bmpPage As New Bitmap(iX + 200, iY + 200), g As Graphics = Graphics.FromImage(bmpPage)
+                       Dim rPage As New Rectangle(0, 0, bmpPage.Width, bmpPage.Height)
+                       o_Call(frmNet, "prdPrintDocument_PrintPage", Nothing, New Printing.PrintPageEventArgs(g, rPage, rPage, Nothing))
+                       Assert.Equal(Color.Red.ToArgb(), bmpPage.GetPixel(iX + 100, iY + 50).ToArgb())
+                   End Using
+                   frmNet.Dispose()
+               End Sub, "Open=" & sNet, "Save=" & sFolder & "copy.net", "Yes", "Save=" & sFolder & "copy.web", "No",
+               "Save=" & sFolder & "matrix.txt", "Save=" & sFolder & "map.htm", "OK=100", "OK=50")
+        Dim sCopy() As String = File.ReadAllLines(sFolder & "copy.net")
+        Assert.Equal("*Vertices 5", sCopy(0))
+        Assert.StartsWith(" 1 ""Alpha"" ellipse ic Red bc Black x_fact 4.0000", sCopy(1))
+        Assert.StartsWith(" 5 ""[KEY]Universities""", sCopy(5))
+        Assert.Equal({"*Arcs", " 1 2 1.00 c black", " 2 3 2.00 c black", " 3 1 1.00 c black", " 3 4 3.00 c black"}, sCopy.Skip(6).ToArray())
+        Dim sWeb() As String = File.ReadAllLines(sFolder & "copy.web")
+        Assert.Equal("*Vertices 4", sWeb(0))
+        Assert.StartsWith(" 2 ""www.beta.de" & vbTab & "Beta"" box ic Blue", sWeb(2))
+        Dim sMatrix() As String = File.ReadAllLines(sFolder & "matrix.txt")
+        Assert.Equal("www.gamma.com" & vbTab & "1.000" & vbTab & "0.000" & vbTab & "0.000" & vbTab & "3.000", sMatrix(3))
+        Assert.Contains("<area href=""http://www.delta.ac.uk"" shape=""circle""", File.ReadAllText(sFolder & "map.htm"))
+        Ui.Run(Sub()
+                   Dim frmNet As Network = frm_Loaded(sFolder & "copy.web")
+                   Assert.Equal(4, frmNet.igNodeCount)
+                   Assert.Equal(4, frmNet.igArrowCount)
+                   Assert.Equal("www.alpha.ac.uk" & vbTab & "Alpha", s_Names(frmNet)(1))
+                   frmNet.Dispose()
+               End Sub, "Open=" & sFolder & "copy.web")
+    End Sub
+
+    <Fact>
+    Public Sub LoaderReadsVerticesArcsEdgesAndMatrixAndRefusesOtherFiles()
+        Dim sFolder As String = s_NewFolder("net-rules")
+        Dim sOnlyNodes As String = s_Write(sFolder, "nodes.net", "*Vertices 3" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "3 ""c""" & vbCrLf)
+        Dim sMatrix As String = s_Write(sFolder, "matrix.net", "*Vertices 3" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "3 ""c""" & vbCrLf &
+                                        "*Matrix" & vbCrLf & "0 2 0" & vbCrLf & "0 0 1" & vbCrLf & "1 0 0" & vbCrLf)
+        Dim sBad As String = s_Write(sFolder, "bad.net", "Nodes 3" & vbCrLf & "1 2" & vbCrLf)
+        Dim lShown = Ui.Run(Sub()
+                                Dim frmNet As Network = frm_Loaded(sOnlyNodes)
+                                Assert.Equal(3, frmNet.igNodeCount)
+                                Assert.Equal(0, frmNet.igArrowCount)
+                                o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal(3, frmNet.igArrowCount)
+                                Dim iSource() As Integer = o_Field(frmNet, "igArrowSource")
+                                Dim iTarget() As Integer = o_Field(frmNet, "igArrowTarget")
+                                Dim fWidth() As Single = o_Field(frmNet, "fgArrowWidth")
+                                Assert.Equal({"1>2:2", "2>3:1", "3>1:1"}, Enumerable.Range(1, 3).Select(Function(i) iSource(i) & ">" & iTarget(i) & ":" & fWidth(i)).ToArray())
+                                o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
+                                frmNet.Dispose()
+                            End Sub, "Open=" & sOnlyNodes, "Open=" & sMatrix, "Open=" & sBad)
+        Assert.Equal("Cannot process this type of Pajek Matrix or file error, sorry!", lShown.Last())
+    End Sub
+End Class
