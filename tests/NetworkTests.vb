@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Drawing
+Imports System.Windows.Forms
 Imports CalvoLor
 Imports Xunit
 
@@ -98,6 +99,102 @@ Public Class NetworkTests
                    Assert.Equal("www.alpha.ac.uk" & vbTab & "Alpha", s_Names(frmNet)(1))
                    frmNet.Dispose()
                End Sub, "Open=" & sFolder & "copy.web")
+    End Sub
+
+    <Fact>
+    Public Sub N3_LayoutsPlaceTheNodesInsideTheDrawingArea()
+        Dim sNet As String = s_Write(s_NewFolder("net-layout"), "sites.net", sSmallNet)
+        Ui.Run(Sub()
+                   Dim frmNet As Network = frm_Loaded(sNet)
+                   Dim oArea() As Object = {0, 0, 0, 0, False}
+                   o_Call(frmNet, "GetScreenDimensions", oArea)
+                   Dim iX() As Integer = o_Field(frmNet, "igNodeX")
+                   Dim iY() As Integer = o_Field(frmNet, "igNodeY")
+                   Dim sBefore As String = String.Join(" ", Enumerable.Range(1, 4).Select(Function(i) iX(i) & "," & iY(i)))
+                   For Each sLayout In {"mnuFruchtermanReingoldLayout_Click", "mnuCircular_Click", "mnuRandomLayout_Click"}
+                       o_Call(frmNet, sLayout, Nothing, EventArgs.Empty)
+                       Assert.NotEqual(sBefore, String.Join(" ", Enumerable.Range(1, 4).Select(Function(i) iX(i) & "," & iY(i))))
+                       For iNode As Integer = 1 To 4
+                           Assert.InRange(iX(iNode), 0, CInt(oArea(2)))
+                           Assert.InRange(iY(iNode), 0, CInt(oArea(3)))
+                       Next
+                   Next
+                   frmNet.Dispose()
+               End Sub, "Open=" & sNet)
+    End Sub
+
+    <Fact>
+    Public Sub N4_NodeMenusSelectColourReshapeRenameAndAddNodes()
+        Dim sNet As String = s_Write(s_NewFolder("net-nodes"), "sites.net", sSmallNet)
+        Dim lShown = Ui.Run(Sub()
+                                Dim frmNet As Network = frm_Loaded(sNet)
+                                Dim bSelected() As Boolean = o_Field(frmNet, "bgNodeSelected")
+                                Dim cFill() As Color = o_Field(frmNet, "cgNodeFill")
+                                Dim cBorder() As Color = o_Field(frmNet, "cgNodeBoundary")
+                                o_Call(frmNet, "mnuSelectNodesMatchingText_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({True, False, False, True}, bSelected.Skip(1).Take(4).ToArray())
+                                o_Call(frmNet, "mnuSelectAllNodes_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal(4, bSelected.Count(Function(b) b))
+                                frmNet.cdgColor.Color = Color.Green
+                                o_Call(frmNet, "mnuColourAllNodesMatchingText_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({Color.Green, Color.Blue, Color.Red, Color.Green}, cFill.Skip(1).Take(4).ToArray())
+                                frmNet.cdgColor.Color = Color.Orange
+                                o_Call(frmNet, "mnuColourBordersOfAllNodesMatchingText_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({Color.Black, Color.Orange, Color.Black, Color.Black}, cBorder.Skip(1).Take(4).ToArray())
+                                o_Call(frmNet, "mnuResizeBorderOfAllNodesMatchingText_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({1, 1, 5, 1}, CType(o_Field(frmNet, "igNodeBorderWidth"), Integer()).Skip(1).Take(4).ToArray())
+                                Assert.Equal(0, bSelected.Count(Function(b) b))
+                                bSelected(2) = True
+                                o_Call(frmNet, "mnuChangeNodeShape_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuChangeSizesOfSelectedNodes_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuChangeBorderWidthOfSelectedNodes_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuRenameNode_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal("Circle", CType(o_Field(frmNet, "sgNodeShape"), String())(2))
+                                Assert.Equal(25.0F, CType(o_Field(frmNet, "fgNodeSize"), Single())(2))
+                                Assert.Equal(3, CType(o_Field(frmNet, "igNodeBorderWidth"), Integer())(2))
+                                Assert.Equal("www.beta.de" & vbTab & "Beta University", s_Names(frmNet)(2))
+                                o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal(5, frmNet.igNodeCount)
+                                Assert.Equal({"www.epsilon.org", "Universities"}, s_Names(frmNet).Skip(5).Take(2).ToArray())
+                                Assert.Equal(1, o_Field(frmNet, "igInformationalNodes"))
+                                o_Call(frmNet, "mnuSelectAllNodes_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuRenameNode_Click", Nothing, EventArgs.Empty)
+                                frmNet.Dispose()
+                            End Sub, "Open=" & sNet, "OK=ac.uk", "OK=ac.uk", "OK", "OK=beta", "OK", "OK=gamma", "OK=5",
+                            "No", "OK=25", "OK=3", "OK=Beta University", "OK=www.epsilon.org")
+        Assert.Equal("Sorry, exactly 1 node must be selected for this to work.", lShown.Last())
+    End Sub
+
+    <Fact>
+    Public Sub N5_ArrowMenusAddRemoveAndRemoveNarrowArrowsKeepingColours()
+        Dim sNet As String = s_Write(s_NewFolder("net-arrows"), "sites.net", sSmallNet)
+        Dim lShown = Ui.Run(Sub()
+                                Dim frmNet As Network = frm_Loaded(sNet)
+                                Dim iX() As Integer = o_Field(frmNet, "igNodeX")
+                                Dim iY() As Integer = o_Field(frmNet, "igNodeY")
+                                Dim iSource() As Integer = o_Field(frmNet, "igArrowSource")
+                                Dim iTarget() As Integer = o_Field(frmNet, "igArrowTarget")
+                                Dim cArrow() As Color = o_Field(frmNet, "cgArrowColor")
+                                Dim RightClickArrowBetween = Sub(iA As Integer, iB As Integer) o_Call(frmNet, "frmNetwork_MouseDown", Nothing,
+                                    New MouseEventArgs(MouseButtons.Right, 1, (iX(iA) + iX(iB)) \ 2, (iY(iA) + iY(iB)) \ 2, 0))
+                                o_Call(frmNet, "mnuShowInfoOnClickedArrows_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuAddNewArrow_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal(5, frmNet.igArrowCount)
+                                Assert.Equal("4>1", iSource(5) & ">" & iTarget(5))
+                                RightClickArrowBetween(2, 3)
+                                frmNet.cdgColor.Color = Color.Crimson
+                                o_Call(frmNet, "mnuArrowChangeColour_Click", Nothing, EventArgs.Empty)
+                                RightClickArrowBetween(1, 2)
+                                o_Call(frmNet, "mnuRemoveArrow_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({"2>3", "3>1", "3>4", "4>1"}, Enumerable.Range(1, 4).Select(Function(i) iSource(i) & ">" & iTarget(i)).ToArray())
+                                Assert.Equal(Color.Crimson, cArrow(1))
+                                Assert.NotEqual(Color.Crimson, cArrow(2))
+                                o_Call(frmNet, "mnuRemoveLinesNarrowerThanNumber_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({"2>3", "3>4"}, Enumerable.Range(1, frmNet.igArrowCount).Select(Function(i) iSource(i) & ">" & iTarget(i)).ToArray())
+                                Assert.Equal(Color.Crimson, cArrow(1))
+                                frmNet.Dispose()
+                            End Sub, "Open=" & sNet, "OK=4", "OK=1", "OK", "OK=2", "Yes")
+        Assert.Equal("Are you sure you want to delete these 2 out of 4 arrows?", lShown.Last())
     End Sub
 
     <Fact>
