@@ -457,7 +457,8 @@ Partial Public Class Network
         Else
             iFirstNode = igNodeCount + 1
         End If
-        ReplaceTLDsWithNames(iFirstNode, igNodeCount + igInformationalNodes, True)
+        ' Key entries hold their TLD as the whole name, with no tab, so it is read as the URL part.
+        ReplaceTLDsWithNames(iFirstNode, igNodeCount + igInformationalNodes, False)
         Invalidate()
     End Sub
 

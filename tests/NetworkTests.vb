@@ -198,6 +198,83 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
+    Public Sub N6_TitleAndKeyAreAddedAndSavedWithTheNetwork()
+        Dim sFolder As String = s_NewFolder("net-key")
+        Dim sNet As String = s_Write(sFolder, "sites.net", sSmallNet)
+        Ui.Run(Sub()
+                   Dim frmNet As Network = frm_Loaded(sNet)
+                   o_Call(frmNet, "mnuAddTitle_Click", Nothing, EventArgs.Empty)
+                   o_Call(frmNet, "mnuAddKey_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal({"Links between sites", "Universities", "1", "2"}, s_Names(frmNet).Skip(5).Take(4).ToArray())
+                   o_Call(frmNet, "mnuSaveAsPajek_Click", Nothing, EventArgs.Empty)
+                   frmNet.Dispose()
+               End Sub, "Open=" & sNet, "OK=Links between sites", "Yes", "Save=" & sFolder & "keyed.net", "Yes")
+        Dim sSaved() As String = File.ReadAllLines(sFolder & "keyed.net")
+        Assert.Equal("*Vertices 8", sSaved(0))
+        Assert.StartsWith(" 5 ""[TITLE]Links between sites""", sSaved(5))
+        Assert.StartsWith(" 8 ""[KEY]2"" ellipse ic Blue", sSaved(8))
+    End Sub
+
+    <Fact>
+    Public Sub N7_NewmanSplitsTwoJoinedTrianglesIntoTwoColoursAndCountsArrowsByColour()
+        Dim sFolder As String = s_NewFolder("net-newman")
+        Dim sNet As String = s_Write(sFolder, "triangles.net", "*Vertices 6" & vbCrLf & String.Concat(Enumerable.Range(1, 6).Select(Function(i) i & " ""n" & i & """" & vbCrLf)) &
+                                     "*Edges" & vbCrLf & "1 2 1" & vbCrLf & "2 3 1" & vbCrLf & "3 1 1" & vbCrLf & "4 5 1" & vbCrLf & "5 6 1" & vbCrLf & "6 4 1" & vbCrLf & "3 4 1" & vbCrLf)
+        Ui.Run(Sub()
+                   Dim frmNet As Network = frm_Loaded(sNet)
+                   o_Call(frmNet, "mnuNewman2_Click", Nothing, EventArgs.Empty)
+                   Dim cFill() As Color = o_Field(frmNet, "cgNodeFill")
+                   Assert.Equal(2, cFill.Skip(1).Take(6).Distinct().Count())
+                   Assert.Equal(cFill(1), cFill(3))
+                   Assert.Equal(cFill(4), cFill(6))
+                   o_Call(frmNet, "mnuCountArrowsWithinAndBetweenGroups_Click", Nothing, EventArgs.Empty)
+                   frmNet.Dispose()
+               End Sub, "Open=" & sNet, "Save=" & sFolder & "groups.txt")
+        Assert.Equal({"Colour" & vbTab & "Nodes", "Blue" & vbTab & "3", "Red" & vbTab & "3", "", "From\To" & vbTab & "Blue" & vbTab & "Red",
+                      "Blue" & vbTab & "3" & vbTab & "1", "Red" & vbTab & "0" & vbTab & "3"}, File.ReadAllLines(sFolder & "groups.txt").Take(7).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub N8_CentralitiesOfTheLoadedNetworkAndOfANetworkFile()
+        Dim sFolder As String = s_NewFolder("net-centrality")
+        Dim sNet As String = s_Write(sFolder, "sites.net", sSmallNet)
+        Ui.Run(Sub()
+                   Dim frmNet As Network = frm_Loaded(sNet)
+                   o_Call(frmNet, "mnuCalculateCentralitiesForLoadedNetwork_Click", Nothing, EventArgs.Empty)
+                   o_Call(frmNet, "mnuCalculateCentralitiesForNetworkFromFile_Click", Nothing, EventArgs.Empty)
+                   frmNet.fbdFolders.SelectedPath = sFolder
+                   o_Call(frmNet, "mnuCalculateCentralitiesForNetworksInFolder_Click", Nothing, EventArgs.Empty)
+                   frmNet.Dispose()
+               End Sub, "Open=" & sNet, "Save=" & sFolder & "loaded.txt", "Open=" & sNet, "Save=" & sFolder & "file.txt", "OK")
+        Dim sTable() As String = File.ReadAllLines(sFolder & "loaded.txt")
+        Assert.StartsWith("Name [Density=0.6667, directed density = 0.3333]" & vbTab & "Indegree", sTable(0))
+        Assert.Equal("www.gamma.com" & vbTab & "2.000" & vbTab & "4.000" & vbTab & "6.000" & vbTab & "6.000" & vbTab & "6.000" & vbTab & "1" & vbTab & "2" & vbTab & "3", sTable(3))
+        Assert.Equal(sTable, File.ReadAllLines(sFolder & "file.txt"))
+        Assert.Equal(sTable, File.ReadAllLines(sFolder & "sites_cent.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub N9_ColoursByTLDWithACountryKeyAndEstimatesTLDsOfGenericNames()
+        Dim sNet As String = s_Write(s_NewFolder("net-tld"), "sites.net", sSmallNet)
+        Dim lShown = Ui.Run(Sub()
+                                Dim frmNet As Network = frm_Loaded(sNet)
+                                o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuEstimateTLDsOfGenericNames_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuColourURLsByNameSiteOrTLD_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuKeyReplaceTLDsWithNames_Click", Nothing, EventArgs.Empty)
+                                Dim cFill() As Color = o_Field(frmNet, "cgNodeFill")
+                                Assert.Equal({Color.Blue, Color.Red, Color.Yellow, Color.Blue, Color.Green}, cFill.Skip(1).Take(5).ToArray())
+                                Assert.Equal({Color.Blue, Color.Red, Color.Yellow, Color.Green}, cFill.Skip(6).Take(4).ToArray())
+                                Assert.Equal({vbTab & "United Kingdom", vbTab & "Germany", vbTab & "com", vbTab & "France"}, s_Names(frmNet).Skip(6).Take(4).ToArray())
+                                Assert.Equal(4, o_Field(frmNet, "igInformationalNodes"))
+                                o_Call(frmNet, "mnuReplaceURLsWithTLDs_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({"uk" & vbTab & "Alpha", "de" & vbTab & "Beta", "com" & vbTab, "uk" & vbTab, "fr" & vbTab}, s_Names(frmNet).Skip(1).Take(5).ToArray())
+                                frmNet.Dispose()
+                            End Sub, "Open=" & sNet, "OK=www.paris-hotels.com", "OK", "OK=4", "Yes", "OK=4", "No")
+        Assert.Equal("1 TLD replacements made.", lShown(2))
+    End Sub
+
+    <Fact>
     Public Sub LoaderReadsVerticesArcsEdgesAndMatrixAndRefusesOtherFiles()
         Dim sFolder As String = s_NewFolder("net-rules")
         Dim sOnlyNodes As String = s_Write(sFolder, "nodes.net", "*Vertices 3" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "3 ""c""" & vbCrLf)
