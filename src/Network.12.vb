@@ -357,6 +357,8 @@ Partial Public Class Network
         cgNodeFill(iNewNode) = cNodeFill
         igNodeBorderWidth(iNewNode) = iNodeBorderWidth
         cgNodeBoundary(iNewNode) = cNodeBoundary
+        ' The slot may still hold the selection of a node deleted earlier.
+        bgNodeSelected(iNewNode) = False
 
         ' The position decides the kind of node. Positions within the real nodes grow the network,
         ' and positions after it add an informational node such as a title or a key entry.

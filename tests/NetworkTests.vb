@@ -275,6 +275,62 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
+    Public Sub N10_CrawlsFromASelectedNodeNamesNodesFromTitlesVisitsAndTidiesSites()
+        Dim dPages As New Dictionary(Of String, String) From {
+            {"home.html", "<html><head><title>Alpha Research Group</title></head><body><a href=""a.html"">A</a> <a href=""b.html"">B</a></body></html>"},
+            {"a.html", "<html><head><title>Papers</title></head><body><a href=""c.html"">C</a> <a href=""home.html"">Back</a></body></html>"},
+            {"b.html", "<html><body>B</body></html>"}, {"c.html", "<html><body>C</body></html>"}}
+        Dim sLog As String = s_NewFolder("net-web") & "stub.log"
+        Environment.SetEnvironmentVariable("CALVOLOR_STUB_LOG", sLog)
+        Using site As New LocalSite(dPages)
+            Dim sHost As String = site.sgRoot.Substring(7)
+            Ui.Run(Sub()
+                       Dim frmNet As New Network
+                       frmNet.Show()
+                       o_Call(frmNet, "mnuDeleteWholeNetwork_Click", Nothing, EventArgs.Empty)
+                       o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
+                       o_Call(frmNet, "mnuSelectAllNodes_Click", Nothing, EventArgs.Empty)
+                       o_Call(frmNet, "mnuDownloadSelectedNodes_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal({sHost & "home.html", sHost & "a.html", sHost & "c.html"}, s_Names(frmNet).Skip(1).Take(frmNet.igNodeCount).ToArray())
+                       Assert.Equal(3, frmNet.igArrowCount)
+                       o_Call(frmNet, "mnuGetLabelsForNodesFromWebPageTitles_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal({sHost & "home.html" & vbTab & "Alpha Research Group", sHost & "a.html" & vbTab & "Papers", sHost & "c.html"}, s_Names(frmNet).Skip(1).Take(3).ToArray())
+                       o_Call(frmNet, "mnuVisitWebPageOfOneSelectedNode_Click", Nothing, EventArgs.Empty)
+                       o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
+                       o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
+                       o_Call(frmNet, "mnuDeletePopularSearchEnginesStats_Click", Nothing, EventArgs.Empty)
+                       o_Call(frmNet, "mnuNamePopularSites_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal({sHost & "c.html", "news.bbc.co.uk" & vbTab & "BBC News"}, s_Names(frmNet).Skip(3).Take(frmNet.igNodeCount - 2).ToArray())
+                       frmNet.Dispose()
+                   End Sub, "Yes", "OK=" & sHost & "home.html", "OK=2", "OK", "OK=b.html", "OK=www.google.com", "OK=news.bbc.co.uk")
+            Assert.Equal("Explorer " & site.sgRoot & "home.html", File.ReadAllText(sLog).Trim())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub N11_AppearanceTogglesColoursFontAndHelp()
+        Dim lShown = Ui.Run(Sub()
+                                Dim frmNet As New Network
+                                frmNet.Show()
+                                o_Call(frmNet, "mnuDrawNodeNames_Click", Nothing, EventArgs.Empty)
+                                Assert.False(frmNet.mnuDrawNodeNames.Checked)
+                                frmNet.cdgColor.Color = Color.Teal
+                                o_Call(frmNet, "mnuChangeAllNodeColours_Click", Nothing, EventArgs.Empty)
+                                Assert.All(CType(o_Field(frmNet, "cgNodeFill"), Color()).Skip(1).Take(frmNet.igNodeCount), Sub(c) Assert.Equal(Color.Teal, c))
+                                frmNet.fdgFont.Font = New Font(FontFamily.GenericSerif, 14)
+                                o_Call(frmNet, "mnuChangeDefaultFont_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal(14.0F, frmNet.fntgDefaultFont.Size)
+                                o_Call(frmNet, "mnuHelpAbout_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuHelpQuick_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuOnlineHelpManual_Click", Nothing, EventArgs.Empty)
+                                frmNet.Dispose()
+                            End Sub, "OK", "OK", "OK", "OK", "OK")
+        Assert.StartsWith("Network drawing and analysis", lShown(2))
+        Assert.StartsWith("Quick help", lShown(3))
+        Assert.Equal("Unable to open help link http://docs.example/networkhelp/", lShown(4))
+    End Sub
+
+    <Fact>
     Public Sub LoaderReadsVerticesArcsEdgesAndMatrixAndRefusesOtherFiles()
         Dim sFolder As String = s_NewFolder("net-rules")
         Dim sOnlyNodes As String = s_Write(sFolder, "nodes.net", "*Vertices 3" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "3 ""c""" & vbCrLf)
