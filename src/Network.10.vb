@@ -563,7 +563,7 @@ Partial Public Class Network
         srReadFile.Close()
         If iNumOfClusters <= 1 Then
             MsgBox("Less than 2 partitions, nothing to do!")
-        ElseIf iNumOfClusters = 1 AndAlso MsgBox("There are 2 partitions - do you wish to use shapes instead of colours?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+        ElseIf iNumOfClusters = 2 AndAlso MsgBox("There are 2 partitions - do you wish to use shapes instead of colours?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             ShapeNodes(iPartnNodeLocations, iNumOfClusters)
         Else
             If MsgBox("Do you wish to colour the edges of the nodes instead of the centres?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then

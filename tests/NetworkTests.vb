@@ -55,9 +55,17 @@ Public Class NetworkTests
                                 Assert.Equal("www.beta.de" & vbTab & "Beta", s_Names(frmNet)(2))
                                 Assert.False(frmNet.mnuDrawArrowsOnLines.Checked)
                                 Assert.Equal("A German site", CType(o_Field(frmNet, "sgNodeInfo"), String())(2))
+                                o_Call(frmNet, "frmNetwork_DragDrop", Nothing, New DragEventArgs(New DataObject(DataFormats.FileDrop, {sNet}), 0, 0, 0, DragDropEffects.All, DragDropEffects.All))
+                                Assert.Equal(4, frmNet.igNodeCount)
                                 frmNet.Dispose()
-                            End Sub, "Open=" & sNet, "Open=" & sWeb)
-        Assert.Empty(lShown.Where(Function(s) Not s.StartsWith("Select Pajek")))
+                                ' as the link tools hand a network file over
+                                frmNet = New Network With {.sgPajekFileToLoad = sWeb}
+                                frmNet.Show()
+                                Assert.Equal(2, frmNet.igNodeCount)
+                                Assert.Equal(sWeb, frmNet.sgGraphName)
+                                frmNet.Dispose()
+                            End Sub, "Open=" & sNet, "Open=" & sWeb, "Yes")
+        Assert.Equal("Are you sure you want to load " & sNet & "? All current work will be lost.", lShown.Last())
     End Sub
 
     <Fact>
@@ -328,6 +336,22 @@ Public Class NetworkTests
         Assert.StartsWith("Network drawing and analysis", lShown(2))
         Assert.StartsWith("Quick help", lShown(3))
         Assert.Equal("Unable to open help link http://docs.example/networkhelp/", lShown(4))
+    End Sub
+
+    <Fact>
+    Public Sub PartitionFileColoursNodesOrGivesTwoPartitionsShapes()
+        Dim sFolder As String = s_NewFolder("net-clu")
+        Dim sNet As String = s_Write(sFolder, "sites.net", sSmallNet)
+        Dim sClu2 As String = s_Write(sFolder, "two.clu", "*Vertices 4" & vbCrLf & "1" & vbCrLf & "2" & vbCrLf & "2" & vbCrLf & "1" & vbCrLf)
+        Dim sClu3 As String = s_Write(sFolder, "three.clu", "*Vertices 4" & vbCrLf & "1" & vbCrLf & "2" & vbCrLf & "3" & vbCrLf & "1" & vbCrLf)
+        Ui.Run(Sub()
+                   Dim frmNet As Network = frm_Loaded(sNet)
+                   o_Call(frmNet, "mnuLoadPajekPartition_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal({"Square", "Circle", "Circle", "Square"}, CType(o_Field(frmNet, "sgNodeShape"), String()).Skip(1).Take(4).ToArray())
+                   o_Call(frmNet, "mnuLoadPajekPartition_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal({Color.Blue, Color.Red, Color.Yellow, Color.Blue}, CType(o_Field(frmNet, "cgNodeFill"), Color()).Skip(1).Take(4).ToArray())
+                   frmNet.Dispose()
+               End Sub, "Open=" & sNet, "Open=" & sClu2, "Yes", "Open=" & sClu3, "No")
     End Sub
 
     <Fact>
