@@ -21,8 +21,8 @@ Public Class NetworkTests
         Return sFolder & sName
     End Function
 
-    ''' <summary>A shown network window with the given file loaded through File|Load (answers follow the Open answer).</summary>
-    Private Shared Function frm_Loaded(ByVal sFile As String) As Network
+    ''' <summary>A shown network window with a file loaded through File|Load (the first answer opens it).</summary>
+    Private Shared Function frm_Loaded() As Network
         Dim frmNet As New Network
         frmNet.Show()
         o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
@@ -41,7 +41,7 @@ Public Class NetworkTests
                                      "2 ""www.beta.de" & vbTab & "Beta""" & vbCrLf & "*Edges" & vbCrLf & "1 2 1" & vbCrLf)
         File.WriteAllText(sFolder & "sites.NodeInfo.txt", "Beta" & vbTab & "A German site" & vbCrLf)
         Dim lShown = Ui.Run(Sub()
-                                Dim frmNet As Network = frm_Loaded(sNet)
+                                Dim frmNet As Network = frm_Loaded()
                                 Assert.Equal(4, frmNet.igNodeCount)
                                 Assert.Equal(4, frmNet.igArrowCount)
                                 Assert.Equal(1, o_Field(frmNet, "igInformationalNodes"))
@@ -73,7 +73,7 @@ Public Class NetworkTests
         Dim sFolder As String = s_NewFolder("net-save")
         Dim sNet As String = s_Write(sFolder, "sites.net", sSmallNet)
         Ui.Run(Sub()
-                   Dim frmNet As Network = frm_Loaded(sNet)
+                   Dim frmNet As Network = frm_Loaded()
                    o_Call(frmNet, "mnuSaveAsPajek_Click", Nothing, EventArgs.Empty)
                    o_Call(frmNet, "mnuSaveAsSocSciBotNetwork_Click", Nothing, EventArgs.Empty)
                    o_Call(frmNet, "mnuExportNetworkToTextMatrix_Click", Nothing, EventArgs.Empty)
@@ -101,7 +101,7 @@ Public Class NetworkTests
         Assert.Equal("www.gamma.com" & vbTab & "1.000" & vbTab & "0.000" & vbTab & "0.000" & vbTab & "3.000", sMatrix(3))
         Assert.Contains("<area href=""http://www.delta.ac.uk"" shape=""circle""", File.ReadAllText(sFolder & "map.htm"))
         Ui.Run(Sub()
-                   Dim frmNet As Network = frm_Loaded(sFolder & "copy.web")
+                   Dim frmNet As Network = frm_Loaded()
                    Assert.Equal(4, frmNet.igNodeCount)
                    Assert.Equal(4, frmNet.igArrowCount)
                    Assert.Equal("www.alpha.ac.uk" & vbTab & "Alpha", s_Names(frmNet)(1))
@@ -113,7 +113,7 @@ Public Class NetworkTests
     Public Sub N3_LayoutsPlaceTheNodesInsideTheDrawingArea()
         Dim sNet As String = s_Write(s_NewFolder("net-layout"), "sites.net", sSmallNet)
         Ui.Run(Sub()
-                   Dim frmNet As Network = frm_Loaded(sNet)
+                   Dim frmNet As Network = frm_Loaded()
                    Dim oArea() As Object = {0, 0, 0, 0, False}
                    o_Call(frmNet, "GetScreenDimensions", oArea)
                    Dim iX() As Integer = o_Field(frmNet, "igNodeX")
@@ -135,7 +135,7 @@ Public Class NetworkTests
     Public Sub N4_NodeMenusSelectColourReshapeRenameAndAddNodes()
         Dim sNet As String = s_Write(s_NewFolder("net-nodes"), "sites.net", sSmallNet)
         Dim lShown = Ui.Run(Sub()
-                                Dim frmNet As Network = frm_Loaded(sNet)
+                                Dim frmNet As Network = frm_Loaded()
                                 Dim bSelected() As Boolean = o_Field(frmNet, "bgNodeSelected")
                                 Dim cFill() As Color = o_Field(frmNet, "cgNodeFill")
                                 Dim cBorder() As Color = o_Field(frmNet, "cgNodeBoundary")
@@ -177,7 +177,7 @@ Public Class NetworkTests
     Public Sub N5_ArrowMenusAddRemoveAndRemoveNarrowArrowsKeepingColours()
         Dim sNet As String = s_Write(s_NewFolder("net-arrows"), "sites.net", sSmallNet)
         Dim lShown = Ui.Run(Sub()
-                                Dim frmNet As Network = frm_Loaded(sNet)
+                                Dim frmNet As Network = frm_Loaded()
                                 Dim iX() As Integer = o_Field(frmNet, "igNodeX")
                                 Dim iY() As Integer = o_Field(frmNet, "igNodeY")
                                 Dim iSource() As Integer = o_Field(frmNet, "igArrowSource")
@@ -210,7 +210,7 @@ Public Class NetworkTests
         Dim sFolder As String = s_NewFolder("net-key")
         Dim sNet As String = s_Write(sFolder, "sites.net", sSmallNet)
         Ui.Run(Sub()
-                   Dim frmNet As Network = frm_Loaded(sNet)
+                   Dim frmNet As Network = frm_Loaded()
                    o_Call(frmNet, "mnuAddTitle_Click", Nothing, EventArgs.Empty)
                    o_Call(frmNet, "mnuAddKey_Click", Nothing, EventArgs.Empty)
                    Assert.Equal({"Links between sites", "Universities", "1", "2"}, s_Names(frmNet).Skip(5).Take(4).ToArray())
@@ -229,7 +229,7 @@ Public Class NetworkTests
         Dim sNet As String = s_Write(sFolder, "triangles.net", "*Vertices 6" & vbCrLf & String.Concat(Enumerable.Range(1, 6).Select(Function(i) i & " ""n" & i & """" & vbCrLf)) &
                                      "*Edges" & vbCrLf & "1 2 1" & vbCrLf & "2 3 1" & vbCrLf & "3 1 1" & vbCrLf & "4 5 1" & vbCrLf & "5 6 1" & vbCrLf & "6 4 1" & vbCrLf & "3 4 1" & vbCrLf)
         Ui.Run(Sub()
-                   Dim frmNet As Network = frm_Loaded(sNet)
+                   Dim frmNet As Network = frm_Loaded()
                    o_Call(frmNet, "mnuNewman2_Click", Nothing, EventArgs.Empty)
                    Dim cFill() As Color = o_Field(frmNet, "cgNodeFill")
                    Assert.Equal(2, cFill.Skip(1).Take(6).Distinct().Count())
@@ -247,7 +247,7 @@ Public Class NetworkTests
         Dim sFolder As String = s_NewFolder("net-centrality")
         Dim sNet As String = s_Write(sFolder, "sites.net", sSmallNet)
         Ui.Run(Sub()
-                   Dim frmNet As Network = frm_Loaded(sNet)
+                   Dim frmNet As Network = frm_Loaded()
                    o_Call(frmNet, "mnuCalculateCentralitiesForLoadedNetwork_Click", Nothing, EventArgs.Empty)
                    o_Call(frmNet, "mnuCalculateCentralitiesForNetworkFromFile_Click", Nothing, EventArgs.Empty)
                    frmNet.fbdFolders.SelectedPath = sFolder
@@ -265,7 +265,7 @@ Public Class NetworkTests
     Public Sub N9_ColoursByTLDWithACountryKeyAndEstimatesTLDsOfGenericNames()
         Dim sNet As String = s_Write(s_NewFolder("net-tld"), "sites.net", sSmallNet)
         Dim lShown = Ui.Run(Sub()
-                                Dim frmNet As Network = frm_Loaded(sNet)
+                                Dim frmNet As Network = frm_Loaded()
                                 o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
                                 o_Call(frmNet, "mnuEstimateTLDsOfGenericNames_Click", Nothing, EventArgs.Empty)
                                 o_Call(frmNet, "mnuColourURLsByNameSiteOrTLD_Click", Nothing, EventArgs.Empty)
@@ -345,7 +345,7 @@ Public Class NetworkTests
         Dim sClu2 As String = s_Write(sFolder, "two.clu", "*Vertices 4" & vbCrLf & "1" & vbCrLf & "2" & vbCrLf & "2" & vbCrLf & "1" & vbCrLf)
         Dim sClu3 As String = s_Write(sFolder, "three.clu", "*Vertices 4" & vbCrLf & "1" & vbCrLf & "2" & vbCrLf & "3" & vbCrLf & "1" & vbCrLf)
         Ui.Run(Sub()
-                   Dim frmNet As Network = frm_Loaded(sNet)
+                   Dim frmNet As Network = frm_Loaded()
                    o_Call(frmNet, "mnuLoadPajekPartition_Click", Nothing, EventArgs.Empty)
                    Assert.Equal({"Square", "Circle", "Circle", "Square"}, CType(o_Field(frmNet, "sgNodeShape"), String()).Skip(1).Take(4).ToArray())
                    o_Call(frmNet, "mnuLoadPajekPartition_Click", Nothing, EventArgs.Empty)
@@ -362,7 +362,7 @@ Public Class NetworkTests
                                         "*Matrix" & vbCrLf & "0 2 0" & vbCrLf & "0 0 1" & vbCrLf & "1 0 0" & vbCrLf)
         Dim sBad As String = s_Write(sFolder, "bad.net", "Nodes 3" & vbCrLf & "1 2" & vbCrLf)
         Dim lShown = Ui.Run(Sub()
-                                Dim frmNet As Network = frm_Loaded(sOnlyNodes)
+                                Dim frmNet As Network = frm_Loaded()
                                 Assert.Equal(3, frmNet.igNodeCount)
                                 Assert.Equal(0, frmNet.igArrowCount)
                                 o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
