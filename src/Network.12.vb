@@ -357,6 +357,8 @@ Partial Public Class Network
         cgNodeFill(iNewNode) = cNodeFill
         igNodeBorderWidth(iNewNode) = iNodeBorderWidth
         cgNodeBoundary(iNewNode) = cNodeBoundary
+        ' The slot may still hold the selection of a node deleted earlier.
+        bgNodeSelected(iNewNode) = False
 
         ' The position decides the kind of node. Positions within the real nodes grow the network,
         ' and positions after it add an informational node such as a title or a key entry.
@@ -577,7 +579,7 @@ Partial Public Class Network
             End If
         Next i
 
-        ColourNodes(iNodeInKey, iEndKeyEntry)
+        ColourNodes(iNodeInKey, iKeyCount)
 
         If MsgBox("Do you want to add a TLD key? This will override any existing key.", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
             ' The existing key is dropped, keeping only the title, before AddKey(True) builds the

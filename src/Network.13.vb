@@ -215,7 +215,7 @@ Partial Public Class Network
         Dim iArrow As Integer
 
         ' Set matrix
-        For iArrow = 1 To igArrowCount
+        For iArrow = 1 To iArrowCount
             ' When several arrows share a source and a target, the last one's width is kept, not
             ' the sum.
             fLinks(iArrowSource(iArrow), iArrowTarget(iArrow)) = fArrowWidth(iArrow)
@@ -457,7 +457,8 @@ Partial Public Class Network
         Else
             iFirstNode = igNodeCount + 1
         End If
-        ReplaceTLDsWithNames(iFirstNode, igNodeCount + igInformationalNodes, True)
+        ' Key entries hold their TLD as the whole name, with no tab, so it is read as the URL part.
+        ReplaceTLDsWithNames(iFirstNode, igNodeCount + igInformationalNodes, False)
         Invalidate()
     End Sub
 

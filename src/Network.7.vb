@@ -278,9 +278,9 @@ Partial Public Class Network
             ' QUICKER THAN KEEPING A RUNNING TOTAL
             iNodeCount = iNodeCount - iInformationalNodes
 
-            ' Arrowheads are turned off only for an *Edges section; *Arcs and matrix files keep
-            ' them.
-            If sLine.IndexOf("*Edges") < 0 Then
+            ' Arrowheads are turned off only for an *Edges section; *Arcs and matrix files, and
+            ' files of vertices only, keep them.
+            If sLine Is Nothing OrElse sLine.IndexOf("*Edges") < 0 Then
                 bArrows = True
             Else
                 bArrows = False
@@ -377,9 +377,8 @@ Partial Public Class Network
                         For iTargetNode = 0 To UBound(sTwoArrowsInOPL)
                             t = CSng(Val(sTwoArrowsInOPL(iTargetNode)))
 
-                            ' Zero cells make no arrow. The target is the zero-based column
-                            ' position, so a second row of "0 3 0" stores an arrow from 2 to 1
-                            ' with width 3.
+                            ' Zero cells make no arrow. The target is the column number, so a
+                            ' second row of "3 0 0" stores an arrow from 2 to 1 with width 3.
                             If t <> 0 Then
                                 iArrowCount = iArrowCount + 1
 
@@ -390,7 +389,7 @@ Partial Public Class Network
                                 End If
 
                                 iArrowSource(iArrowCount) = iSourceNode
-                                iArrowTarget(iArrowCount) = iTargetNode
+                                iArrowTarget(iArrowCount) = iTargetNode + 1
                                 fArrowWidth(iArrowCount) = t
 
                                 If bLoadDrawingInfo = True Then cArrowColor(iArrowCount) = cgDefaultArrowColour
@@ -645,11 +644,9 @@ error_Renamed:
     ' print network
     Private Sub prdPrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles prdPrintDocument.PrintPage
 
-        Dim i As Integer
-        i = 0
         ' Arrows are drawn before nodes so the nodes paint over the line ends.
-        DrawArrows(e.Graphics, i, igPrinterOffsetY)
-        DrawNodes(e.Graphics, i, igPrinterOffsetY)
+        DrawArrows(e.Graphics, igPrinterOffsetX, igPrinterOffsetY)
+        DrawNodes(e.Graphics, igPrinterOffsetX, igPrinterOffsetY)
 
 
     End Sub
@@ -742,6 +739,18 @@ error_Renamed:
 
             SaveMatrixAsPajekFileF(sfdSave.FileName, sgNodeName, igNodeX, igNodeY, fgNodeSize, cgNodeFill, cgNodeBoundary, sgNodeShape, igNodeCount, igArrowSource, igArrowTarget, fgArrowWidth, igArrowCount, mnuDrawArrowsOnLines.Checked, False, lsTitle_Key)
 
+        End If
+
+    End Sub
+
+
+    ' Save as web network file: a Pajek file whose node labels keep their URLs
+    Private Sub mnuSaveAsSocSciBotNetwork_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSaveAsSocSciBotNetwork.Click
+
+        sfdSave.Title = "Enter web network file name to save"
+        sfdSave.Filter = "Web Network (*.web)|*.web"
+        If sfdSave.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso sfdSave.FileName <> "" Then
+            SaveMatrixAsPajekFileF(sfdSave.FileName, sgNodeName, igNodeX, igNodeY, fgNodeSize, cgNodeFill, cgNodeBoundary, sgNodeShape, igNodeCount, igArrowSource, igArrowTarget, fgArrowWidth, igArrowCount, mnuDrawArrowsOnLines.Checked, True, igInformationalNodes > 0 AndAlso MsgBox("Save key and/or title with network?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes)
         End If
 
     End Sub
