@@ -156,7 +156,7 @@ ErrorHandler:
                         iTab1 = iTab2
 
                     End While
-                    s_InitialiseMultipleDomains = Format(igDomainVersions, "") & ": " & sTemp
+                    s_InitialiseMultipleDomains = Format(igDomainVersions(iCrawlNumber), "") & ": " & sTemp
                     Exit Function
                 End If
             Else

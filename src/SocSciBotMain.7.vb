@@ -374,7 +374,8 @@ Partial Friend Class SocSciBotMain
         If InStr(sShortLink, "/", CompareMethod.Text) = 0 Then sShortLink = sShortLink & "/" ' 2.5.1, was wrong way round
 
         ' Do not add javascript or weird links starting with file:///, HTTP:, or ":" to the ends of files or Telnet to the link list
-        If InStr(sShortLink, ":", CompareMethod.Text) > 0 AndAlso InStr(sShortLink, ":", CompareMethod.Text) < InStr(sShortLink, "/", CompareMethod.Text) AndAlso InStr(sShortLink, "https:", CompareMethod.Text) < 0 Then
+        ' (a port number after the host, as in 127.0.0.1:8000/, is no scheme)
+        If InStr(sShortLink, ":", CompareMethod.Text) > 0 AndAlso InStr(sShortLink, ":", CompareMethod.Text) < InStr(sShortLink, "/", CompareMethod.Text) AndAlso InStr(sShortLink, "https:", CompareMethod.Text) < 1 AndAlso Not IsNumeric(Mid(sShortLink, InStr(sShortLink, ":", CompareMethod.Text) + 1, 1)) Then
             Exit Sub
         End If
 

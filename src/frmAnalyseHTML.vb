@@ -25,7 +25,7 @@ Friend Class frmAnalyseHTML
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Me.Text = "Starting..."
 
-            sPath = Mid(ofdOpen.FileName, 1, InStrRev(ofdOpen.FileName, "\"))
+            sPath = Mid(ofdOpen.FileName, 1, InStrRev(Replace(ofdOpen.FileName, "/", "\"), "\"))
 
             InitialiseLoadOnlyModule(sPath)
 
@@ -76,6 +76,9 @@ Friend Class frmAnalyseHTML
                     End If
                 Else
                     i_LoadPage(i, 0)
+                    ' The page's own URL is the first line of its saved header; its relative links
+                    ' are resolved against it.
+                    sgURL = Mid(sgResponseHeader, 1, InStr(sgResponseHeader, vbCrLf) - 1)
 
                     PageSize = Len(sgHTML)
 

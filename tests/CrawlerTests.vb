@@ -1,0 +1,145 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports CalvoLor
+Imports Xunit
+
+''' <summary>The crawler's jobs C1-C8 against small sites on 127.0.0.1, and the rules a crawl rests on.</summary>
+Public Class CrawlerTests
+
+    ''' <summary>Home links four pages, a picture, a script and another site; c.html repeats b.html.</summary>
+    Private Shared Function d_Site() As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {
+            {"", "<html><body><a href=""a.html"">A</a> <a href=""b.html"">B</a> <a href=""c.html"">C</a> <a href=""pic.gif"">P</a> <a href=""javascript:void(0)"">J</a> <a href=""http://www.uni.ac.uk/"">O</a></body></html>"},
+            {"a.html", "<html><body><a href=""b.html"">B</a> <a href=""/"">Home</a> <a href=""sub/d.html"">D</a></body></html>"},
+            {"b.html", "<html><body>The same text</body></html>"},
+            {"c.html", "<html><body>The same text</body></html>"},
+            {"sub/d.html", "<html><body><a href=""x.html"">X</a> <a href=""/sub/x.html"">X again</a></body></html>"},
+            {"robots.txt", "User-agent: *" & vbLf & "Disallow: /private/" & vbLf}}
+    End Function
+
+    ''' <summary>
+    ''' A crawler window set up as frmCrawlWizard.cmdStartNewCrawl_Click sets it up, in a project
+    ''' made as cmdStartNewProject_Click makes it.
+    ''' </summary>
+    Private Shared Function frm_NewCrawler(ByVal sFolder As String, ByVal sURL As String, Optional ByVal bMultiple As Boolean = False) As SocSciBotMain
+        modLfpDomainNames.sgCrawlerDataFolder = sFolder
+        For Each sSub In {"link results", "text results", "info"}
+            Directory.CreateDirectory(sFolder & "proj/" & sSub)
+        Next
+        File.WriteAllText(sFolder & "proj/info/banned.txt", "Edit this file" & vbCrLf & "[mist.edu]" & vbCrLf & "http://www.mist.edu/frog/" & vbCrLf)
+        File.WriteAllText(sFolder & "proj/info/domain_names.txt", "")
+        Dim sCrawlName As String = sURL.Substring(7).TrimEnd("/"c).Replace("/", "%2F")
+        Directory.CreateDirectory(sFolder & "proj/" & sCrawlName)
+        Dim frm As New SocSciBotMain
+        frm.sgCrawlName = sCrawlName
+        frm.sgEmailAddress = "me@home.example"
+        frm.sgEmailMessage = "test crawl"
+        frm.txtSaveDirectory.Text = sFolder & "proj\" & sCrawlName & "\"
+        frm.txtLinkResultsFolder.Text = sFolder & "proj\link results\"
+        frm.txtTextResultsFolder.Text = sFolder & "proj\text results\"
+        frm.txtDomainNames.Text = sFolder & "proj\info\domain_names.txt"
+        frm.txtBannedList.Text = sFolder & "proj\info\banned.txt"
+        modLfpDomainNames.sgProjectName = "proj\"
+        frm.txtURL.Text = sURL
+        frm.txtURL_TextChanged(frm.txtURL, EventArgs.Empty)
+        If bMultiple Then
+            frm.tctlTabSet.SelectedTab = frm.tabMultipleSites
+            frm.cmdCrawl.Enabled = False
+            frm.cboMaxURLsPerDay.Enabled = True
+            frm.cboMaxURLsPerDay.Text = ""
+        End If
+        frm.Show()
+        frm.chkIgnoreRobotsTxt.Checked = True
+        Return frm
+    End Function
+
+    ''' <summary>cmdCrawl_Click's StartCrawl up to its closing report (the End after it would end the test host).</summary>
+    Private Shared Sub CrawlAsStartCrawl(ByVal frm As SocSciBotMain)
+        modSaveAndLoadNumerical.InitialiseSaveModule(frm.txtSaveDirectory.Text, 0, 0)
+        frm.InitialiseWebPage()
+        o_Call(frm, "LogCrawlStartInAboutFile", "")
+        SetField(frm, "bgIgnoreRobotsTxt", frm.chkIgnoreRobotsTxt.Checked)
+        WebDownload.GetTimeoutSecs = Val(frm.txtTimeout.Text)
+        WebDownload.igHeader = frm.cboRequest.SelectedIndex
+        o_Call(frm, "AddNewLinkToDownloadList", o_Call(frm, "s_ShortenLink", frm.txtURL.Text), 1, 0, False)
+        frm.Crawl()
+        modSaveAndLoadNumerical.CloseSaveModule()
+        o_Call(frm, "CheckAndReportAnyCrawlErrorsAndInfo")
+    End Sub
+
+    ''' <summary>
+    ''' CrawlMultipleSitesOrURLs and its StartMultipleCrawls up to the closing report (the End
+    ''' after it would end the test host).
+    ''' </summary>
+    Private Shared Sub CrawlAsStartMultipleCrawls(ByVal frm As SocSciBotMain)
+        Dim sFile As String = frm.txtSaveDirectory.Text & "urllist.txt"
+        o_Call(frm, "SaveControlToFile", sFile)
+        frm.txtDomainNames.Enabled = False
+        modSaveAndLoadNumerical.InitialiseSaveModule(frm.txtSaveDirectory.Text, 0, 0)
+        frm.InitialiseWebPage()
+        o_Call(frm, "LogCrawlStartInAboutFile", sFile)
+        SetField(frm, "bgIgnoreRobotsTxt", frm.chkIgnoreRobotsTxt.Checked)
+        SetField(frm, "igMaxCrawlDepth", "-1")
+        o_Call(frm, "AddStartListToDownloadQueueAndSetupMultipleCrawls", sFile)
+        o_Call(frm, "AddSitesToDomainNamesFile")
+        frm.Crawl()
+        modSaveAndLoadNumerical.CloseSaveModule()
+        o_Call(frm, "SaveSeparateCrawlFilesToOneFile", frm.txtSaveDirectory.Text & "combinedlinks.txt")
+        o_Call(frm, "CheckAndReportAnyCrawlErrorsAndInfo")
+    End Sub
+
+    Private Shared Function s_Read(ByVal sFile As String) As String
+        Return File.ReadAllText(sFile.Replace("\", "/"))
+    End Function
+
+    ''' <summary>Runs aBody with the host program stand-ins reporting to a log, and returns the log.</summary>
+    Private Shared Function s_StubLog(ByVal aBody As Action, ByVal ParamArray sAnswers() As String) As String
+        Dim sLog As String = s_NewFolder("stub-log") & "stub.log"
+        Environment.SetEnvironmentVariable("CALVOLOR_STUB_LOG", sLog)
+        Ui.Run(aBody, sAnswers)
+        For i As Integer = 1 To 50
+            If File.Exists(sLog) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(200)
+        Environment.SetEnvironmentVariable("CALVOLOR_STUB_LOG", Nothing)
+        Return If(File.Exists(sLog), File.ReadAllText(sLog), "")
+    End Function
+
+    <Fact>
+    Public Sub C1CrawlOfSiteSavesPagesIndexLinkFileAndAbout()
+        Using site As New LocalSite(d_Site())
+            Dim sFolder As String = s_NewFolder("c1")
+            Dim sHost As String = site.sgRoot.Substring(7)
+            Dim frm As SocSciBotMain = Nothing
+            Dim lShown As List(Of String) = Ui.Run(Sub()
+                                                        frm = frm_NewCrawler(sFolder, site.sgRoot)
+                                                        CrawlAsStartCrawl(frm)
+                                                    End Sub, "OK", "OK")
+            Dim sSave As String = sFolder & "proj/" & sHost.TrimEnd("/"c) & "/"
+            Assert.Equal("0" & vbTab & site.sgRoot & vbLf & "1" & vbTab & site.sgRoot & "a.html" & vbLf & "2" & vbTab & site.sgRoot & "b.html" & vbLf &
+                         "3" & vbTab & site.sgRoot & "c.html" & vbLf & "3" & vbTab & site.sgRoot & "sub/d.html" & vbLf & "4" & vbTab & site.sgRoot & "sub/x.html" & vbLf,
+                         File.ReadAllText(sSave & "index.txt"))
+            Assert.Contains("The same text", File.ReadAllText(sSave & "0/0/0/2.htm"))
+            ' c.html repeats b.html: found from the saved copy of b.html and listed as a duplicate,
+            ' and the next page saved takes its file
+            Assert.Equal("3" & vbTab & site.sgRoot & "c.html" & vbLf, File.ReadAllText(sSave & "duplicates.txt"))
+            Assert.Contains(site.sgRoot & "sub/d.html", File.ReadAllText(sSave & "0/0/0/3.htm"))
+            ' Each page's links (tab first) come before its line: 1 saved, 5 not found or filtered
+            Assert.Equal(vbTab & sHost & "a.html" & vbLf & vbTab & sHost & "b.html" & vbLf & vbTab & sHost & "c.html" & vbLf & vbTab & sHost & "pic.gif" & vbLf & vbTab & ".uni.ac.uk/" & vbLf &
+                         sHost & vbTab & "1" & vbLf &
+                         vbTab & sHost & "b.html" & vbLf & vbTab & sHost & vbLf & vbTab & sHost & "sub/d.html" & vbLf & sHost & "a.html" & vbTab & "1" & vbLf &
+                         sHost & "b.html" & vbTab & "1" & vbLf &
+                         sHost & "pic.gif" & vbTab & "5" & vbLf &
+                         vbTab & sHost & "sub/x.html" & vbLf & sHost & "sub/d.html" & vbTab & "1" & vbLf &
+                         sHost & "sub/x.html" & vbTab & "5" & vbLf, s_Read(frm.txtLinkResultsFileName.Text))
+            Assert.StartsWith(sFolder & "proj\link results\" & sHost.TrimEnd("/"c) & "-link structure ID ", frm.txtLinkResultsFileName.Text)
+            Assert.Equal(sHost.TrimEnd("/"c) & vbLf, File.ReadAllText(sFolder & "proj/info/domain_names.txt"))
+            Dim sAbout As String = File.ReadAllText(sFolder & "proj/info/About.txt")
+            Assert.Contains("URL crawled: " & site.sgRoot, sAbout)
+            Assert.Contains("4 valid used HTML pages", sAbout)
+            Assert.Contains("1 valid HTML pages not used because of duplication", lShown.Last())
+            Ui.Run(Sub() frm.Dispose())
+        End Using
+    End Sub
+End Class
