@@ -142,4 +142,89 @@ Public Class CrawlerTests
             Ui.Run(Sub() frm.Dispose())
         End Using
     End Sub
+    <Fact>
+    Public Sub C2ListCrawlOfTwoSitesGivesOneLinkFileEach()
+        Using site1 As New LocalSite(New Dictionary(Of String, String) From {{"", "<html><body><a href=""one.html"">1</a></body></html>"}, {"one.html", "<html><body>One</body></html>"}}),
+              site2 As New LocalSite(New Dictionary(Of String, String) From {{"", "<html><body><a href=""two.html"">2</a></body></html>"}, {"two.html", "<html><body>Two</body></html>"}})
+            Dim sFolder As String = s_NewFolder("c2")
+            File.WriteAllText(sFolder & "urls.txt", site1.sgRoot & vbCrLf)
+            Dim frm As SocSciBotMain = Nothing
+            Ui.Run(Sub()
+                       frm = frm_NewCrawler(sFolder, site1.sgRoot, True)
+                       frm.optMultipleCrawls.Checked = True
+                       o_Call(frm, "cmdLoadURLList_Click", Nothing, EventArgs.Empty)
+                       For Each sURL In {site2.sgRoot & "wrong/", "http://127.0.0.1:1/gone/"}
+                           frm.txtAddURL.Text = sURL
+                           o_Call(frm, "txtAddURLtoList_Click", Nothing, EventArgs.Empty)
+                       Next
+                       frm.lviURLsAndDomains.Items(1).Selected = True
+                       frm.txtAddURL.Text = site2.sgRoot
+                       o_Call(frm, "cmdEditURLinList_Click", Nothing, EventArgs.Empty)
+                       frm.lviURLsAndDomains.Items(1).Selected = False
+                       frm.lviURLsAndDomains.Items(2).Selected = True
+                       o_Call(frm, "cmdDel_Click", Nothing, EventArgs.Empty)
+                       CrawlAsStartMultipleCrawls(frm)
+                   End Sub, "Open=" & sFolder & "urls.txt", "OK=0", "Yes", "OK")
+            Dim sSave As String = frm.txtSaveDirectory.Text.Replace("\", "/")
+            Assert.Equal(site1.sgRoot & vbTab & "127.0.0.1" & vbLf & site2.sgRoot & vbTab & "127.0.0.1" & vbLf, File.ReadAllText(sSave & "urllist.txt"))
+            Assert.Equal("127.0.0.1" & vbTab & "127.0.0.1-link structure ID1.txt" & vbLf & "127.0.0.1" & vbTab & "127.0.0.1-link structure ID2.txt" & vbLf,
+                         File.ReadAllText(sFolder & "proj/info/CrawlFileNames.txt"))
+            Dim sLinks1 As String = File.ReadAllText(sFolder & "proj/link results/127.0.0.1-link structure ID1.txt")
+            Dim sLinks2 As String = File.ReadAllText(sFolder & "proj/link results/127.0.0.1-link structure ID2.txt")
+            Dim sHost1 As String = site1.sgRoot.Substring(7), sHost2 As String = site2.sgRoot.Substring(7)
+            Assert.Equal(vbTab & sHost1 & "one.html" & vbLf & sHost1 & vbTab & "1" & vbLf & sHost1 & "one.html" & vbTab & "1" & vbLf, sLinks1)
+            Assert.Equal(vbTab & sHost2 & "two.html" & vbLf & sHost2 & vbTab & "1" & vbLf & sHost2 & "two.html" & vbTab & "1" & vbLf, sLinks2)
+            Assert.Equal(sLinks1 & sLinks2, File.ReadAllText(sSave & "combinedlinks.txt"))
+            Assert.Equal("127.0.0.1" & vbLf & "127.0.0.1" & vbLf, File.ReadAllText(sFolder & "proj/info/domain_names.txt"))
+            Ui.Run(Sub() frm.Dispose())
+        End Using
+    End Sub
+    <Fact>
+    Public Sub C3QuickCrawlStopsAtItsTimeLimit()
+        Dim dPages As New Dictionary(Of String, String)
+        For i As Integer = 0 To 9
+            dPages.Add(If(i = 0, "", "p" & i & ".html"), "<html><body>Page " & i & " <a href=""p" & (i + 1) & ".html"">next</a></body></html>")
+        Next
+        Using site As New LocalSite(dPages)
+            Dim sFolder As String = s_NewFolder("c3")
+            Dim frm As SocSciBotMain = Nothing
+            Dim lShown As List(Of String) = Ui.Run(Sub()
+                                                        frm = frm_NewCrawler(sFolder, site.sgRoot, True)
+                                                        frm.optMultipleCrawls.Checked = True
+                                                        frm.txtMillisecsDelay.Text = "1000"
+                                                        frm.txtAddURL.Text = site.sgRoot
+                                                        o_Call(frm, "txtAddURLtoList_Click", Nothing, EventArgs.Empty)
+                                                        ' With one row the quick crawl takes its time limit, then refuses to start
+                                                        o_Call(frm, "cmdQuickCrawl_Click", Nothing, EventArgs.Empty)
+                                                        frm.txtAddURL.Text = site.sgRoot & "p5.html"
+                                                        o_Call(frm, "txtAddURLtoList_Click", Nothing, EventArgs.Empty)
+                                                        CrawlAsStartMultipleCrawls(frm)
+                                                    End Sub, "OK=1", "OK", "OK", "OK")
+            Assert.Equal("At least 2 sites must be crawled with this interface!", lShown(1))
+            Assert.Equal("Quitting crawl early - ran out of time! Please ignore next message", lShown(2))
+            Dim iPages As Integer = File.ReadAllLines(frm.txtSaveDirectory.Text.Replace("\", "/") & "index.txt").Length
+            Assert.InRange(iPages, 2, 5)
+            Assert.Contains(iPages & " valid used HTML pages", lShown(3))
+            Ui.Run(Sub() frm.Dispose())
+        End Using
+    End Sub
+    <Fact>
+    Public Sub C4KeywordsCountedFromPagesIntoTable()
+        Using site As New LocalSite(New Dictionary(Of String, String) From {
+                {"pets.html", "<html><head><meta name=""keywords"" content=""cats, dogs, cats""></head><body>The cat sat. A cat (cat) and a dog.</body></html>"},
+                {"more.html", "<html><head><meta name=""keywords"" content=""dogs""></head><body>Catalogue of dogs</body></html>"}})
+            Dim sFolder As String = s_NewFolder("c4")
+            File.WriteAllText(sFolder & "urls.txt", "Pets" & vbCrLf & site.sgRoot & "pets.html" & vbCrLf & site.sgRoot & "more.html" & vbCrLf)
+            File.WriteAllText(sFolder & "keywords.txt", "Cat" & vbCrLf & vbCrLf & "dog" & vbCrLf)
+            Dim lShown As List(Of String) = Ui.Run(Sub()
+                                                        Dim frm As SocSciBotMain = frm_NewCrawler(sFolder, site.sgRoot)
+                                                        o_Call(frm, "cmdGetKeywordsFromPages_Click", Nothing, EventArgs.Empty)
+                                                        frm.Dispose()
+                                                    End Sub, "Open=" & sFolder & "urls.txt", "Open=" & sFolder & "keywords.txt", "Save=" & sFolder & "table.txt", "OK")
+            Assert.Equal("Finished!", lShown.Last())
+            Assert.Equal("URL" & vbTab & "cat" & vbTab & "dog" & vbLf & "Pets" & vbLf & site.sgRoot & "pets.html" & vbTab & "3" & vbTab & "1" & vbLf &
+                         site.sgRoot & "more.html" & vbTab & "0" & vbTab & "0" & vbLf, File.ReadAllText(sFolder & "table.txt"))
+            Assert.Equal("New Keywords" & vbTab & "Frequency" & vbLf & "dogs" & vbTab & "2" & vbLf & "cats" & vbTab & "1" & vbLf, File.ReadAllText(sFolder & "table.txt NewKeywords.txt"))
+        End Using
+    End Sub
 End Class
