@@ -227,4 +227,38 @@ Public Class CrawlerTests
             Assert.Equal("New Keywords" & vbTab & "Frequency" & vbLf & "dogs" & vbTab & "2" & vbLf & "cats" & vbTab & "1" & vbLf, File.ReadAllText(sFolder & "table.txt NewKeywords.txt"))
         End Using
     End Sub
+    <Fact>
+    Public Sub C5PauseAndBanRereadsBannedListDuringCrawl()
+        Using site As New LocalSite(d_Site())
+            Dim sFolder As String = s_NewFolder("c5")
+            Dim sHost As String = site.sgRoot.Substring(7)
+            Dim lShown As List(Of String) = Nothing
+            Dim sLog As String = s_StubLog(Sub()
+                                               Dim frm As SocSciBotMain = frm_NewCrawler(sFolder, site.sgRoot)
+                                               ' A crawl that obeys robots.txt and the banned list, at its first page
+                                               modSaveAndLoadNumerical.InitialiseSaveModule(frm.txtSaveDirectory.Text, 0, 0)
+                                               frm.InitialiseWebPage()
+                                               o_Call(frm, "AddNewLinkToDownloadList", sHost & "secret/", 1, 0, False)
+                                               frm.SetNextLink()
+                                               o_Call(frm, "cmdPause_Click", Nothing, EventArgs.Empty)
+                                               Assert.False(o_Call(frm, "b_IgnoreURL", sHost & "secret/"))
+                                               Assert.True(o_Call(frm, "b_IgnoreURL", sHost & "private/x.html"))
+                                               ' The user adds the URL to the banned list in Notepad while the message shows
+                                               File.AppendAllText(sFolder & "proj/info/banned.txt", "[127.0.0.1]" & vbCrLf & site.sgRoot & "secret/" & vbCrLf)
+                                               o_Call(frm, "cmdPauseAndUpdateBannedList_Click", Nothing, EventArgs.Empty)
+                                               o_Call(frm, "CheckCrawlSpeedAndFiles", True)
+                                               Assert.True(o_Call(frm, "b_IgnoreURL", sHost & "secret/page.html"))
+                                               Assert.False(o_Call(frm, "b_IgnoreURL", sHost & "a.html"))
+                                               Assert.Equal("2 URLs in banned list", frm.txtINIFileName.Text)
+                                               o_Call(frm, "cmdViewCurrentPage_Click", Nothing, EventArgs.Empty)
+                                               o_Call(frm, "cmdEnd_Click", Nothing, EventArgs.Empty)
+                                               o_Call(frm, "mnuExit_Click", Nothing, EventArgs.Empty)
+                                               modSaveAndLoadNumerical.CloseSaveModule()
+                                               frm.Dispose()
+                                           End Sub, "OK", "OK", "No", "No")
+            Assert.Contains("Notepad " & sFolder & "proj\info\banned.txt", sLog)
+            Assert.Contains("Explorer " & site.sgRoot & "secret/", sLog)
+            Assert.True(File.Exists(sFolder & "proj/info/banned list updated.txt"))
+        End Using
+    End Sub
 End Class
