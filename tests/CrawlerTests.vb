@@ -261,4 +261,32 @@ Public Class CrawlerTests
             Assert.True(File.Exists(sFolder & "proj/info/banned list updated.txt"))
         End Using
     End Sub
+    <Fact>
+    Public Sub C6DomainNamesAndBannedListsInputAndUsedByNextCrawl()
+        Using site As New LocalSite(d_Site())
+            Dim sFolder As String = s_NewFolder("c6")
+            Dim sHost As String = site.sgRoot.Substring(7)
+            Dim sReplicas As String = sHost.TrimEnd("/"c) & vbTab & "localhost" & sHost.TrimEnd("/"c).Substring(9)
+            Dim sDomains As String = "other.example" & vbCrLf & sReplicas & vbCrLf
+            Dim sBanned As String = "[127.0.0.1]" & vbCrLf & site.sgRoot & "b.html" & vbCrLf
+            File.WriteAllText(sFolder & "domains.txt", sDomains)
+            File.WriteAllText(sFolder & "old banned.txt", sBanned)
+            Dim lShown As List(Of String) = Ui.Run(Sub()
+                                                        Dim frm As SocSciBotMain = frm_NewCrawler(sFolder, site.sgRoot)
+                                                        o_Call(frm, "mnuInputDomainNamesList_Click", Nothing, EventArgs.Empty)
+                                                        o_Call(frm, "mnuInputBannedList_Click", Nothing, EventArgs.Empty)
+                                                        ' The next crawl, obeying robots.txt and the banned list, starts from both
+                                                        modSaveAndLoadNumerical.InitialiseSaveModule(frm.txtSaveDirectory.Text, 0, 0)
+                                                        frm.InitialiseWebPage()
+                                                        modSaveAndLoadNumerical.CloseSaveModule()
+                                                        Assert.Equal("2: " & sReplicas, frm.txtDomainNames.Text)
+                                                        Assert.True(o_Call(frm, "b_IgnoreURL", sHost & "b.html"))
+                                                        Assert.False(o_Call(frm, "b_IgnoreURL", sHost & "a.html"))
+                                                        frm.Dispose()
+                                                    End Sub, "Yes", "Open=" & sFolder & "domains.txt", "Yes", "Yes", "Open=" & sFolder & "old banned.txt", "Yes")
+            Assert.Equal(6, lShown.Count)
+            Assert.Equal(sDomains, File.ReadAllText(sFolder & "proj/info/domain_names.txt"))
+            Assert.Equal(sBanned, File.ReadAllText(sFolder & "proj/info/banned.txt"))
+        End Using
+    End Sub
 End Class
