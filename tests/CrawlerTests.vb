@@ -289,4 +289,30 @@ Public Class CrawlerTests
             Assert.Equal(sBanned, File.ReadAllText(sFolder & "proj/info/banned.txt"))
         End Using
     End Sub
+    <Fact>
+    Public Sub C7AnalyseHTMLOfFinishedCrawlWritesStatsPerPage()
+        Dim sHome As String = "<html><body><a href=""sub/d.html"">D</a> <a href=""http://www.uni.ac.uk/"">U</a></body></html>"
+        Dim sD As String = "<html><body><a href=""x.html"">X</a> <a href=""/sub/x.html"">X again</a></body></html>"
+        Using site As New LocalSite(New Dictionary(Of String, String) From {{"", sHome}, {"sub/d.html", sD}, {"sub/x.html", "<html><body>X</body></html>"}})
+            Dim sFolder As String = s_NewFolder("c7")
+            Dim sSave As String = sFolder & "proj/" & site.sgRoot.Substring(7).TrimEnd("/"c) & "/"
+            Ui.Run(Sub()
+                       Dim frm As SocSciBotMain = frm_NewCrawler(sFolder, site.sgRoot)
+                       CrawlAsStartCrawl(frm)
+                       ' The crawl ends the program; Analyse HTML comes in a new run
+                       httpClass.sgURL = Nothing
+                       o_Call(frm, "mnuAnalyseHTML_Click", Nothing, EventArgs.Empty)
+                       Dim frmAnalyse As frmAnalyseHTML = Application.OpenForms.OfType(Of frmAnalyseHTML)().Single()
+                       frmAnalyse.chkPageSizes.Checked = True
+                       frmAnalyse.chkNumberOfAcUcLinks.Checked = True
+                       o_Call(frmAnalyse, "cmdProcessAllFiles_Click", Nothing, EventArgs.Empty)
+                       frmAnalyse.Dispose()
+                       frm.Dispose()
+                   End Sub, "OK", "Open=" & sSave & "index.txt")
+            Assert.Equal("URL" & vbTab & "PageCount" & vbTab & "acuk links" & vbTab & "total links" & vbCrLf &
+                         site.sgRoot & vbTab & sHome.Length & vbTab & "1" & vbTab & "2" & vbCrLf &
+                         site.sgRoot & "sub/d.html" & vbTab & sD.Length & vbTab & "0" & vbTab & "1" & vbCrLf &
+                         site.sgRoot & "sub/x.html" & vbTab & "27" & vbTab & "0" & vbTab & "0" & vbCrLf, File.ReadAllText(sSave & "summarise HTML stats.txt"))
+        End Using
+    End Sub
 End Class
