@@ -315,4 +315,25 @@ Public Class CrawlerTests
                          site.sgRoot & "sub/x.html" & vbTab & "27" & vbTab & "0" & vbTab & "0" & vbCrLf, File.ReadAllText(sSave & "summarise HTML stats.txt"))
         End Using
     End Sub
+    <Fact>
+    Public Sub C8GoToMenuOpensLinkToolsAndMySpaceParsingAndHelp()
+        Dim sFolder As String = s_NewFolder("c8")
+        Dim lShown As List(Of String) = Ui.Run(Sub()
+                                                    ' Opened from a crawl that the wizard started, no link tools project is chosen
+                                                    modLfpDomainNames.sgSubProjectInfoFolderAndPath = ""
+                                                    Dim frm As SocSciBotMain = frm_NewCrawler(sFolder, "http://127.0.0.1:1/")
+                                                    o_Call(frm, "mnuSocSciBotTools_Click", Nothing, EventArgs.Empty)
+                                                    Assert.False(frm.Visible)
+                                                    Dim frmTools As frmNewBasicToolsInterface = Application.OpenForms.OfType(Of frmNewBasicToolsInterface)().Single()
+                                                    Assert.True(frmTools.Visible)
+                                                    o_Call(frm, "mnuGoToMySpaceParsing_Click", Nothing, EventArgs.Empty)
+                                                    Dim frmMySpace As frmMySpaceProfileParsing = Application.OpenForms.OfType(Of frmMySpaceProfileParsing)().Single()
+                                                    Assert.True(frmMySpace.Visible)
+                                                    o_Call(frm, "mnuOnlineTutorialsAndHelp_Click", Nothing, EventArgs.Empty)
+                                                    frmMySpace.Dispose()
+                                                    frmTools.Dispose()
+                                                    frm.Dispose()
+                                                End Sub, "OK")
+        Assert.Equal({"Unable to open help link http://help.example/calvolorhelp/tutorial1.htm"}, lShown)
+    End Sub
 End Class
