@@ -336,4 +336,68 @@ Public Class CrawlerTests
                                                 End Sub, "OK")
         Assert.Equal({"Unable to open help link http://help.example/calvolorhelp/tutorial1.htm"}, lShown)
     End Sub
+    <Fact>
+    Public Sub RobotsTxtAndBannedListExcludeURLs()
+        Using site1 As New LocalSite(d_Site()),
+              site2 As New LocalSite(New Dictionary(Of String, String) From {
+                {"robots.txt", "User-agent: *" & vbCrLf & "Disallow: /private/" & vbCrLf & vbCrLf & "User-agent: SocSciBot" & vbCrLf & "Disallow: /bots/ # no bots" & vbCrLf & "Crawl-delay: 2" & vbCrLf}})
+            Dim sFolder As String = s_NewFolder("robots")
+            Dim sHost1 As String = site1.sgRoot.Substring(7), sHost2 As String = site2.sgRoot.Substring(7)
+            Ui.Run(Sub()
+                       Dim frm As SocSciBotMain = frm_NewCrawler(sFolder, site1.sgRoot)
+                       File.AppendAllText(sFolder & "proj/info/banned.txt", "[127.0.0.1]" & vbCrLf & site1.sgRoot & "old/" & vbTab & "old pages" & vbCrLf & "#calendar" & vbCrLf)
+                       modSaveAndLoadNumerical.InitialiseSaveModule(frm.txtSaveDirectory.Text, 0, 0)
+                       frm.InitialiseWebPage()
+                       For Each sURL In {sHost1 & "private/a.html", sHost1 & "old/x.html", sHost1 & "x/calendar/2020.html", sHost2 & "bots/x.html", "bad@host/x.html"}
+                           Assert.True(o_Call(frm, "b_IgnoreURL", sURL), sURL)
+                       Next
+                       ' A banned URL matches at the start only; a robots.txt naming the crawler overrides its * group
+                       For Each sURL In {sHost1 & "a.html", sHost1 & "x/old/y.html", sHost2 & "private/x.html"}
+                           Assert.False(o_Call(frm, "b_IgnoreURL", sURL), sURL)
+                       Next
+                       Assert.Equal("2000", frm.txtMillisecsDelay.Text)
+                       SetField(frm, "bgIgnoreRobotsTxt", True)
+                       Assert.False(o_Call(frm, "b_IgnoreURL", sHost1 & "private/a.html"))
+                       modSaveAndLoadNumerical.CloseSaveModule()
+                       frm.Dispose()
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LinksAreShortenedAndQueuedOnlyWithinTheSite()
+        Dim sFolder As String = s_NewFolder("links")
+        Ui.Run(Sub()
+                   Dim frm As SocSciBotMain = frm_NewCrawler(sFolder, "http://127.0.0.1:8123/")
+                   Assert.Equal(".univ.example/a.html", o_Call(frm, "s_ShortenLink", "http://www.univ.example/a.html"))
+                   Assert.Equal("127.0.0.1:8123/", o_Call(frm, "s_ShortenLink", "HTTP://127.0.0.1:8123/"))
+                   For Each sLink In {"127.0.0.1:8123/a.html", "http://127.0.0.1:8123/b.html", "127.0.0.1:8123/a.html", "javascript:void(0)", "file:///etc/passwd", "mailto:me@home.example",
+                                      "other.example/a.html", "127.0.0.1:8123/x/x/x/c.html", "127.0.0.1:8123/d.html?id=1"}
+                       o_Call(frm, "AddNewLinkToDownloadList", sLink, 1, 1, False)
+                   Next
+                   frm.chkIgnoreQuestionMarkURLs.Checked = True
+                   o_Call(frm, "AddNewLinkToDownloadList", "127.0.0.1:8123/e.html?id=1", 1, 1, False)
+                   SetField(frm, "igMaxCrawlDepth", "1")
+                   o_Call(frm, "AddNewLinkToDownloadList", "127.0.0.1:8123/deep.html", 1, 2, False)
+                   Dim sLinks() As String = o_Field(frm, "sgLinks")
+                   Assert.Equal({"127.0.0.1:8123/a.html", "127.0.0.1:8123/b.html", "127.0.0.1:8123/d.html?id=1"},
+                                Enumerable.Range(1, o_Field(frm, "igTotalLinks")).Select(Function(i) CStr(o_Call(frm, "s_UncompressShortURL", sLinks(i)))).ToArray())
+                   Assert.Equal(1, o_Field(frm, "igOutlinks"))
+                   frm.Dispose()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FileNameAndExtensionFilterRejectsNonPages()
+        Ui.Run(Sub()
+                   Dim frm As New SocSciBotMain
+                   For Each sURL In {"x.org/doc.pdf", "x.org/pics/a.JPG", "x.org/Makefile", "x.org/notes.txt", "x.org/core"}
+                       Assert.False(o_Call(frm, "b_FileNameAndFileExtensionPatternAreOK", sURL), sURL)
+                   Next
+                   For Each sURL In {"x.org/page.html", "x.org/dir/", "x.org/makefile.htm", "x.org/page.php?id=1.pdf"}
+                       Assert.True(o_Call(frm, "b_FileNameAndFileExtensionPatternAreOK", sURL), sURL)
+                   Next
+                   frm.Dispose()
+               End Sub)
+    End Sub
 End Class
