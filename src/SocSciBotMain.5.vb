@@ -239,7 +239,7 @@ Partial Friend Class SocSciBotMain
 				astrFiles = Directory.GetFiles(txtSaveDirectory.Text, "*.txt")
 				If UBound(astrFiles) >= 0 Then
 					For i = 0 To UBound(astrFiles)
-						If astrFiles(i).IndexOf("\index.txt") < 0 And astrFiles(i).IndexOf("\specialindex.txt") < 0 And astrFiles(i).IndexOf("\duplicates.txt") < 0 Then
+						If Replace(astrFiles(i), "/", "\").IndexOf("\index.txt") < 0 And Replace(astrFiles(i), "/", "\").IndexOf("\specialindex.txt") < 0 And Replace(astrFiles(i), "/", "\").IndexOf("\duplicates.txt") < 0 Then
 							sFileName = astrFiles(i)
 							Exit For
 						End If
