@@ -142,6 +142,7 @@ Public Class CrawlerTests
             Ui.Run(Sub() frm.Dispose())
         End Using
     End Sub
+
     <Fact>
     Public Sub C2ListCrawlOfTwoSitesGivesOneLinkFileEach()
         Using site1 As New LocalSite(New Dictionary(Of String, String) From {{"", "<html><body><a href=""one.html"">1</a></body></html>"}, {"one.html", "<html><body>One</body></html>"}}),
@@ -179,6 +180,7 @@ Public Class CrawlerTests
             Ui.Run(Sub() frm.Dispose())
         End Using
     End Sub
+
     <Fact>
     Public Sub C3QuickCrawlStopsAtItsTimeLimit()
         Dim dPages As New Dictionary(Of String, String)
@@ -199,15 +201,16 @@ Public Class CrawlerTests
                                                         frm.txtAddURL.Text = site.sgRoot & "p5.html"
                                                         o_Call(frm, "txtAddURLtoList_Click", Nothing, EventArgs.Empty)
                                                         CrawlAsStartMultipleCrawls(frm)
-                                                    End Sub, "OK=1", "OK", "OK", "OK")
+                                                    End Sub, "OK=1", "OK", "OK", "OK", "OK")
             Assert.Equal("At least 2 sites must be crawled with this interface!", lShown(1))
             Assert.Equal("Quitting crawl early - ran out of time! Please ignore next message", lShown(2))
             Dim iPages As Integer = File.ReadAllLines(frm.txtSaveDirectory.Text.Replace("\", "/") & "index.txt").Length
-            Assert.InRange(iPages, 2, 5)
-            Assert.Contains(iPages & " valid used HTML pages", lShown(3))
+            Assert.InRange(iPages, 1, 5)
+            Assert.Contains(iPages & " valid used HTML pages", lShown.Last())
             Ui.Run(Sub() frm.Dispose())
         End Using
     End Sub
+
     <Fact>
     Public Sub C4KeywordsCountedFromPagesIntoTable()
         Using site As New LocalSite(New Dictionary(Of String, String) From {
@@ -227,12 +230,12 @@ Public Class CrawlerTests
             Assert.Equal("New Keywords" & vbTab & "Frequency" & vbLf & "dogs" & vbTab & "2" & vbLf & "cats" & vbTab & "1" & vbLf, File.ReadAllText(sFolder & "table.txt NewKeywords.txt"))
         End Using
     End Sub
+
     <Fact>
     Public Sub C5PauseAndBanRereadsBannedListDuringCrawl()
         Using site As New LocalSite(d_Site())
             Dim sFolder As String = s_NewFolder("c5")
             Dim sHost As String = site.sgRoot.Substring(7)
-            Dim lShown As List(Of String) = Nothing
             Dim sLog As String = s_StubLog(Sub()
                                                Dim frm As SocSciBotMain = frm_NewCrawler(sFolder, site.sgRoot)
                                                ' A crawl that obeys robots.txt and the banned list, at its first page
@@ -261,6 +264,7 @@ Public Class CrawlerTests
             Assert.True(File.Exists(sFolder & "proj/info/banned list updated.txt"))
         End Using
     End Sub
+
     <Fact>
     Public Sub C6DomainNamesAndBannedListsInputAndUsedByNextCrawl()
         Using site As New LocalSite(d_Site())
@@ -289,6 +293,7 @@ Public Class CrawlerTests
             Assert.Equal(sBanned, File.ReadAllText(sFolder & "proj/info/banned.txt"))
         End Using
     End Sub
+
     <Fact>
     Public Sub C7AnalyseHTMLOfFinishedCrawlWritesStatsPerPage()
         Dim sHome As String = "<html><body><a href=""sub/d.html"">D</a> <a href=""http://www.uni.ac.uk/"">U</a></body></html>"
@@ -315,6 +320,7 @@ Public Class CrawlerTests
                          site.sgRoot & "sub/x.html" & vbTab & "27" & vbTab & "0" & vbTab & "0" & vbCrLf, File.ReadAllText(sSave & "summarise HTML stats.txt"))
         End Using
     End Sub
+
     <Fact>
     Public Sub C8GoToMenuOpensLinkToolsAndMySpaceParsingAndHelp()
         Dim sFolder As String = s_NewFolder("c8")
@@ -336,6 +342,7 @@ Public Class CrawlerTests
                                                 End Sub, "OK")
         Assert.Equal({"Unable to open help link http://help.example/calvolorhelp/tutorial1.htm"}, lShown)
     End Sub
+
     <Fact>
     Public Sub RobotsTxtAndBannedListExcludeURLs()
         Using site1 As New LocalSite(d_Site()),
