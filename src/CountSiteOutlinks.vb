@@ -103,7 +103,7 @@ Private sgTargetURL() As String
         Dim sFile As String
         Dim sShortName As String
         For Each sFile In System.IO.Directory.GetFiles(sLinkStructureFolderName, "*.txt")
-            sShortName = Mid(sFile, InStrRev(sFile, "\") + 1)
+            sShortName = Mid(sFile, InStrRev(Replace(sFile, "/", "\"), "\") + 1)
             ' Any file whose name contains target_frequencies.txt is excluded from counting.
             If InStr(sShortName, "target_frequencies.txt") < 1 Then
                 Dim srLinkStructureFile As System.IO.StreamReader = New System.IO.StreamReader(sLinkStructureFolderName & "\" & sShortName)

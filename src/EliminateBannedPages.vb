@@ -70,7 +70,7 @@ Module EliminateBannedPages
 
         For Each sFilename In GetFiles(sgProjectLinkFileFolderAndPath & "banned\", "*.txt")
             'move the file out of the 'banned' folder
-            s = Mid(sFilename, InStrRev(sFilename, "\") + 1)
+            s = Mid(sFilename, InStrRev(Strings.Replace(sFilename, "/", "\"), "\") + 1)
             Rename(sgProjectLinkFileFolderAndPath & "banned\" & s, sgProjectLinkFileFolderAndPath & s)
         Next sFilename
         ' RmDir needs an empty folder. Only .txt files are moved out, so any other file left there
@@ -100,7 +100,7 @@ Module EliminateBannedPages
         SafeMakeFolder(sDocumentFolder)
 
         For Each sFilename In GetFiles(sgProjectLinkFileFolderAndPath, "*.txt")
-            sFileProjectShortname = Mid(sFilename, InStrRev(sFilename, "\") + 1)
+            sFileProjectShortname = Mid(sFilename, InStrRev(Strings.Replace(sFilename, "/", "\"), "\") + 1)
             ' RemoveBannedSourcesFromOneFile writes by fixed file number: kept lines to #2 and
             ' removed lines to #3. Both must be open before the call.
             FileOpen(2, sDocumentFolder & sFileProjectShortname, OpenMode.Output)
@@ -227,6 +227,9 @@ end_for:
             igBannedSiteEnd(igBannedSiteCount) = -1
             igBannedSiteStart(igBannedSiteCount) = 0
         Next
+
+        ' a line without an action code (code 0) bans its URL
+        igNumberAction(0) = mtBanned
 
         ' set all the counters to zeros
         igOneLinkCount = 0
@@ -470,7 +473,7 @@ end_for:
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function s_GetFileName(ByRef sFullPath As String) As String
-        Dim r As Integer = sFullPath.LastIndexOf("\")
+        Dim r As Integer = Strings.Replace(sFullPath, "/", "\").LastIndexOf("\")
         ' With r > 0, a path whose only backslash is its first character comes back whole.
         If r > 0 Then
             Return sFullPath.Substring(r + 1)

@@ -40,7 +40,7 @@ Module RandomLinksAndLinkSelection
             If System.IO.File.Exists(sTargetFileName) Then Kill(sTargetFileName)
             sDocFileList = System.IO.Directory.GetFiles(sSourceLinkFileFolder, "*.txt")
             For Each sFileNameAndPath In sDocFileList
-                sFileName = Mid(sFileNameAndPath, InStrRev(sFileNameAndPath, "\") + 1)
+                sFileName = Mid(sFileNameAndPath, InStrRev(Replace(sFileNameAndPath, "/", "\"), "\") + 1)
                 ListRandomLinks(sFileNameAndPath, sTargetFileName, 20)
             Next sFileNameAndPath
             EraseMainGlobalVariables()
@@ -111,7 +111,7 @@ Module RandomLinksAndLinkSelection
                     sRandomLink = Mid(sgLinkFileLine(iLineRandomLink), 2)
 
                     ' Mid(..., 2) above drops the link's leading tab. This call returns 0 when no
-                    ' page line comes before the link, which gives "missing".
+                    ' page line comes after the link, which gives "missing".
                     iLinePageFrom = i_GetPageForLink(iLineRandomLink)
                     If iLinePageFrom > 0 Then
                         ' The page address is the text before the first tab on the page line.
@@ -143,13 +143,13 @@ Module RandomLinksAndLinkSelection
     '#BEGIN
     'GetPageForLink    [missing]    FILE SPECIFIC IN ORIGINAL
 
-    'This function searchs for the nearest page above the given line (upwards)
-    'and returns that page's ID. (Done for Random Link selection algorithm)
+    'This function searchs for the nearest page below the given line (downwards), as a page's
+    'line follows its links, and returns that page's ID. (Done for Random Link selection algorithm)
     Private Function i_GetPageForLink(ByRef iLineNumber As Integer) As Integer
-        ' Scans upwards starting from the given line itself. Returns 0, the default, if no page
+        ' Scans downwards starting from the given line itself. Returns 0, the default, if no page
         ' line is found.
         Dim i As Integer
-        For i = iLineNumber To 1 Step -1
+        For i = iLineNumber To igLinkFileLinesCount
             If igLinkFileLineType(i) = LINE_IS_PAGE Then
                 i_GetPageForLink = i
                 Exit Function

@@ -116,9 +116,7 @@ Friend Class frmCrawlWizard
                     ofdOpenFile.ShowDialog()
                     ' An empty FileName clears the path, so its section is not written.
                     If ofdOpenFile.FileName <> "" Then
-                        ' The trailing space matches the default paths set in frmCrawlWizard_Load,
-                        ' which also end in a space.
-                        sgPajekLocation = ofdOpenFile.FileName & " "
+                        sgPajekLocation = ofdOpenFile.FileName
                     Else
                         sgPajekLocation = ""
                     End If
@@ -316,7 +314,7 @@ InvalidProjectName:
     Private Sub frmCrawlWizard_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         sgProgramLocation = System.Windows.Forms.Application.ExecutablePath
         sgProgramLocation = Mid(sgProgramLocation, 1, InStrRev(sgProgramLocation, "\"))
-        sgPajekLocation = "C:\Program Files\Pajek\Pajek.exe "
+        sgPajekLocation = "C:\Program Files\Pajek\Pajek.exe"
         sgExcelLocation = "C:\Program Files\Microsoft Office\Office\excel.exe "
         ' Candidate paths are tried in order and the first that exists is kept. If none exists,
         ' the last one stays, and on first use cmdOK1_Click asks for the program.

@@ -57,7 +57,7 @@ Friend Class frmFileProgramOptions
 		ofdOpenFileDialog.FileName = txtPajekLocation.Text
         ofdOpenFileDialog.Title = "Select the location of the Pajek program."
 		If ofdOpenFileDialog.ShowDialog() = DialogResult.OK Then
-			txtPajekLocation.Text = ofdOpenFileDialog.FileName + " "
+			txtPajekLocation.Text = ofdOpenFileDialog.FileName
 		End If
 	End Sub
 	

@@ -40,7 +40,7 @@ Friend Class frmHTMLHomePageFileNames
                ' files.
                sFiles = System.IO.Directory.GetFiles(sgSourceLinkListFileOrFolder, "*.*")
                For Each sFile In sFiles
-                   sFileName = Mid(sFile, InStrRev(sFile, "\") + 1)
+                   sFileName = Mid(sFile, InStrRev(Replace(sFile, "/", "\"), "\") + 1)
                    ' Both paths end in "\" (added in Load), so plain concatenation gives full
                    ' file paths.
                    FileCopy(sgSourceLinkListFileOrFolder & sFileName, sgTargetLinkListFileOrFolder & sFileName)
@@ -49,7 +49,7 @@ Friend Class frmHTMLHomePageFileNames
                FileCopy(sgSourceLinkListFileOrFolder, sgTargetLinkListFileOrFolder)
            End If
 
-           Me.Close()
+           Me.DialogResult = DialogResult.No
 
            Exit Sub
 ' After the message, End stops the whole application, not just this dialog.
@@ -57,6 +57,12 @@ ErrorHandler:
            MsgBox("Can't copy the link list file(s) for processing! Maybe previous data exists for the project or you don't have permission to save the files to the project folders?" & vbNewLine & Err.Description, MsgBoxStyle.Critical, "frmHTMLHomePageFileNames.cmdNo_Click")
            End
 
+       End Sub
+
+       Private Sub frmHTMLHomePageFileNames_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As FormClosingEventArgs) Handles MyBase.FormClosing
+           ' Closing the form any other way than Yes or No (the close box) takes the No path, so the
+           ' link list data is not left behind in the source folder.
+           If Me.DialogResult <> DialogResult.Yes And Me.DialogResult <> DialogResult.No Then cmdNo_Click(cmdNo, eventArgs)
        End Sub
 
        Private Sub cmdYes_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdYes.Click
@@ -89,14 +95,14 @@ ErrorHandler:
                sFiles = System.IO.Directory.GetFiles(sgSourceLinkListFileOrFolder, "*.txt")
                'copy files one by one changing ending
                For Each sFile In sFiles
-                   sFileName = Mid(sFile, InStrRev(sFile, "\") + 1)
+                   sFileName = Mid(sFile, InStrRev(Replace(sFile, "/", "\"), "\") + 1)
                    RemoveFileEndingsAndConsolidateLinkListFile((sgSourceLinkListFileOrFolder & sFileName), sHomePageFileNames, iLastEnding, (sgTargetLinkListFileOrFolder & sFileName))
                Next
            Else
                RemoveFileEndingsAndConsolidateLinkListFile(sgSourceLinkListFileOrFolder, sHomePageFileNames, iLastEnding, sgTargetLinkListFileOrFolder)
            End If
 
-           Me.Close()
+           Me.DialogResult = DialogResult.Yes
 
            Exit Sub
 ErrorHandler:
@@ -260,9 +266,9 @@ ErrorHandler:
                    ' ending.
                    iTempLoc = InStrRev(sPartialURL, sEndingToRemove(i))
                    If iTempLoc > 0 Then
-                       If iTempLoc = Len(sPartialURL) - Len(sEndingToRemove(i)) Then 'if at the very end...
+                       If iTempLoc = Len(sPartialURL) - Len(sEndingToRemove(i)) + 1 Then 'if at the very end...
                            'remove the var from the url.
-                           sPartialURL = Mid(sPartialURL, 1, Len(sPartialURL) - Len(sEndingToRemove(i)))
+                           sPartialURL = Mid(sPartialURL, 1, Len(sPartialURL) - Len(sEndingToRemove(i)) + 1)
                            Exit Sub
                        End If
                    End If
@@ -292,7 +298,7 @@ ErrorHandler:
            sFiles = System.IO.Directory.GetFiles(sOld, "*.*")
            'copy files one by one, delete originals
            For Each sFile In sFiles
-               sFileName = Mid(sFile, InStrRev(sFile, "\") + 1)
+               sFileName = Mid(sFile, InStrRev(Replace(sFile, "/", "\"), "\") + 1)
                Try
                    ' Rename moves the file rather than copying it. Each failure is reported and
                    ' the loop goes on, so a folder can end up partly moved.

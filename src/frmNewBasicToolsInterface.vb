@@ -241,7 +241,7 @@ Public Class frmNewBasicToolsInterface
 
             sFiles = Directory.GetFiles(sgProjectMainInfoFolderAndPath & "known\", "*.txt")
             For Each sFile In sFiles
-                sReportName = Mid(sFile, InStrRev(sFile, "\") + 1)
+                sReportName = Mid(sFile, InStrRev(Replace(sFile, "/", "\"), "\") + 1)
                 ' This drops the last four characters, the ".txt" extension. For example, "site
                 ' interlinking.txt" becomes "site interlinking", which is the name the Select Case
                 ' below matches.
@@ -290,7 +290,7 @@ Public Class frmNewBasicToolsInterface
 
         sFiles = Directory.GetFiles(sgSubProjectAndOptionsAndADMInfoFolderAndPath, "*.net")
         For Each sFile In sFiles
-            sNetworkName = Mid(sFile, InStrRev(sFile, "\") + 1)
+            sNetworkName = Mid(sFile, InStrRev(Replace(sFile, "/", "\"), "\") + 1)
             sNetworkName = Mid(sNetworkName, 1, Len(sNetworkName) - 4)
             ' The whole-project network lives in the same folder. It is shown on the other tab, so
             ' it is left out of the per-site list.
@@ -342,7 +342,7 @@ Public Class frmNewBasicToolsInterface
         If Directory.Exists(sgSubProjectAndOptionsAndADMLinkFileFolderAndPath) Then
             sFiles = Directory.GetFiles(sgSubProjectAndOptionsAndADMLinkFileFolderAndPath, "*.txt")
             For Each sFile In sFiles
-                sFileName = Mid(sFile, InStrRev(sFile, "\") + 1)
+                sFileName = Mid(sFile, InStrRev(Replace(sFile, "/", "\"), "\") + 1)
                 lstProcessedLinkStructureFiles.Items.Add(Mid(sFileName, 1, Len(sFileName) - 4))
                 ' This is set when at least one processed link file exists. It is never cleared
                 ' here.
@@ -358,7 +358,7 @@ Public Class frmNewBasicToolsInterface
         If Directory.Exists(sgSubProjectLinkFileFolderAndPath) Then
             sFiles = Directory.GetFiles(sgSubProjectLinkFileFolderAndPath, "*.txt")
             For Each sFile In sFiles
-                sFileName = Mid(sFile, InStrRev(sFile, "\") + 1)
+                sFileName = Mid(sFile, InStrRev(Replace(sFile, "/", "\"), "\") + 1)
                 lstRawLinkStructureFiles.Items.Add(Mid(sFileName, 1, Len(sFileName) - 4))
             Next
         End If
@@ -531,7 +531,7 @@ Public Class frmNewBasicToolsInterface
                     frmFileProgramOptions.DefInstance.ShowDialog()
                 End If
             Else
-                Shell(sgPajekLocation & """" & sPajekFileLocation & """", AppWinStyle.NormalFocus)
+                Shell(sgPajekLocation & " """ & sPajekFileLocation & """", AppWinStyle.NormalFocus)
             End If
         ElseIf optNetworkWholeLoadNotepad.Checked Then
             Shell("Notepad.exe """ & sPajekFileLocation & """", AppWinStyle.NormalFocus)
@@ -587,7 +587,7 @@ ErrorHandler:
                     frmFileProgramOptions.DefInstance.ShowDialog()
                 End If
             Else
-                Shell(sgPajekLocation & """" & sPajekFile & """", AppWinStyle.NormalFocus)
+                Shell(sgPajekLocation & " """ & sPajekFile & """", AppWinStyle.NormalFocus)
             End If
         ElseIf optNetworkSiteLoadNotepad.Checked Then
             Shell("Notepad.exe """ & sPajekFile & """", AppWinStyle.NormalFocus)
@@ -675,7 +675,7 @@ ErrorHandler:
         ' until the user has saved the edited list.
         Shell("Notepad """ & sgProjectMainInfoFolderAndPath & "banned.txt""", AppWinStyle.NormalFocus)
         If MsgBox("Edit the loaded file to add the roots of URLs that you want to be banned." & CrLf & "When you have finished, (1) save the file and then (2) click yes to remove the URLs from the link structure data.", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
-            EliminateBannedPages.AutomaticallyRemoveBannedPages(sgProjectMainInfoFolderAndPath & "banned.txt", False)
+            EliminateBannedPages.AutomaticallyRemoveBannedPages("", False)
             If Not sgSubProjectInfoFolderAndPath = "" Then ListReportsAndCheckIfBasicReportsDone()
         End If
     End Sub

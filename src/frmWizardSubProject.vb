@@ -172,7 +172,7 @@ Friend Class frmWizardSubProject
     asPath = System.IO.Directory.GetDirectories(sgSubProjectLinkFileFolderAndPath, "_*")
 
     For Each sPath In asPath
-      smNewProject = Mid(sPath, InStrRev(sPath, "\") + 1)
+      smNewProject = Mid(sPath, InStrRev(Replace(sPath, "/", "\"), "\") + 1)
       smNewProject = Mid(smNewProject, 2)
       ' The loop starts at 1 to skip "[none]". An empty name marks a duplicate, so it is not
       ' added.
@@ -188,7 +188,7 @@ Friend Class frmWizardSubProject
     asPath = System.IO.Directory.GetDirectories(sgProjectMainInfoFolderAndPath, "_*")
 
     For Each sPath In asPath
-      smNewProject = Mid(sPath, InStrRev(sPath, "\") + 1)
+      smNewProject = Mid(sPath, InStrRev(Replace(sPath, "/", "\"), "\") + 1)
       smNewProject = Mid(smNewProject, 2)
       For j = 1 To cboSubProject.Items.Count - 1
         If cboSubProject.Items(j).ToString = smNewProject Then

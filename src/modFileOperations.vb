@@ -68,7 +68,7 @@ EndProc:
         Dim vCandidateFolders() As String
         vCandidateFolders = Directory.GetFiles(sFolder)
         For Each sFolderAndFileName In vCandidateFolders
-            sFileName = Mid(sFolderAndFileName, InStrRev(sFolderAndFileName, "\") + 1)
+            sFileName = Mid(sFolderAndFileName, InStrRev(Replace(sFolderAndFileName, "/", "\"), "\") + 1)
             If sPartialPattern <> "" Then
                 If Len(sFileName) < Len(sPartialPattern) Then
                     sFileName = ""
@@ -103,7 +103,7 @@ Trap:
         vCandidateFolders = Directory.GetFiles(sFolder, sPartialPattern)
         For Each sFolderAndFileName In vCandidateFolders
             iFilesFound = iFilesFound + 1
-            sFileName = Mid(sFolderAndFileName, InStrRev(sFolderAndFileName, "\") + 1)
+            sFileName = Mid(sFolderAndFileName, InStrRev(Replace(sFolderAndFileName, "/", "\"), "\") + 1)
             sFileDate = FileDateTime(sFolderAndFileName)
             If iFilesFound = 1 Then
                 sMostRecentDate = sFileDate
@@ -264,7 +264,7 @@ Trap:
 
         Dim i As Integer
 
-        i = sFileNameAndPath.LastIndexOf("\")
+        i = Replace(sFileNameAndPath, "/", "\").LastIndexOf("\")
         ' A name with no backslash, or with one only at the start, gives "" rather than the name
         ' itself.
         If i > 0 Then

@@ -47,8 +47,8 @@ Module modLfpADMFileCreation
     Private sgOriginalDataFileName As String
     ''' <summary>
     ''' Indexed by record type (0 to 3, as the COUNT_BY constants), then from site number, then to
-    ''' site number. Site numbers must stay within 1000. Nothing in this module clears the counts,
-    ''' so they accumulate over every file and every run in one process.
+    ''' site number. Site numbers must stay within 1000. The counts are cleared when the arrays are
+    ''' loaded at the start of each run and accumulate over its files.
     ''' </summary>
     Private igLinkCount(3, 1000, 1000) As Int32
     ' [0] from file number, [1] to file site (by number), [2] to file site (by number)
@@ -135,7 +135,7 @@ Module modLfpADMFileCreation
         ' process each input file
         For Each sFileName In sAllFiles
             ' Work out a filename (strip off path) for output files
-            sTargetFileName = (Mid(sFileName, InStrRev(sFileName, "\") + 1))
+            sTargetFileName = (Mid(sFileName, InStrRev(Replace(sFileName, "/", "\"), "\") + 1))
 
             ' Also sets igCurrentInputFileSite, which the lines below rely on.
             ProcessFileToMakeADMFiles(sTargetFileName, sSourceRawLinkStructureFilesFolder, sTargetProcessedLinkStructureDirectoryWithOptionsPath)
@@ -1126,6 +1126,7 @@ Module modLfpADMFileCreation
     Private Sub LoadOrDestroyModuleArrays(ByRef bLoadArrays As Boolean)
 
         If bLoadArrays = True Then
+            ReDim igLinkCount(3, 1000, 1000)
             'Based on igMaxTargets, this stores the total number of targets
             ReDim sgPageURL(igMaxPageURLs)
             ReDim fgPageURLZip(igMaxPageURLs)
@@ -1178,7 +1179,7 @@ Module modLfpADMFileCreation
         ' process each input file
         For Each sFileName In sFileNames
             ' Work out a filename (strip off path) for output files
-            sFileNameOnly = (Mid(sFileName, InStrRev(sFileName, "\") + 1))
+            sFileNameOnly = (Mid(sFileName, InStrRev(Replace(sFileName, "/", "\"), "\") + 1))
             sSiteName = s_LookupDomainNameOrSiteNameFromFileName(sFileNameOnly)
             ' The fallback name comes from the file name: the text before "-link", else the text
             ' before the last "-", else the whole name with its extension. Example:
@@ -1386,7 +1387,7 @@ Module modLfpADMFileCreation
         ' process each input file
         For Each sFileName In sAllFiles
             ' Work out a filename (strip off path) for output files
-            sFileNameOnly = (Mid(sFileName, InStrRev(sFileName, "\") + 1))
+            sFileNameOnly = (Mid(sFileName, InStrRev(Replace(sFileName, "/", "\"), "\") + 1))
             If InStr(sFileNameOnly, "-link") > 0 Then
                 sBasename = Left(sFileNameOnly, InStr(sFileNameOnly, "-link") - 1)
             ElseIf InStr(sFileNameOnly, "-") > 0 Then

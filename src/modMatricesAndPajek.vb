@@ -717,7 +717,7 @@ Module modMatricesAndPajek
 		sFiles = Directory.GetFiles(sRootPath, "*.xml")
 		
 		For Each sFileName In sFiles
-			sCurrentFile = Mid(sFileName, InStrRev(sFileName, "\") + 1)
+			sCurrentFile = Mid(sFileName, InStrRev(Replace(sFileName, "/", "\"), "\") + 1)
 			Call ReadXMLFileAndAddURLsToStack(sFileName, sStack, iStackLessPtr, iStackMorePtr, iLastRow, iMaxRows, iDuplicateCount, iCitingURLCount, iLinkCount, iJustUseHttp, iRemoveInitialText)
 		Next 
 		
@@ -944,7 +944,7 @@ Error_Handler:
         For Each s In sFiles
             prgProgress.Value += 1
             Application.DoEvents()
-            sbasename = Mid(s, InStrRev(s, "\") + 1)
+            sbasename = Mid(s, InStrRev(Replace(s, "/", "\"), "\") + 1)
             ConvertLinkListToSparsePajekMatrix(s, sDifferentTargetFolder & Mid(sbasename, 1, Len(sbasename) - 3) & "net")
         Next
         prgProgress.Value = 0
