@@ -67,6 +67,29 @@ Public Class LinkToolsTests
         o_Call(frmForm, sHandler, Nothing, EventArgs.Empty)
     End Sub
 
+    ''' <summary>
+    ''' Answers in turn the message boxes (button caption) and file dialogs ("Open=path") that a
+    ''' button of a modal form opens, as Ui.Run waits for that button's click to return.
+    ''' </summary>
+    Private Shared Sub AnswerNestedDialogs(ByVal ParamArray sAnswers() As String)
+        Dim qAnswers As New Queue(Of String)(sAnswers)
+        Dim tmrAnswers As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tmrAnswers.Tick, Sub()
+                                        Dim frmDialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso {"DialogForm", "MessageBoxForm"}.Contains(f.GetType().Name))
+                                        If frmDialog Is Nothing Then Exit Sub
+                                        Dim sAnswer() As String = qAnswers.Dequeue().Split("="c)
+                                        If sAnswer.Length > 1 Then CType(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o_Field(frmDialog, "owner")), Control).Text = sAnswer(1)
+                                        Dim lControls As New List(Of Control) From {frmDialog}
+                                        For i As Integer = 0 To Integer.MaxValue
+                                            If i = lControls.Count Then Exit For
+                                            lControls.AddRange(lControls(i).Controls.Cast(Of Control))
+                                        Next
+                                        If qAnswers.Count = 0 Then tmrAnswers.Dispose()
+                                        lControls.OfType(Of Button).First(Function(b) b.Text = sAnswer(0) AndAlso b.Visible).PerformClick()
+                                    End Sub
+        tmrAnswers.Start()
+    End Sub
+
     Private Shared Sub CloseForms()
         For Each frmOpen In Application.OpenForms.Cast(Of Form).ToList
             If TypeOf frmOpen Is frmNewBasicToolsInterface OrElse TypeOf frmOpen Is Network OrElse TypeOf frmOpen Is frmMySpaceProfileParsing Then frmOpen.Dispose()
@@ -209,5 +232,141 @@ Public Class LinkToolsTests
         ' Alpha's known links: its two pages to beta's home and bob
         Assert.Equal({"*Vertices 4", " 1 ""beta.example/""", " 2 ""alpha.example/""", " 3 ""beta.example/people/bob.html""", " 4 ""alpha.example/about.html""", "*Arcs", " 2 1 1", " 4 3 1", " 4 1 1"},
                      s_Lines(sData & "proj/info/known/file/" & ALPHA & ".net"))
+    End Sub
+    <Fact>
+    Public Sub L4_WholeProjectNetworkMadeAndShown()
+        Dim sData As String = s_MakeProject("l4")
+        Dim sLog As String = s_NewLog("l4")
+        Dim lShown As List(Of String) = Ui.Run(Sub()
+                                                   Dim frmTools = frm_OpenTools(sData)
+                                                   Click(frmTools, "cmdCalculatePajekProjectMatrix_Click")
+                                                   Click(frmTools, "cmdCalculatePajekProjectMatrix_Click")
+                                                   frmTools.optNetworkWholeLoadNotepad.Checked = True
+                                                   frmTools.lstPajekMatrix.SelectedItem = "single combined.full"
+                                                   CloseForms()
+                                               End Sub, "Yes", YES_HOME, "Yes")
+        Assert.StartsWith("About to write to the directory", lShown(2))
+        Assert.Equal({"Notepad " & sData & "proj\info\known\file\single combined.full.net"}, s_LogLines(sLog, 1))
+        ' Both sites' pages and their known links
+        Assert.Equal({"*Vertices 4", " 1 ""beta.example/""", " 2 ""alpha.example/""", " 3 ""beta.example/people/bob.html""", " 4 ""alpha.example/about.html""", "*Arcs", " 2 1 1", " 4 3 1", " 4 1 1", " 1 2 1", " 3 4 1"},
+                     s_Lines(sData & "proj/info/known/file/single combined.full.net"))
+    End Sub
+
+    <Fact>
+    Public Sub L5_SiteNetworkMadeAndShown()
+        Dim sData As String = s_MakeProject("l5")
+        Ui.Run(Sub()
+                   Dim frmTools = frm_OpenTools(sData)
+                   Click(frmTools, "cmdShowPajekSiteNetwork_Click")
+                   Assert.Equal(sData & "proj\info\\SiteInterlinking.net", Application.OpenForms.OfType(Of Network).Last().sgPajekFileToLoad)
+                   CloseForms()
+               End Sub, "Yes", YES_HOME)
+        Assert.Equal({"*Vertices 2", " 1 ""alpha.example""", " 2 ""beta.example""", "*Arcs", " 1 1 1", " 1 2 1", " 2 1 1", " 2 2 1"}, s_Lines(sData & "proj/info/SiteInterlinking.net"))
+    End Sub
+
+    <Fact>
+    Public Sub L6_ReportsRecomputedForTheChosenLinkTypesAndLevel()
+        Dim sData As String = s_MakeProject("l6")
+        Ui.Run(Sub()
+                   Dim frmTools = frm_OpenTools(sData)
+                   ' The options as ticked in the dialog, which opens with the current ones
+                   bgIncludeSiteSelfLinks = True
+                   igADMSelected = 0
+                   Click(frmTools, "mnuSelectTypeOfLinksToIncludeInReports_Click")
+                   Assert.Equal({ALPHA, BETA}, frmTools.lstProcessedLinkStructureFiles.Items.Cast(Of String).OrderBy(Function(s) s))
+                   CloseForms()
+               End Sub, "Yes", YES_HOME, "OK")
+        Assert.Equal(sData & "proj\link results\self known\site\", sgSubProjectAndOptionsAndADMLinkFileFolderAndPath)
+        Assert.Equal({vbTab & "beta.example", vbTab & "alpha.example", "alpha.example" & vbTab & "1"}, s_Lines(sData & "proj/link results/self known/site/" & ALPHA & ".txt"))
+        Assert.Equal({vbTab & "beta.example", vbTab & "alpha.example", "www.alpha.example" & vbTab & "1", vbTab & "alpha.example", vbTab & "beta.example", "www.beta.example" & vbTab & "1"},
+                     s_Lines(sData & "proj/info/self known/site/all links.txt"))
+    End Sub
+    <Fact>
+    Public Sub L7_BannedPagesRemovedAfterACrawlAndFromTheMenu()
+        Dim sData As String = s_MakeProject("l7")
+        Dim sLinks As String = sData & "proj/link results/"
+        Dim sBanned As String = sData & "proj/info/banned.txt"
+        Dim sLog As String = s_NewLog("l7")
+        ' "Pause and Ban URLs" in the crawler added bob's folder and left its flag file
+        File.AppendAllText(sBanned, "http://beta.example/people/" & vbCrLf)
+        File.WriteAllText(sData & "proj/info/banned list updated.txt", "")
+        Ui.Run(Sub()
+                   Dim frmTools = frm_OpenTools(sData)
+                   Assert.False(File.Exists(sData & "proj/info/banned list updated.txt"))
+                   Assert.Equal({vbTab & "alpha.example/", vbTab & "beta.example/people/bob.html", "beta.example/" & vbTab & "1"}, s_Lines(sLinks & BETA & ".txt"))
+                   ' The user adds alpha's about page in Notepad and answers Yes
+                   File.AppendAllText(sBanned, "[alpha.example]" & vbCrLf & "http://alpha.example/about" & vbCrLf)
+                   Click(frmTools, "mnuAddBanned_Click")
+                   CloseForms()
+               End Sub, "OK", "Yes", YES_HOME, "Yes", "OK", "Yes")
+        Assert.Equal({"Notepad " & sData & "proj\info\banned.txt"}, s_LogLines(sLog, 1))
+        Assert.True(File.Exists(sBanned))
+        Assert.Equal(sAlphaLinks.Take(3).Concat({"alpha.example/" & vbTab & "1"}).Select(Function(s) s.Replace("/index.htm", "/")), s_Lines(sLinks & ALPHA & ".txt"))
+        Assert.Equal({vbTab & "beta.example/people/bob.html", vbTab & "beta.example/", "alpha.example/about.html" & vbTab & "1"}, s_Lines(sLinks & "chucked banned/" & ALPHA & ".txt"))
+        Assert.Equal({"From" & vbTab & "To" & vbTab & "FileLinks", "alpha.example" & vbTab & "beta.example" & vbTab & "1", "beta.example" & vbTab & "alpha.example" & vbTab & "1"}, s_Lines(sData & "proj/info/known/file interlinking.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub L8_ProjectSplitIntoTwoByLinkTargets()
+        Dim sData As String = s_MakeProject("l8")
+        Dim sList As String = s_NewFolder("l8-list") & "links.txt"
+        File.WriteAllLines(sList, {"beta.example"})
+        Dim lShown As List(Of String) = Ui.Run(Sub()
+                                                   Dim frmTools = frm_OpenTools(sData)
+                                                   Click(frmTools, "mnuSplitProjectIntoTwoByLinks_Click")
+                                                   CloseForms()
+                                               End Sub, "Yes", YES_HOME, "OK=beta links", "OK=other links", "Open=" & sList, "OK")
+        Assert.StartsWith("Finished!", lShown.Last())
+        Assert.Equal({vbTab & "beta.example/", "alpha.example/" & vbTab & "1", vbTab & "beta.example/people/bob.html", vbTab & "beta.example/", "alpha.example/about.html" & vbTab & "1"},
+                     s_Lines(sData & "beta links/link results/" & ALPHA & ".txt"))
+        Assert.Equal({vbTab & "alpha.example/about.html", vbTab & "other.example/x.html", "alpha.example/" & vbTab & "1"}, s_Lines(sData & "other links/link results/" & ALPHA & ".txt"))
+        Assert.Equal({vbTab & "alpha.example/", "beta.example/" & vbTab & "1", vbTab & "alpha.example/about.html", "beta.example/people/bob.html" & vbTab & "1"}, s_Lines(sData & "other links/link results/" & BETA & ".txt"))
+        Assert.Equal(File.ReadAllText(sData & "proj/info/domain_names.txt"), File.ReadAllText(sData & "beta links/info/domain_names.txt"))
+        Assert.True(File.Exists(sData & "other links/info/banned.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub L9_ProgramLocationsSavedToTheIniFileAndUsed()
+        Dim sData As String = s_MakeProject("l9")
+        Dim sPajek As String = Path.Combine(PlatformTests.s_StubsFolder(), "pajek")
+        Dim sExcel As String = Path.Combine(PlatformTests.s_StubsFolder(), "excel")
+        Dim sLog As String = s_NewLog("l9")
+        sgPajekLocation = "C:\Program Files\Pajek\Pajek.exe"
+        sgProgramLocation = s_NewFolder("l9-program")
+        Ui.Run(Sub()
+                   Dim frmTools = frm_OpenTools(sData)
+                   AnswerNestedDialogs("Open=" & sPajek, "Open=" & sExcel, "Yes")
+                   Click(frmTools, "mnuProgramLocations_Click")
+                   Click(frmTools, "cmdCalculatePajekMatrices_Click")
+                   frmTools.optNetworkSiteLoadPajek.Checked = True
+                   frmTools.lstPajekMatrices.SelectedItem = ALPHA
+                   CloseForms()
+               End Sub, "Yes", YES_HOME, "Change Pajek Location", "Change Excel Location", "Save These Changes Permanently and Close Form")
+        Assert.Equal({"[Data Files Location]", sData.TrimEnd("/"c) & "\", "", "[Pajek Location]", sPajek, "", "[Excel Location]", sExcel & " ", ""}, s_Lines(sgProgramLocation & "SocSciBot.ini"))
+        Assert.StartsWith("Pajek " & sData & "proj\info\known\file\" & ALPHA & ".net", s_LogLines(sLog, 1).Single())
+    End Sub
+
+    <Fact>
+    Public Sub L10_HelpMenuNetworkWindowMySpaceAndExit()
+        Dim sData As String = s_MakeProject("l10")
+        Dim sLog As String = s_NewLog("l10")
+        Dim lShown As List(Of String) = Ui.Run(Sub()
+                                                   Dim frmTools = frm_OpenTools(sData)
+                                                   Click(frmTools, "mnuAboutCrawl_Click")
+                                                   File.WriteAllText(sData & "proj/info/About.txt", "Crawl of alpha.example")
+                                                   Click(frmTools, "mnuAboutCrawl_Click")
+                                                   Click(frmTools, "mnuAboutSocSciBot_Click")
+                                                   Click(frmTools, "mnuOnlineHelp_Click")
+                                                   Click(frmTools, "mnuLoadBlankNetwork_Click")
+                                                   Assert.NotEmpty(Application.OpenForms.OfType(Of Network))
+                                                   Click(frmTools, "mnuGoToMySpacePofiles_Click")
+                                                   Assert.NotEmpty(Application.OpenForms.OfType(Of frmMySpaceProfileParsing))
+                                                   Click(frmTools, "mnuExit_Click")
+                                                   Assert.False(frmTools.IsDisposed)
+                                                   CloseForms()
+                                               End Sub, "Yes", YES_HOME, "OK", "OK", "OK", "No")
+        Assert.Equal({"No information found, sorry.", "Unable to open help link http://help.example/calvolorhelp/tutorial1.htm", "Are you sure you want to quit?"}, {lShown(2), lShown(4), lShown(5)})
+        Assert.StartsWith("CalvoLor version", lShown(3))
+        Assert.Equal({"Notepad " & sData & "proj\info\About.txt"}, s_LogLines(sLog, 1))
     End Sub
 End Class
