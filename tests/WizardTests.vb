@@ -52,7 +52,7 @@ Public Class WizardTests
         Assert.StartsWith("Please enter your email address.", lShown(0))
         Assert.Equal(5, lShown.Count)
         Assert.StartsWith("Can't find Pajek", lShown(1))
-        Assert.Equal({"[Data Files Location]", sProgram & "crawler_data\", "", "[Pajek Location]", sStubs & "/pajek ", "", "[Excel Location]", sStubs & "/excel ", "",
+        Assert.Equal({"[Data Files Location]", sProgram & "crawler_data\", "", "[Pajek Location]", sStubs & "/pajek", "", "[Excel Location]", sStubs & "/excel ", "",
                       "[email]", "me@univ.example", "", "[message]", "A test crawl", ""}, File.ReadAllLines(sProgram & "SocSciBot.ini"))
         Assert.Equal(sStubs & "/excel ", sgExcelLocation)
         Assert.Equal(sProgram & "crawler_data\", sgCrawlerDataFolder)
