@@ -57,6 +57,7 @@ Private sgTargetURL() As String
             End While
 
             sr.Close()
+            sw.Close()
         Else
             'printing all together
             LoadTargetsIntoTrieAndCountFrequencies(sLinkStructureFileAndPath)
