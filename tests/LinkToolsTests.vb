@@ -67,29 +67,6 @@ Public Class LinkToolsTests
         o_Call(frmForm, sHandler, Nothing, EventArgs.Empty)
     End Sub
 
-    ''' <summary>
-    ''' Answers in turn the message boxes (button caption) and file dialogs ("Open=path") that a
-    ''' button of a modal form opens, as Ui.Run waits for that button's click to return.
-    ''' </summary>
-    Private Shared Sub AnswerNestedDialogs(ByVal ParamArray sAnswers() As String)
-        Dim qAnswers As New Queue(Of String)(sAnswers)
-        Dim tmrAnswers As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tmrAnswers.Tick, Sub()
-                                        Dim frmDialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso {"DialogForm", "MessageBoxForm"}.Contains(f.GetType().Name))
-                                        If frmDialog Is Nothing Then Exit Sub
-                                        Dim sAnswer() As String = qAnswers.Dequeue().Split("="c)
-                                        If sAnswer.Length > 1 Then CType(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o_Field(frmDialog, "owner")), Control).Text = sAnswer(1)
-                                        Dim lControls As New List(Of Control) From {frmDialog}
-                                        For i As Integer = 0 To Integer.MaxValue
-                                            If i = lControls.Count Then Exit For
-                                            lControls.AddRange(lControls(i).Controls.Cast(Of Control))
-                                        Next
-                                        If qAnswers.Count = 0 Then tmrAnswers.Dispose()
-                                        lControls.OfType(Of Button).First(Function(b) b.Text = sAnswer(0) AndAlso b.Visible).PerformClick()
-                                    End Sub
-        tmrAnswers.Start()
-    End Sub
-
     Private Shared Sub CloseForms()
         For Each frmOpen In Application.OpenForms.Cast(Of Form).ToList
             If TypeOf frmOpen Is frmNewBasicToolsInterface OrElse TypeOf frmOpen Is Network OrElse TypeOf frmOpen Is frmMySpaceProfileParsing Then frmOpen.Dispose()
@@ -335,13 +312,12 @@ Public Class LinkToolsTests
         sgProgramLocation = s_NewFolder("l9-program")
         Ui.Run(Sub()
                    Dim frmTools = frm_OpenTools(sData)
-                   AnswerNestedDialogs("Open=" & sPajek, "Open=" & sExcel, "Yes")
                    Click(frmTools, "mnuProgramLocations_Click")
                    Click(frmTools, "cmdCalculatePajekMatrices_Click")
                    frmTools.optNetworkSiteLoadPajek.Checked = True
                    frmTools.lstPajekMatrices.SelectedItem = ALPHA
                    CloseForms()
-               End Sub, "Yes", YES_HOME, "Change Pajek Location", "Change Excel Location", "Save These Changes Permanently and Close Form")
+               End Sub, "Yes", YES_HOME, "Change Pajek Location", "Open=" & sPajek, "Change Excel Location", "Open=" & sExcel, "Save These Changes Permanently and Close Form", "Yes")
         Assert.Equal({"[Data Files Location]", sData.TrimEnd("/"c) & "\", "", "[Pajek Location]", sPajek, "", "[Excel Location]", sExcel & " ", ""}, s_Lines(sgProgramLocation & "SocSciBot.ini"))
         Assert.StartsWith("Pajek " & sData & "proj\info\known\file\" & ALPHA & ".net", s_LogLines(sLog, 1).Single())
     End Sub

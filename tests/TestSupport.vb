@@ -89,6 +89,7 @@ Public Module Ui
     Private Class DialogAnswerer
         Public ReadOnly lShown As New List(Of String)
         Private ReadOnly qAnswers As Queue(Of String)
+        Private ReadOnly hsAnswering As New HashSet(Of Form)
         Private WithEvents tmrPoll As New System.Windows.Forms.Timer With {.Interval = 30}
 
         Public Sub New(ByVal sAnswers() As String)
@@ -102,9 +103,10 @@ Public Module Ui
         End Sub
 
         Private Sub tmrPoll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrPoll.Tick
-            Dim frmDialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+            ' A dialog whose button is being pressed is left alone, so a dialog that its button
+            ' opens is answered in turn.
+            Dim frmDialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not hsAnswering.Contains(f))
             If frmDialog Is Nothing Then Exit Sub
-            tmrPoll.Stop()
             Dim fiText As FieldInfo = frmDialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             lShown.Add(If(fiText IsNot Nothing, CStr(fiText.GetValue(frmDialog)), frmDialog.Text & ": " & String.Join(" ", Controls(frmDialog).OfType(Of Label)().Select(Function(l) l.Text))))
             Dim sAnswer As String = If(qAnswers.Count > 0, qAnswers.Dequeue(), "Cancel")
@@ -122,13 +124,23 @@ Public Module Ui
                 sAnswer = sAnswer.Substring(0, iEquals)
             End If
             Dim btnAnswer As Button = Controls(frmDialog).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = sAnswer AndAlso b.Visible)
+            ' A timer's Tick does not run again inside itself, so a second timer answers the
+            ' dialogs that the button opens.
+            Dim tmrNested As New System.Windows.Forms.Timer With {.Interval = 30}
+            AddHandler tmrNested.Tick, AddressOf tmrPoll_Tick
+            tmrNested.Start()
+            hsAnswering.Add(frmDialog)
             If btnAnswer IsNot Nothing Then
                 btnAnswer.PerformClick()
             Else
                 frmDialog.DialogResult = DialogResult.Cancel
                 frmDialog.Close()
             End If
-            tmrPoll.Start()
+            hsAnswering.Remove(frmDialog)
+            tmrNested.Dispose()
+            ' Restarting the interval lets the answered dialog close before the next tick.
+            CType(sender, System.Windows.Forms.Timer).Stop()
+            CType(sender, System.Windows.Forms.Timer).Start()
         End Sub
 
         Private Shared Function Controls(ByVal ctlParent As Control) As IEnumerable(Of Control)
