@@ -67,11 +67,11 @@ Friend Class frmMySpaceProfileParsing
             ' do extraction
             iStart = InStr(sHTML, "http://")
             iEnd = InStr(iStart + 7, sHTML, vbCrLf)
-            If iEnd > 0 Then
+            If iStart > 0 And iEnd > 0 Then
                 sOriginURL = Mid(sHTML, iStart, iEnd - iStart)
             Else
-                ' With no line break after the URL, the site root is used, as in the single-file
-                ' test.
+                ' With no URL, or no line break after it, the site root is used, as in the
+                ' single-file test.
                 sOriginURL = "http://www.myspace.com/"
             End If
             ExtractKeyInfoFromMySpaceProfilePage(sHTML, sOriginURL, bExtractComments)
@@ -552,13 +552,13 @@ Friend Class frmMySpaceProfileParsing
         Dim objStatsFile As System.IO.StreamWriter
         Dim sTextLine As String
         Dim sRawTextLine As String
-        Dim iLineTotal As String
-        Dim iNonNullTotal As String
-        Dim iLCaseAlphaTotal As String
-        Dim iUCaseAlphaTotal As String
-        Dim iEndsWithPunctuationTotal As String
-        Dim iStartsWithAlphaTotal As String
-        Dim iStartsWithUCaseAlphaTotal As String
+        Dim iLineTotal As Integer
+        Dim iNonNullTotal As Integer
+        Dim iLCaseAlphaTotal As Integer
+        Dim iUCaseAlphaTotal As Integer
+        Dim iEndsWithPunctuationTotal As Integer
+        Dim iStartsWithAlphaTotal As Integer
+        Dim iStartsWithUCaseAlphaTotal As Integer
         Dim sFirstChar As String
 
         objFile = New System.IO.StreamReader(sSourceCommentFile)

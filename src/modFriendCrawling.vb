@@ -7,11 +7,11 @@ Module modFriendCrawling
   Public swgFriendFile As System.IO.StreamWriter
   Public swgCommentFile As System.IO.StreamWriter
   Public swgErrorLog As System.IO.StreamWriter
+  Private Done As Integer
 
   Public Sub ExtractKeyInfoFromMySpaceProfilePage(ByRef sHTML As String, ByRef sURL As String, ByVal bPrintComments As Boolean)
-    ' Done is static, so the output files are created on the first call only. If the friend file
-    ' fails to open, Done stays 0 and the next call tries again.
-    Static Done As Integer
+    ' The output files are created on the first call of a run only; CloseFriendFiles sets Done back
+    ' to 0. If the friend file fails to open, Done stays 0 and the next call tries again.
 
     If Done = 0 Then
       Try
@@ -26,8 +26,8 @@ Module modFriendCrawling
         MsgBox("Can't open file " & sgRootSavePath & "friend_data.txt" & vbCrLf & e.Message)
         Exit Sub
       End Try
-      ' Whether a comment file exists is fixed by the first call's bPrintComments. Later calls
-      ' never open it.
+      ' Whether a comment file exists is fixed by the run's first call's bPrintComments. Later
+      ' calls of the run never open it.
       If bPrintComments = True Then
         Try
           swgCommentFile = New System.IO.StreamWriter(sgRootSavePath & "comment_data.txt", False)
@@ -65,6 +65,7 @@ Module modFriendCrawling
     swgFriendFile.Close()
     swgErrorLog.Close()
     swgCommentFile.Close()
+    Done = 0
   End Sub
 
 
@@ -384,8 +385,8 @@ Module modFriendCrawling
 
 
   Private Function i_GetTotalNumberOfComments(ByRef sMySpaceProfileHTML As String, ByRef iCharpos As Integer) As Integer
-    ' This searches from the start of the page and ignores the incoming position.
-    iCharpos = InStr(sMySpaceProfileHTML, "of<")
+    ' This searches on from the "Displaying" count found before it.
+    iCharpos = InStr(iCharpos + 1, sMySpaceProfileHTML, "of<")
     If iCharpos < 1 Then
       'Not valid MySpace HTML?
       Return 0
@@ -486,8 +487,12 @@ Module modFriendCrawling
     'Found a more classic layout
     'Last Login:</span><span class="date">05/01/2006</span></p>
 
-    iEndPos = InStr(sMainProfileTable, "Last Login:") + 12
+    iEndPos = InStr(sMainProfileTable, "Last Login:") + 11
     If iEndPos > 20 Then
+      ' Tags between the label and the date, as in the layout above, are skipped.
+      Do While iEndPos > 1 And Mid(sMainProfileTable, iEndPos, 1) = "<"
+        iEndPos = InStr(iEndPos, sMainProfileTable, ">") + 1
+      Loop
       iStartpos = InStr(iEndPos, sMainProfileTable, "<") - 1
       If iEndPos > 1 And iStartpos > 0 Then
         sTempLine = Mid(sMainProfileTable, iEndPos, iStartpos - iEndPos + 1)
@@ -620,8 +625,8 @@ Module modFriendCrawling
       iTagPos = InStr(iTagPos + 1, sHTML, ">") + 1
       ' A missing ">" gives 0 + 1 = 1, which this rejects.
       If iTagPos > 2 Then
-        iEndPos = InStr(iTagPos + 1, sHTML, "<") - 1
-        ' Values shorter than two characters are reported as "Unknown".
+        iEndPos = InStr(iTagPos, sHTML, "<") - 1
+        ' Values shorter than two characters, and empty ones, are reported as "Unknown".
         If iEndPos > iTagPos Then
           sTemp = Mid(sHTML, iTagPos, iEndPos - iTagPos + 1)
 
