@@ -146,7 +146,7 @@ Friend Class frmMySpaceProfileParsing
 
             ' Each line of the box is one term, matched as a substring. Both the terms and each
             ' comment are lowercased, so matching ignores case.
-            sJunk = Split(LCase(txtSpam.Text), vbCrLf)
+            sJunk = Split(LCase(Join(txtSpam.Lines, vbCrLf)), vbCrLf)
 
             Me.Cursor = Windows.Forms.Cursors.WaitCursor
             SplitCommentFileBySpam(sComments, sSpamComments, sNonSpamComments, sJunk)
@@ -1040,8 +1040,8 @@ Friend Class frmMySpaceProfileParsing
         If ofdOpenFile.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
             If ofdOpenFile.FileName <> "" Then
                 sComments = ofdOpenFile.FileName
-                sPositiveText = Split(LCase(txtPositiveSentimentWords.Text), vbCrLf)
-                sNegativeText = Split(LCase(txtNegativeSentimentWords.Text), vbCrLf)
+                sPositiveText = Split(LCase(Join(txtPositiveSentimentWords.Lines, vbCrLf)), vbCrLf)
+                sNegativeText = Split(LCase(Join(txtNegativeSentimentWords.Lines, vbCrLf)), vbCrLf)
 
                 Me.Cursor = Windows.Forms.Cursors.WaitCursor
                 ' Form columns are 1-based and are converted to 0-based here: the defaults 6 and 7

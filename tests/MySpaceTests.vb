@@ -189,11 +189,13 @@ Public Class MySpaceTests
     <Fact>
     Public Sub M6_SplitCommentsBySpamTerm()
         Dim sFile As String = s_TabFile(s_NewFolder("m6"), "comments.txt", "CommentPage|CommenterURL|CommenterName|CommentDate|Comment",
-            "p|c|n|d|Get free RINGTONES here", "p|c|n|d|Hello friend", "bad line")
-        Dim lShown = l_Click("cmdSplitCommentsBySpamMatching", Nothing, "Open=" & sFile)
+            "p|c|n|d|Get free RINGTONES here", "p|c|n|d|Hello friend", "p|c|n|d|Nice song", "bad line")
+        ' A term added on a new line as Enter types it here (LF)
+        Dim lShown = l_Click("cmdSplitCommentsBySpamMatching", Sub(frm) frm.txtSpam.Text &= vbLf & "Friend", "Open=" & sFile)
         Assert.Contains("1 ringtones" & vbCrLf, lShown.Last())
-        Assert.Equal({t("CommentPage|CommenterURL|CommenterName|CommentDate|Comment"), t("p|c|n|d|Get free RINGTONES here")}, File.ReadAllLines(sFile & ".spam.txt"))
-        Assert.Equal({t("CommentPage|CommenterURL|CommenterName|CommentDate|Comment"), t("p|c|n|d|Hello friend")}, File.ReadAllLines(sFile & ".nonspam.txt"))
+        Assert.EndsWith(vbCrLf & "1 friend" & vbCrLf, lShown.Last())
+        Assert.Equal({t("CommentPage|CommenterURL|CommenterName|CommentDate|Comment"), t("p|c|n|d|Get free RINGTONES here"), t("p|c|n|d|Hello friend")}, File.ReadAllLines(sFile & ".spam.txt"))
+        Assert.Equal({t("CommentPage|CommenterURL|CommenterName|CommentDate|Comment"), t("p|c|n|d|Nice song")}, File.ReadAllLines(sFile & ".nonspam.txt"))
     End Sub
 
     <Fact>
@@ -231,7 +233,7 @@ Public Class MySpaceTests
     Public Sub M10_SentimentAnnotation()
         Dim sFile As String = s_TabFile(s_NewFolder("m10"), "texts.txt", "id|text", "1|I love it", "2|This is bad, love", "3|Nothing here")
         Dim lShown = l_Click("cmdSentimentAnnotateText", Sub(frm)
-                                                             frm.txtPositiveSentimentWords.Text = "great" & vbCrLf & "love" & vbCrLf
+                                                             frm.txtPositiveSentimentWords.Text = "great" & vbLf & "love" & vbLf
                                                              frm.txtNegativeSentimentWords.Text = "bad"
                                                              frm.txtTextCol.Text = "2"
                                                              frm.txtSentimentCol.Text = "3"
