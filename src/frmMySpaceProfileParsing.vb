@@ -67,11 +67,11 @@ Friend Class frmMySpaceProfileParsing
             ' do extraction
             iStart = InStr(sHTML, "http://")
             iEnd = InStr(iStart + 7, sHTML, vbCrLf)
-            If iEnd > 0 Then
+            If iStart > 0 And iEnd > 0 Then
                 sOriginURL = Mid(sHTML, iStart, iEnd - iStart)
             Else
-                ' With no line break after the URL, the site root is used, as in the single-file
-                ' test.
+                ' With no URL, or no line break after it, the site root is used, as in the
+                ' single-file test.
                 sOriginURL = "http://www.myspace.com/"
             End If
             ExtractKeyInfoFromMySpaceProfilePage(sHTML, sOriginURL, bExtractComments)
@@ -146,7 +146,7 @@ Friend Class frmMySpaceProfileParsing
 
             ' Each line of the box is one term, matched as a substring. Both the terms and each
             ' comment are lowercased, so matching ignores case.
-            sJunk = Split(LCase(txtSpam.Text), vbCrLf)
+            sJunk = Split(LCase(Join(txtSpam.Lines, vbCrLf)), vbCrLf)
 
             Me.Cursor = Windows.Forms.Cursors.WaitCursor
             SplitCommentFileBySpam(sComments, sSpamComments, sNonSpamComments, sJunk)
@@ -552,13 +552,13 @@ Friend Class frmMySpaceProfileParsing
         Dim objStatsFile As System.IO.StreamWriter
         Dim sTextLine As String
         Dim sRawTextLine As String
-        Dim iLineTotal As String
-        Dim iNonNullTotal As String
-        Dim iLCaseAlphaTotal As String
-        Dim iUCaseAlphaTotal As String
-        Dim iEndsWithPunctuationTotal As String
-        Dim iStartsWithAlphaTotal As String
-        Dim iStartsWithUCaseAlphaTotal As String
+        Dim iLineTotal As Integer
+        Dim iNonNullTotal As Integer
+        Dim iLCaseAlphaTotal As Integer
+        Dim iUCaseAlphaTotal As Integer
+        Dim iEndsWithPunctuationTotal As Integer
+        Dim iStartsWithAlphaTotal As Integer
+        Dim iStartsWithUCaseAlphaTotal As Integer
         Dim sFirstChar As String
 
         objFile = New System.IO.StreamReader(sSourceCommentFile)
@@ -1040,8 +1040,8 @@ Friend Class frmMySpaceProfileParsing
         If ofdOpenFile.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
             If ofdOpenFile.FileName <> "" Then
                 sComments = ofdOpenFile.FileName
-                sPositiveText = Split(LCase(txtPositiveSentimentWords.Text), vbCrLf)
-                sNegativeText = Split(LCase(txtNegativeSentimentWords.Text), vbCrLf)
+                sPositiveText = Split(LCase(Join(txtPositiveSentimentWords.Lines, vbCrLf)), vbCrLf)
+                sNegativeText = Split(LCase(Join(txtNegativeSentimentWords.Lines, vbCrLf)), vbCrLf)
 
                 Me.Cursor = Windows.Forms.Cursors.WaitCursor
                 ' Form columns are 1-based and are converted to 0-based here: the defaults 6 and 7
