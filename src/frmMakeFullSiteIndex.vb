@@ -418,7 +418,7 @@ Friend Class frmMakeFullSiteIndex
         Dim iSubfolderCount As Integer
         For Each FileName2 In slstSystemDirectories
             ' FileName2 is now the full pathname
-            sIn = Mid(FileName2, InStrRev(FileName2, "\") + 1)
+            sIn = Mid(FileName2, InStrRev(Replace(FileName2, "/", "\"), "\") + 1)
             ' These are system and result folders, not crawled sites. Every other subfolder is
             ' indexed as a site.
             If (sIn = "System Files") = False And (sIn = "link results") = False And (sIn = "text results") = False And (sIn = "info") = False Then
@@ -763,7 +763,7 @@ Friend Class frmMakeFullSiteIndex
 
             sIn = LineInput(1)
             iPageID = Val(sIn)
-            i_LoadPage(iPageID, 1)
+            If i_LoadPage(iPageID, 1) = -1 Then sgTempWebPage = ""
             igWordIDListTotal = 0
             If sgTempWebPage <> "" Then
                 CountWordsAZorStd(sgTempWebPage, 1)
@@ -817,7 +817,7 @@ Friend Class frmMakeFullSiteIndex
 
 
             ' load the next page
-            i_LoadPage(iPageID, 1)
+            If i_LoadPage(iPageID, 1) = -1 Then sgTempWebPage = ""
             igWordIDListTotal = 0
             If sgTempWebPage <> "" Then
                 ' index - this now can include keywords as well!
@@ -1147,7 +1147,7 @@ Friend Class frmMakeFullSiteIndex
             sPrevious = LineInput(1)
             iPosition = InStr(sPrevious, vbTab)
             iPageID = Val(Mid(sPrevious, 1, iPosition - 1))
-            sInputString = Mid(sCurrent, iPosition + 8)
+            sInputString = Mid(sCurrent, InStr(sCurrent, vbTab) + 8)
             ' Index.txt can have several lines per page ID. When the ID changes, sCurrent still
             ' holds the last line of the previous page, so each page is written once, using its
             ' last line.

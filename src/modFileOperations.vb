@@ -512,7 +512,7 @@ Trap:
         Dim i As Integer
 
         For i = Len(sFileName) To 1 Step -1
-            If Mid(sFileName, i, 1) = "\" Then
+            If Mid(Replace(sFileName, "/", "\"), i, 1) = "\" Then
                 s_CutFileNameToDirectoryWithSlash = Left(sFileName, i)
                 Exit Function
             End If

@@ -80,6 +80,7 @@ Public Const MAX_WORD_LENGTH As Short = 30
 Public Sub InitialiseAlphabeticDictionaryArraysAZ()
        
     'preset dictionary array sizes
+    ReDim igDicWordTotalAZ(25)
     ReDim igPageWordCountAZ(25, MAX_WORDS_ALPHABET)
     ReDim sgVocabularyAZ(25, MAX_WORDS_ALPHABET)
     ReDim igDicWordCountAZ(25, MAX_WORDS_ALPHABET)

@@ -1,0 +1,160 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports CalvoLor
+Imports Xunit
+
+''' <summary>
+''' The text tools (T1-T9) on a project written by hand in the crawler's page format: two crawls,
+''' www.alpha.test (pages on two hosts, one banned page) and www.beta.test (one page file missing).
+''' </summary>
+Public Class TextToolsTests
+
+    ''' <summary>Saves the pages through the crawler's own writer; Nothing leaves an index line only.</summary>
+    Private Shared Sub WriteCrawl(ByVal sCrawl As String, ByVal sPages(,) As String)
+        Directory.CreateDirectory(sCrawl)
+        InitialiseSaveModule(sCrawl & "\", 0, 0)
+        For i As Integer = 0 To sPages.GetUpperBound(0)
+            httpClass.sgURL = sPages(i, 0)
+            httpClass.sgResponseHeader = "HTTP/1.1 200 OK"
+            httpClass.sgHTML = sPages(i, 1)
+            i_SaveCurrentPage()
+            If sPages(i, 1) Is Nothing Then File.Delete(sCrawl & "/0/0/0/" & i & ".htm")
+        Next
+        CloseSaveModule()
+    End Sub
+
+    ''' <summary>A project laid out as the wizard makes it, with the globals set as Analyse TEXT sets them;
+    ''' returns its folder as a file dialog names it.</summary>
+    Private Shared Function s_MakeProject(ByVal sName As String) As String
+        Dim sData As String = s_NewFolder(sName)
+        Dim sProject As String = sData & "proj\"
+        For Each sFolder In {"info", "link results", "text results", "System Files"}
+            Directory.CreateDirectory(sProject & sFolder)
+        Next
+        File.WriteAllText(sProject & "info\banned.txt", "[alpha.test]" & vbCrLf & "http://www.alpha.test/frog/" & vbCrLf)
+        File.WriteAllText(sProject & "info\domain_names.txt", "")
+        File.WriteAllText(sProject & "System Files\stopwords.txt", "and" & vbCrLf & "the" & vbCrLf)
+        WriteCrawl(sProject & "www.alpha.test", {
+            {"http://www.alpha.test/", "<html><head><title>Alpha cycling</title></head><body>Bicycles and cats. The cat sleeps </body></html>"},
+            {"http://www.alpha.test/frog/", "<html><body>Secret frogs </body></html>"},
+            {"http://alpha.test/news.html", "<html><body><p>Cats read news</p></body></html>"}})
+        WriteCrawl(sProject & "www.beta.test", {
+            {"http://www.beta.test/", "<html><body>Dogs chase bicycles </body></html>"},
+            {"http://www.beta.test/gone.html", Nothing}})
+        sgCrawlerDataFolder = sData
+        sgProjectDirectory = sProject
+        sgProjectName = "proj\"
+        sgProjectLinkFileFolderAndPath = sProject & "link results\"
+        sgBannedListFileNameAndPath = sProject & "info\banned.txt"
+        sgDomainNamesFileNameAndPath = sProject & "info\domain_names.txt"
+        sgProjectMainInfoFolderAndPath = sProject & "info\"
+        Return sData & "proj/"
+    End Function
+
+    ''' <summary>
+    ''' Runs aBody in a fresh text tools window (mdiMainForm) on an indexed project, made through the
+    ''' Make Index menu, and closes the window and the forms it holds afterwards.
+    ''' </summary>
+    Private Shared Function RunIndexed(ByVal aBody As Action, ByVal ParamArray sAnswers() As String) As List(Of String)
+        Return Ui.Run(Sub()
+                          Try
+                              mdiMainForm.DefInstance.mnuMakeIndex_Click(Nothing, EventArgs.Empty)
+                              frmMakeFullSiteIndex.DefInstance.cmdMakeIndex_Click(Nothing, EventArgs.Empty)
+                              aBody()
+                          Finally
+                              mdiMainForm.DefInstance.Dispose()
+                          End Try
+                      End Sub, sAnswers)
+    End Function
+
+    <Fact>
+    Public Sub T1_MakeIndexCountsThePagesWords()
+        Dim sProject As String = s_MakeProject("t1")
+        Assert.Empty(RunIndexed(Sub()
+                                End Sub))
+        Assert.Equal({"alpha" & vbTab & "1", "bicycle" & vbTab & "2", "cat" & vbTab & "3", "chase" & vbTab & "1", "cycling" & vbTab & "1",
+                      "dog" & vbTab & "1", "new" & vbTab & "1", "read" & vbTab & "1", "sleep" & vbTab & "1"},
+                     File.ReadAllLines(sProject & "System Files/vocabulary.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub T2_DomainModelNamesEachHostOfEachCrawl()
+        Dim sProject As String = s_MakeProject("t2")
+        RunIndexed(Sub() frmMakeFullSiteIndex.DefInstance.cmdMakeDomainModelOnly_Click(Nothing, EventArgs.Empty))
+        Dim sNames() As String = File.ReadAllLines(sProject & "System Files/Domain Names.txt")
+        Array.Sort(sNames)
+        Assert.Equal({"alpha.test" & vbTab & "www.alpha.test" & vbTab & "2", "www.alpha.test" & vbTab & "www.alpha.test" & vbTab & "1",
+                      "www.beta.test" & vbTab & "www.beta.test" & vbTab & "1"}, sNames)
+    End Sub
+
+    <Fact>
+    Public Sub T3_SearchFindsTheTwoPagesAndPagesThroughThem()
+        Dim sList As String = s_MakeProject("t3") & "matches.txt"
+        RunIndexed(Sub()
+                       mdiMainForm.DefInstance.mnuSearchEngine_Click(Nothing, EventArgs.Empty)
+                       Dim frmSearch As frmSearchEngine = frmSearchEngine.DefInstance
+                       frmSearch.txtWordToFind.Text = "Bicycles"
+                       frmSearch.chkSaveResults.Checked = True
+                       o_Call(frmSearch, "cmdFindPagesWithWord_Click", Nothing, EventArgs.Empty)
+                       ' Four rows per result: URL, disk location, phrase, blank
+                       Dim sItems() As String = frmSearch.lstProgress.Items.Cast(Of String)().ToArray()
+                       Assert.Equal(8, sItems.Length)
+                       Assert.Equal({"[1] URL: http://www.", "[2] URL: http://www."}, {Left(sItems(0), 20), Left(sItems(4), 20)})
+                       Assert.Equal({"alpha.test/", "beta.test/"}, {Mid(sItems(0), 21), Mid(sItems(4), 21)}.OrderBy(Function(x) x))
+                       Assert.Contains("bicycle", sItems(2))
+                       Assert.Contains("bicycle", sItems(6))
+                       o_Call(frmSearch, "cmdNext_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal("No more results to display!", frmSearch.lstProgress.Items(0))
+                       frmSearch.txtStart.Text = "2"
+                       o_Call(frmSearch, "cmdGoTo_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal(sItems(4), frmSearch.lstProgress.Items(0))
+                       o_Call(frmSearch, "cmdCheckIndex_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal("Finished! Index is OK!", frmSearch.Text)
+                   End Sub, "Save=" & sList)
+        Assert.Equal(2, File.ReadAllLines(sList).Length)
+    End Sub
+
+    <Fact>
+    Public Sub T4_VocabularySearchSavesTheMatchingWords()
+        Dim sProject As String = s_MakeProject("t4")
+        Dim sOut As String = sProject & "found.txt"
+        RunIndexed(Sub()
+                       ' The menu item shows this form modally; its button is pressed here.
+                       frmVocabularySearch.DefInstance.txtSearchText.Text = "ycl"
+                       o_Call(frmVocabularySearch.DefInstance, "cmdReportMatchingLines_Click", Nothing, EventArgs.Empty)
+                   End Sub, "Save=" & sOut)
+        Assert.Equal({"bicycle" & vbTab & "2", "cycling" & vbTab & "1"}, File.ReadAllLines(sOut))
+    End Sub
+
+    <Fact>
+    Public Sub T5_WordCountsOfTheWholeProject()
+        Dim sProject As String = s_MakeProject("t5")
+        Dim lShown = RunIndexed(Sub()
+                                    mdiMainForm.DefInstance.mnuWordCountForAllSites_Click(Nothing, EventArgs.Empty)
+                                    mdiMainForm.DefInstance.mnuFullWordCountSummaryOfWholeProject_Click(Nothing, EventArgs.Empty)
+                                    mdiMainForm.DefInstance.mnuSavePageWordFrequencyFile_Click(Nothing, EventArgs.Empty)
+                                End Sub, "OK", "Save=" & sProject & "summary", "Save=" & sProject & "pages.txt")
+        Assert.Equal("There are 9 unique words, and 12 words in total in all sites.", lShown(0))
+        Assert.Equal(9, File.ReadAllLines(sProject & "summary.txt.txt").Length)
+        Assert.Contains("cat" & vbTab & "3" & vbTab & "2", File.ReadAllLines(sProject & "pages.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub T6_DomainOperationsListAndWordCounts()
+        Dim sProject As String = s_MakeProject("t6")
+        Dim sLog As String = sProject & "stub.log"
+        Environment.SetEnvironmentVariable("CALVOLOR_STUB_LOG", sLog)
+        RunIndexed(Sub()
+                   frmMakeFullSiteIndex.DefInstance.cmdMakeDomainModelOnly_Click(Nothing, EventArgs.Empty)
+                   mdiMainForm.DefInstance.mnuDomainOperations_Click(Nothing, EventArgs.Empty)
+                   Dim frmDomains As frmDomainOperations = frmDomainOperations.DefInstance
+                   o_Call(frmDomains, "cmdListDomains_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal(3, frmDomains.lstDomains.Items.Count)
+                   frmDomains.lstDomains.SelectedItem = "alpha.test"
+                   frmDomains.cmdFullWordCountSummaryOfDomains_Click(Nothing, EventArgs.Empty)
+               End Sub, "Yes", "Save=" & sProject & "run.txt")
+        Dim sWords() As String = File.ReadAllLines("c:/del_dom_words.txt")
+        Assert.Equal(4, sWords.Length)
+        Assert.Equal(4, File.ReadAllLines(sProject & "run.txtall domains summary.txt").Length)
+    End Sub
+End Class
