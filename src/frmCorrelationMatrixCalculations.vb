@@ -74,7 +74,7 @@ Friend Class frmCorrelationMatrixCalculations
                     ' Drops the last three characters of the matrix name, so "a.txt" becomes
                     ' "a.log.txt".
                     sgDomainCorrelationsLogFileName = Mid(sFirstHrefFileName, 1, Len(sFirstHrefFileName) - 3) & "log.txt"
-                    sDomainNetworksFileName = Mid(sFirstDomainListFileName, 1, InStrRev(sFirstDomainListFileName, "\"))
+                    sDomainNetworksFileName = Mid(sFirstDomainListFileName, 1, InStrRev(Replace(sFirstDomainListFileName, "/", "\"), "\"))
 
                     ' The domains must load before the matrix, because the matrix is sized from
                     ' the domain count.

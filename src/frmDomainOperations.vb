@@ -241,7 +241,7 @@ Partial Friend Class frmDomainOperations
 			MakeNormalisedDomainWordVectorModel(sgProjectDirectory, bMakeMatrix, chkIgnoreWordsInStopList.Checked, CInt(Val(Me.txtMinimumDomainSize.Text)), CInt(Val(Me.txtMinimumDomainsToUseWord.Text)), CInt(Val(Me.txtMinimumDomainsOutToUseWord.Text)), Me.txtDomainID.Text, Me.txtCorrelationID.Text, iTopPercentToAdd, iBottomPercentToAdd, Me.txtDomainNameGroupsList.Text, bIncludeFlawedDomains)
 			Text = "Started " & Format(dtStartTime) & ". Made word vector model. Calculating correlations..."
 			
-			MakeCorrelationMatrix(DefInstance, Me.txtCorrelationFileName.Text, sgProjectDirectory & "\System Files\Domain" & Me.txtDomainID.Text & Me.txtCorrelationID.Text, Me.txtDomainNameGroupsList.Text)
+			MakeCorrelationMatrix(DefInstance, Me.txtCorrelationFileName.Text, sgProjectDirectory & "\System Files\domain" & Me.txtDomainID.Text & Me.txtCorrelationID.Text, Me.txtDomainNameGroupsList.Text)
 			
 			dtEndTime = Now
 			dtEndTimeCorrelation = Now
@@ -416,7 +416,7 @@ Partial Friend Class frmDomainOperations
         ' The index file starts with three Integers: unique word count, total words and maximum
         ' word frequency. It then holds one (word ID, frequency) Integer pair per unique word. The
         ' reads must keep this order.
-        FileOpen(1, sgProjectDirectory & "\" & sSiteName & "\domains0\domainindex" & Format(iDomainIDInSite) & ".bin", OpenMode.Binary, OpenAccess.Read)
+        FileOpen(1, sgProjectDirectory & "\" & sSiteName & "\domains" & txtDomainID.Text & "\domainindex" & Format(iDomainIDInSite) & ".bin", OpenMode.Binary, OpenAccess.Read)
         FileGet(1, iUniqueWordsInDomain)
         FileGet(1, iTotalWordsInDomain)
         FileGet(1, iMaxWordFreq)
@@ -437,7 +437,7 @@ Partial Friend Class frmDomainOperations
         Exit Sub
 
 ErrorHandler:
-        MsgBox("Error opening for input file  " & sgProjectDirectory & "\" & sSiteName & "\domains0\domainindex" & Format(iDomainIDInSite) & ".bin" & vbNewLine & "or for output file " & sSaveFileName)
+        MsgBox("Error opening for input file  " & sgProjectDirectory & "\" & sSiteName & "\domains" & txtDomainID.Text & "\domainindex" & Format(iDomainIDInSite) & ".bin" & vbNewLine & "or for output file " & sSaveFileName)
         ' Either file may not have been opened yet, so errors from closing are ignored.
         On Error Resume Next
         FileClose(2)

@@ -101,7 +101,7 @@ Friend Class frmVectorAnalysis
         Me.Text = "Started " & Format(dteStart, "") & ". Reporting Word Weights For Set..."
         sSystemFilesFolder = sgProjectDirectory & "System Files\"
 
-        sVectorSpaceDataFN = sgProjectDirectory
+        sVectorSpaceDataFN = sgProjectDirectory & "System Files\domain" & frmDomainOperations.DefInstance.txtDomainID.Text & frmDomainOperations.DefInstance.txtCorrelationID.Text
         sFileList = txtSubsetOfDomains.Text
 
         Dim sDNFN As String = sVectorSpaceDataFN & "\Domain list.txt"

@@ -83,7 +83,7 @@ Module modDomainCorrelations
         For iLoop = 1 To igTotalNumberOfDomains
             If igUseDomain(iLoop) Then iToTalDomainsWithSelectedWords = iToTalDomainsWithSelectedWords + 1
         Next iLoop
-        CheckWordsInVocabularyToSeeWhichOnesToIndex(bIgnoreExtendedStopwords, sDataPath & "\System Files\Extended Stopwords.txt", igUseWord, iTopPercentageOfWordsToIgnore, iBottomPercentageOfWordsToIgnore, iMinimumDomainsToUseWord, iMinimumDomainsOutToUseWord, igAdjVocabularyDomainFrequency, igAdjVocabularyCount, iToTalDomainsWithSelectedWords)
+        CheckWordsInVocabularyToSeeWhichOnesToIndex(bIgnoreExtendedStopwords, sDataPath & "\System Files\extended stopwords.txt", igUseWord, iTopPercentageOfWordsToIgnore, iBottomPercentageOfWordsToIgnore, iMinimumDomainsToUseWord, iMinimumDomainsOutToUseWord, igAdjVocabularyDomainFrequency, igAdjVocabularyCount, iToTalDomainsWithSelectedWords)
 
         MakeDomainCorrelationDirectory(sDataPath, sDomainID, sCorrelationID, igUseDomain, igAdjVocabularyDomainFrequency, igUseWord, igAdjVocabularyCount, iTopPercentageOfWordsToIgnore, iBottomPercentageOfWordsToIgnore, bIgnoreExtendedStopwords, iMinimumDomainSize, iMinimumDomainsToUseWord, iMinimumDomainsOutToUseWord)
 
@@ -519,13 +519,13 @@ Module modDomainCorrelations
             iTempD = False
             If iUseDomain(iDomLoop) Then
                 iTempD = True
-                iTempDomainSize = i_LoadDomainWordFrequency(sDataRoot & "\" & sgDomainSiteName(iDomLoop) & "\Domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
+                iTempDomainSize = i_LoadDomainWordFrequency(sDataRoot & "\" & sgDomainSiteName(iDomLoop) & "\domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
                 ' Domains smaller than the minimum are dropped here and then handled like any
                 ' other excluded domain below.
                 If iTempDomainSize < iMinimumDomainSize Then iUseDomain(iDomLoop) = False
             End If
             If Not iUseDomain(iDomLoop) Then
-                If Not iTempD Then iTempDomainSize = i_LoadDomainWordFrequency(sDataRoot & "\" & sgDomainSiteName(iDomLoop) & "\Domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
+                If Not iTempD Then iTempDomainSize = i_LoadDomainWordFrequency(sDataRoot & "\" & sgDomainSiteName(iDomLoop) & "\domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
                 For iWordLoop = 1 To igVocabularyTotal
                     If igWebLogWordFrequency(iWordLoop) > 0 Then
                         ' The domain's contribution is removed so that the adjusted totals
@@ -597,15 +597,11 @@ Module modDomainCorrelations
         Next iTempDomainSize
         FileClose(1)
 
-        FileOpen(1, sCorrelationPath & "\" & "Domain list.txt", OpenMode.Output)
         For iDomLoop = 1 To igTotalNumberOfDomains
             If iUseDomain(iDomLoop) Then
                 iTotalDomainsUsed = iTotalDomainsUsed + 1
-
-                PrintLine(1, sgDomainNameList(iDomLoop) & vbTab & Format(iAdjustedVocabularyDomainFrequency(iDomLoop), "") & vbTab & Format(igVocabularyDomainFrequency(iDomLoop), "") & vbTab & sgDomainSiteName(iDomLoop) & vbTab & Format(igDomainIDInSite(iDomLoop), "") & vbTab & Format(iDomLoop, ""))
             End If
         Next iDomLoop
-        FileClose(1)
 
         'initialise
         ReDim igWebLogWordFrequency(igVocabularyTotal)
@@ -621,6 +617,7 @@ Module modDomainCorrelations
             iWordSpectrumMap(iWordLoop) = iUniqueWordsUsedInDomain
         Next iWordLoop
 
+        FileOpen(3, sCorrelationPath & "\" & "Domain list.txt", OpenMode.Output)
         For iDomLoop = 1 To igTotalNumberOfDomains
             If iUseDomain(iDomLoop) Then
                 ' Files are numbered consecutively over kept domains only, in the same order as
@@ -629,7 +626,7 @@ Module modDomainCorrelations
 
 
                 'get web log word frequency
-                iTempDomainSize = i_LoadDomainWordFrequency(sDataPath & "\" & sgDomainSiteName(iDomLoop) & "\Domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
+                iTempDomainSize = i_LoadDomainWordFrequency(sDataPath & "\" & sgDomainSiteName(iDomLoop) & "\domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
 
                 iTotalUniqueWordsUsed = 0
                 iTotalWordsUsed = 0
@@ -643,6 +640,10 @@ Module modDomainCorrelations
                         End If
                     End If
                 Next iWordLoop
+
+                ' Line k of Domain list.txt: the domain, its used unique and total words (as in the
+                ' header of file k), its site, its ID in the site and its number in the full set.
+                PrintLine(3, sgDomainNameList(iDomLoop) & vbTab & Format(iTotalUniqueWordsUsed, "") & vbTab & Format(iTotalWordsUsed, "") & vbTab & sgDomainSiteName(iDomLoop) & vbTab & Format(igDomainIDInSite(iDomLoop), "") & vbTab & Format(iDomLoop, ""))
 
                 'normalise by domain with MAXIMUM word frequency
                 If iMaxWordVelocity = 0 Then iMaxWordVelocity = 1
@@ -696,6 +697,7 @@ Module modDomainCorrelations
 
             End If 'If iUseDomain(iDomLoop) Then
         Next iDomLoop
+        FileClose(3)
 
     End Sub
 

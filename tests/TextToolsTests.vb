@@ -141,20 +141,78 @@ Public Class TextToolsTests
 
     <Fact>
     Public Sub T6_DomainOperationsListAndWordCounts()
-        Dim sProject As String = s_MakeProject("t6")
-        Dim sLog As String = sProject & "stub.log"
-        Environment.SetEnvironmentVariable("CALVOLOR_STUB_LOG", sLog)
+        Dim sOut As String = s_MakeProject("t6")
+        Environment.SetEnvironmentVariable("CALVOLOR_STUB_LOG", sOut & "stub.log")
         RunIndexed(Sub()
-                   frmMakeFullSiteIndex.DefInstance.cmdMakeDomainModelOnly_Click(Nothing, EventArgs.Empty)
-                   mdiMainForm.DefInstance.mnuDomainOperations_Click(Nothing, EventArgs.Empty)
-                   Dim frmDomains As frmDomainOperations = frmDomainOperations.DefInstance
-                   o_Call(frmDomains, "cmdListDomains_Click", Nothing, EventArgs.Empty)
-                   Assert.Equal(3, frmDomains.lstDomains.Items.Count)
-                   frmDomains.lstDomains.SelectedItem = "alpha.test"
-                   frmDomains.cmdFullWordCountSummaryOfDomains_Click(Nothing, EventArgs.Empty)
-               End Sub, "Yes", "Save=" & sProject & "run.txt")
+                       frmMakeFullSiteIndex.DefInstance.txtDomainID.Text = "1"
+                       frmMakeFullSiteIndex.DefInstance.cmdMakeDomainModelOnly_Click(Nothing, EventArgs.Empty)
+                       mdiMainForm.DefInstance.mnuDomainOperations_Click(Nothing, EventArgs.Empty)
+                       Dim frmDomains As frmDomainOperations = frmDomainOperations.DefInstance
+                       frmDomains.txtDomainID.Text = "1"
+                       o_Call(frmDomains, "cmdListDomains_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal(3, frmDomains.lstDomains.Items.Count)
+                       frmDomains.lstDomains.SelectedItem = "alpha.test"
+                       frmDomains.cmdFullWordCountSummaryOfDomains_Click(Nothing, EventArgs.Empty)
+                   End Sub, "Yes", "Save=" & sOut & "run.txt")
         Dim sWords() As String = File.ReadAllLines("c:/del_dom_words.txt")
-        Assert.Equal(4, sWords.Length)
-        Assert.Equal(4, File.ReadAllLines(sProject & "run.txtall domains summary.txt").Length)
+        Assert.Equal("alpha.test" & vbTab & "Word frequency table for 3 unique words, altogether: 3 max word freq: 1", sWords(0))
+        Assert.Equal({"cat 1", "new 1", "read 1"}, sWords.Skip(1).Select(Function(l) Mid(l, InStr(l, " ") + 1)))
+        Assert.Equal({"Notepad c:\del_dom_words.txt", "Explorer " & sOut}, File.ReadAllLines(sOut & "stub.log"))
+        Assert.Contains(File.ReadAllLines(sOut & "run.txtall domains summary.txt"), Function(l) l.EndsWith(vbTab & "www.alpha.test" & vbTab & "www.alpha.test" & vbTab & "5" & vbTab & "6"))
+    End Sub
+
+    ''' <summary>The domain model, then the correlation matrix from Domain Operations (groups file given).</summary>
+    Private Shared Sub MakeCorrelations(ByVal sOut As String)
+        File.WriteAllText(sOut & "groups.txt", "www.alpha.test" & vbTab & "1" & vbCrLf & "alpha.test" & vbTab & "1" & vbCrLf & "www.beta.test" & vbTab & "2" & vbCrLf)
+        File.WriteAllText(sOut & "System Files/extended stopwords.txt", "sleep" & vbCrLf)
+        frmMakeFullSiteIndex.DefInstance.cmdMakeDomainModelOnly_Click(Nothing, EventArgs.Empty)
+        mdiMainForm.DefInstance.mnuDomainOperations_Click(Nothing, EventArgs.Empty)
+        frmDomainOperations.DefInstance.txtDomainNameGroupsList.Text = sOut & "groups.txt"
+        frmDomainOperations.DefInstance.txtCorrelationFileName.Text = sOut & "corr.txt"
+        o_Call(frmDomainOperations.DefInstance, "cmdMakeCorrelationMatrix_Click", Nothing, EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub T7_CorrelationMatrixOfThreeDomainsAndGroupStatistics()
+        Dim sOut As String = s_MakeProject("t7")
+        RunIndexed(Sub()
+                       MakeCorrelations(sOut)
+                       mdiMainForm.DefInstance.mnuCorrelationMatrixCalculations_Click(Nothing, EventArgs.Empty)
+                       o_Call(frmCorrelationMatrixCalculations.DefInstance, "cmdCalculateGroupInterIntraClusterSimilarityStatistics_Click", Nothing, EventArgs.Empty)
+                   End Sub, "Open=" & sOut & "corr.txt", "Open=" & sOut & "System Files/domain0a 1-1/Domain list.txt", "Open=" & sOut & "groups.txt")
+        Dim sNames() As String = File.ReadAllLines(sOut & "corr.txt.domain names.txt")
+        Dim fMatrix = File.ReadAllLines(sOut & "corr.txt").Select(Function(l) l.TrimEnd(vbTab).Split(vbTab).Select(Function(v) Val(v)).ToArray()).ToArray()
+        Dim iBeta As Integer = Array.IndexOf(sNames, "www.beta.test"), iAlpha As Integer = Array.IndexOf(sNames, "alpha.test")
+        Assert.Equal(3, fMatrix.Length)
+        For i As Integer = 0 To 2
+            Assert.Equal(1.0, fMatrix(i)(i))
+            For j As Integer = 0 To 2
+                Assert.Equal(fMatrix(i)(j), fMatrix(j)(i), 6)
+            Next
+        Next
+        ' Only the two www domains share a word (bicycle)
+        Assert.Equal(0.0, fMatrix(iBeta)(iAlpha))
+        Assert.InRange(fMatrix(iBeta)(3 - iBeta - iAlpha), 0.01, 0.99)
+        ' Line k of Domain list.txt gives the used unique and total words of domain k
+        Assert.Contains(File.ReadAllLines(sOut & "System Files/domain0a 1-1/Domain list.txt"), Function(l) l.StartsWith("www.alpha.test" & vbTab & "4" & vbTab & "5" & vbTab & "www.alpha.test" & vbTab & "1" & vbTab))
+        Assert.Equal(4, File.ReadAllLines(sOut & "corr.group corr.txt").Length)
+        Assert.Equal(File.ReadAllLines(sOut & "corr.group corr.txt"), File.ReadAllLines(sOut & "corr.mgroup corr.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub T8_VectorAnalysisAveragesWordWeightsPerGroup()
+        Dim sOut As String = s_MakeProject("t8")
+        RunIndexed(Sub()
+                       MakeCorrelations(sOut)
+                       mdiMainForm.DefInstance.mnuVectorAnalysis_Click(Nothing, EventArgs.Empty)
+                       frmVectorAnalysis.DefInstance.txtSubsetOfDomains.Text = sOut & "groups.txt"
+                       frmVectorAnalysis.DefInstance.txtResultsFileName.Text = sOut & "weights.txt"
+                       o_Call(frmVectorAnalysis.DefInstance, "cmdReportWordWeightsForSet_Click", Nothing, EventArgs.Empty)
+                   End Sub)
+        Dim sLines() As String = File.ReadAllLines(sOut & "weights.txt")
+        Assert.Equal("Word" & vbTab & "Freq" & vbTab & "Domains" & vbTab & "Gp0(0)" & vbTab & "Gp1(2)" & vbTab & "Gp2(1)", sLines(0))
+        ' dog is only in www.beta.test (group 2), cat only in the alpha domains (group 1)
+        Assert.Matches("^dog\t1\t1\t0\.000000000\t0\.000000000\t0\.[0-9]*[1-9]", sLines.Single(Function(l) l.StartsWith("dog" & vbTab)))
+        Assert.Matches("^cat\t3\t2\t0\.000000000\t0\.[0-9]*[1-9][0-9]*\t0\.000000000$", sLines.Single(Function(l) l.StartsWith("cat" & vbTab)))
     End Sub
 End Class
