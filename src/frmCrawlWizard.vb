@@ -803,7 +803,7 @@ CannotKillDirectory:
             'If there are index files then check if any crawl index is newer than the newest index file
             asSubDirectories = Directory.GetDirectories(sgProjectDirectory, "*.*")
             For Each sgSubDirectory In asSubDirectories
-                sgSubDirectory = Mid(sgSubDirectory, InStrRev(sgSubDirectory, "\") + 1)
+                sgSubDirectory = Mid(sgSubDirectory, InStrRev(Replace(sgSubDirectory, "/", "\"), "\") + 1)
                 ' Folders without index.txt, such as info, make FileDateTime fail. Resume Next
                 ' skips the assignment, so the date from the previous folder is kept.
                 On Error Resume Next

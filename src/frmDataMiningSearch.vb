@@ -263,7 +263,7 @@ Friend Class frmDataMiningSearch
         End If
         sSearchTerm = txtWordsToFind.Text
         StripLeadingAndTrailingWhitespace(sSearchTerm)
-        txtWordsToFind.Text = Replace(txtWordsToFind.Text, "  ", " ")
+        txtWordsToFind.Text = Replace(sSearchTerm, "  ", " ")
 
         If txtWordsToFind.Text = "" Then
             MsgBox("Please enter a word list")
@@ -277,8 +277,7 @@ Friend Class frmDataMiningSearch
         ReDim sWordsToFindArray(iWordCount + 1)
         For i = 0 To iWordCount
             If chkPorterWordStemming.Checked Then
-                sSearchTerm = sSplitWordsToFind(i)
-                PorterAlgorithm(sSearchTerm)
+                PorterAlgorithm(sSplitWordsToFind(i))
             End If
 
 

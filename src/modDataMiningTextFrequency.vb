@@ -25,14 +25,15 @@ Module modDataMiningTextFrequency
             If sThisLine <> "" Then
                 iThisLine = InStr(sThisLine, vbTab)
                  If iThisLine > 0 Then
-                    ' ReDim(n) gives n+1 slots, so the array grows only when it is full. It
-                    ' doubles each time, so after 50001 URLs the upper bound goes to 100000.
-                    If igURLInSiteLastID = iChunkSize Then
+                    ' ReDim(n) gives n+1 slots, so the array grows when a page ID is past its end.
+                    ' It doubles each time, so page ID 50001 takes the upper bound to 100000.
+                    If Val(sThisLine) > iChunkSize Then
                         iChunkSize = iChunkSize * 2
                         ReDim Preserve sgURLInSiteByID(iChunkSize)
                     End If
-                    ' Lines with no tab get no ID.
-                    igURLInSiteLastID = igURLInSiteLastID + 1
+                    ' Lines with no tab get no ID; the URL is stored under the page ID that starts
+                    ' the line, so pages left out of index1.txt leave gaps.
+                    igURLInSiteLastID = Val(sThisLine)
                     sgURLInSiteByID(igURLInSiteLastID) = Mid$(sThisLine, iThisLine + 1)
                  End If
             End If
@@ -174,8 +175,7 @@ Module modDataMiningTextFrequency
 
                         ' A record with page ID 0 and no words gives no row.
                         If iURLID > 0 Or iWordCountForThisURL > 0 Then
-                            ' The URL is looked up by page ID, which takes the Nth tab line of
-                            ' index1.txt as page ID N-1.
+                            ' The URL is looked up by the page ID that starts its index1.txt line.
                             Print(iResultsFileID, Format(iURLID) & vbTab & sgURLInSiteByID(iURLID) & vbTab & Format(iWordCountForThisURL))
                             'If there are any words for the page, output them.
                             For iIndexFile = 1 To iWordListLastID

@@ -215,4 +215,88 @@ Public Class TextToolsTests
         Assert.Matches("^dog\t1\t1\t0\.000000000\t0\.000000000\t0\.[0-9]*[1-9]", sLines.Single(Function(l) l.StartsWith("dog" & vbTab)))
         Assert.Matches("^cat\t3\t2\t0\.000000000\t0\.[0-9]*[1-9][0-9]*\t0\.000000000$", sLines.Single(Function(l) l.StartsWith("cat" & vbTab)))
     End Sub
+
+    <Fact>
+    Public Sub T9_DataMiningMergesExtractsAndCountsWords()
+        Dim sOut As String = s_MakeProject("t9")
+        File.WriteAllText(sOut & "a.txt", "key" & vbTab & "n" & vbCrLf & "k1" & vbTab & "5" & vbCrLf & "k2" & vbTab & "1" & vbCrLf)
+        File.WriteAllText(sOut & "b.txt", "key" & vbTab & "w" & vbCrLf & "k1" & vbTab & "z" & vbCrLf & "k3" & vbTab & "q" & vbCrLf)
+        ' The results files are chosen in Open dialogs, so they exist beforehand
+        For Each sName In {"any.txt", "common.txt", "extract.txt", "words.txt"}
+            File.WriteAllText(sOut & sName, "")
+        Next
+        Dim lShown = RunIndexed(Sub()
+                                    mdiMainForm.DefInstance.mnuDataMiningSearch_Click(Nothing, EventArgs.Empty)
+                                    Dim frmMining As frmDataMiningSearch = frmDataMiningSearch.DefInstance
+                                    o_Call(frmMining, "cmdMergeAnyTwoFiles_Click", Nothing, EventArgs.Empty)
+                                    frmMining.txtFile1Col.Text = "1"
+                                    frmMining.txtFile2Col.Text = "1"
+                                    o_Call(frmMining, "cmdMergeTwoFiles_Click", Nothing, EventArgs.Empty)
+                                    ' Rows whose column 2 is above 1 and whose column 1 is not k3
+                                    frmMining.txtCol1.Text = "2"
+                                    frmMining.txtCol2.Text = "1"
+                                    frmMining.cboCol2.Text = "Not k3"
+                                    frmMining.txtCol3.Text = "0"
+                                    frmMining.txtCol4.Text = "0"
+                                    frmMining.txtCol5.Text = "0"
+                                    o_Call(frmMining, "cmdExtractMatchingData_Click", Nothing, EventArgs.Empty)
+                                    frmMining.txtWordsToFind.Text = "cat bicycle "
+                                    o_Call(frmMining, "cmdMakeWordFrequencyList_Click", Nothing, EventArgs.Empty)
+                                End Sub, "Open=" & sOut & "a.txt", "Open=" & sOut & "b.txt", "Open=" & sOut & "any.txt",
+                                "Open=" & sOut & "a.txt", "Open=" & sOut & "b.txt", "Open=" & sOut & "common.txt",
+                                "Open=" & sOut & "a.txt", "Open=" & sOut & "extract.txt", "OK", "Open=" & sOut & "words.txt", "OK")
+        Assert.Equal({"key" & vbTab & "n", "k1" & vbTab & "5", "k2" & vbTab & "1", "k1" & vbTab & "z", "k3" & vbTab & "q"}, File.ReadAllLines(sOut & "any.txt"))
+        Assert.Equal({"key" & vbTab & "w" & vbTab & "key" & vbTab & "n", "k1" & vbTab & "z" & vbTab & "k1" & vbTab & "5", "k3" & vbTab & "q" & vbTab & vbTab, vbTab & vbTab & "k2" & vbTab & "1"},
+                     File.ReadAllLines(sOut & "common.txt"))
+        Assert.Equal("1 matching lines printed", lShown(8))
+        Assert.Equal({"key" & vbTab & "n", "k1" & vbTab & "5"}, File.ReadAllLines(sOut & "extract.txt"))
+        Dim sWords() As String = File.ReadAllLines(sOut & "words.txt")
+        Assert.Equal("ID" & vbTab & "URL" & vbTab & "Words" & vbTab & "cat" & vbTab & "bicycle", sWords(0))
+        Assert.Equal({"0" & vbTab & "http://www.alpha.test/" & vbTab & "6" & vbTab & "2" & vbTab & "1", "0" & vbTab & "http://www.beta.test/" & vbTab & "3" & vbTab & "0" & vbTab & "1",
+                      "1" & vbTab & "http://www.beta.test/gone.html" & vbTab & "0" & vbTab & "0" & vbTab & "0", "2" & vbTab & "http://alpha.test/news.html" & vbTab & "3" & vbTab & "1" & vbTab & "0"},
+                     sWords.Skip(1).OrderBy(Function(l) l))
+    End Sub
+
+    ''' <summary>The words that indexing takes from a page, as word IDs of a loaded vocabulary.</summary>
+    Private Shared Function s_IndexedWords(ByVal sHTML As String) As String()
+        igWordIDListTotal = 0
+        CountWordsAZorStd(sHTML, INDEX_PAGE_Std)
+        Return Enumerable.Range(1, igWordIDListTotal).Select(Function(i) sgVocabulary(igWordIDList(i))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub WordsComeFromTitleAndBodyTextWithStopWordsPluralsAndStemming()
+        sgVocabulary = {"", "axis", "cat", "class", "color", "dog", "feee", "link", "motor", "my", "red", "tail", "the", "toy", "var"}
+        igVocabularyTotal = sgVocabulary.Length - 1
+        sgStopWords(1) = "and" : sgStopWords(2) = "the" : igTotalStopWords = 2
+        bgBasicStemmingNoPlurals = True : bgPorterWordStemming = False : bgIgnoreWordsContainingNumbers = True
+        bgIgnoreEscapedWords = True : bgNoTripleLetters = False
+        Assert.Equal({"my", "cat", "dog", "toy", "axis", "class", "feee", "link"},
+                     s_IndexedWords("<html><head><title>My Cats</title><style>p {color: red}</style><script>var dogs = 1;</script></head>" &
+                                    "<body><p>Dogs' toys, the (axis) class!</p> 3d &amp; feee" & vbCrLf & "<a href=x>link</a> tail"))
+        bgBasicStemmingNoPlurals = False : bgPorterWordStemming = True : igTotalStopWords = 0
+        Assert.Equal({"motor", "the", "cat"}, s_IndexedWords("<body>Motoring the cats </body>"))
+    End Sub
+
+    <Fact>
+    Public Sub BannedPagesLeaveTheIndexWithTheirLastLine()
+        Dim sCrawl As String = s_NewFolder("banned-index")
+        Dim sLines As New List(Of String)
+        For i As Integer = 0 To 10
+            sLines.Add(i & vbTab & "http://www.alpha.test/p" & i & ".html")
+        Next
+        sLines(9) = "9" & vbTab & "http://www.alpha.test/frog/"
+        sLines(10) = "10" & vbTab & "http://www.alpha.test/frog/ten.html"
+        sLines.Insert(3, "3" & vbTab & "http://www.alpha.test/old3.html")
+        File.WriteAllLines(sCrawl & "index.txt", sLines)
+        File.WriteAllText(sCrawl & "banned.txt", "[alpha.test]" & vbCrLf & "http://www.alpha.test/frog/" & vbCrLf)
+        Ui.Run(Sub()
+                   Dim frmIndex As New frmMakeFullSiteIndex
+                   frmIndex.txtBannedListFileName.Text = sCrawl & "banned.txt"
+                   o_Call(frmIndex, "MakeIndex1FromIndex", sCrawl, "www.alpha.test")
+                   mdiMainForm.DefInstance.Dispose()
+               End Sub)
+        Assert.Equal({sLines(9 + 1), sLines(10 + 1)}, File.ReadAllLines(sCrawl & "index1banned.txt"))
+        Assert.Equal(sLines.Take(9 + 1).Where(Function(l) l <> sLines(3)), File.ReadAllLines(sCrawl & "index1.txt"))
+    End Sub
 End Class
