@@ -112,6 +112,7 @@ Friend Class frmMakeFullSiteIndex
 
     Private Sub MakeDomainModelIndex(ByRef sFolder As String)
 
+        ' Zero makes the domain screens load the new Domain Names.txt before they use it.
         igTotalNumberOfDomains = 0
 
         ReDim igVocabularyDomainFrequency(igVocabularyTotal)
@@ -266,8 +267,6 @@ Friend Class frmMakeFullSiteIndex
             End If
             PrintLine(1, asDomainsDictionary(iIndex))
             PrintLine(DOMAIN_LISTING, asDomainsDictionary(iIndex) & vbTab & sSiteFolderName & vbTab & Format(iIndex, ""))
-
-            igTotalNumberOfDomains = igTotalNumberOfDomains + 1
         Next iIndex
         FileClose(1)
 

@@ -71,14 +71,14 @@ Partial Class mdiMainForm
 		Me.mnuMain.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuFile, Me.mnuGoTo, Me.mnuInfo, Me.mnuAdv})
 		Me.mnuFile.Index = 0
 		Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuExit})
-		Me.mnuFile.MergeType = System.Windows.Forms.MenuMerge.Remove
+		Me.mnuFile.MergeType = System.Windows.Forms.MenuMerge.Add
 		Me.mnuFile.Text = "File"
 		Me.mnuExit.Index = 0
 		Me.mnuExit.MergeType = System.Windows.Forms.MenuMerge.Remove
 		Me.mnuExit.Text = "Exit"
 		Me.mnuGoTo.Index = 1
 		Me.mnuGoTo.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSearchEngine, Me.mnu435345, Me.mnuMakeIndex, Me.mnu999, Me.mnuDataMiningSearch})
-		Me.mnuGoTo.MergeType = System.Windows.Forms.MenuMerge.Remove
+		Me.mnuGoTo.MergeType = System.Windows.Forms.MenuMerge.Add
 		Me.mnuGoTo.Text = "GoTo"
 		Me.mnuSearchEngine.Index = 0
 		Me.mnuSearchEngine.MergeType = System.Windows.Forms.MenuMerge.Remove
@@ -97,7 +97,7 @@ Partial Class mdiMainForm
 		Me.mnuDataMiningSearch.Text = "Data Mining Search"
 		Me.mnuInfo.Index = 2
 		Me.mnuInfo.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuWordCountForAllSites, Me.mnu213, Me.mnuFullWordCountSummaryOfWholeProject, Me.mnuFindWordsContainingSpecifiedText, Me.mnuFullWordCountSummaryOfEachIndividualDomain, Me.mnuSavePageWordFrequencyFile})
-		Me.mnuInfo.MergeType = System.Windows.Forms.MenuMerge.Remove
+		Me.mnuInfo.MergeType = System.Windows.Forms.MenuMerge.Add
 		Me.mnuInfo.Text = "Info"
 		Me.mnuWordCountForAllSites.Index = 0
 		Me.mnuWordCountForAllSites.MergeType = System.Windows.Forms.MenuMerge.Remove
@@ -120,7 +120,7 @@ Partial Class mdiMainForm
 		Me.mnuAdv.Enabled = False
 		Me.mnuAdv.Index = 3
 		Me.mnuAdv.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuDomainOperations, Me.mnu1234, Me.mnuVectorAnalysis, Me.mnuCorrelationMatrixCalculations})
-		Me.mnuAdv.MergeType = System.Windows.Forms.MenuMerge.Remove
+		Me.mnuAdv.MergeType = System.Windows.Forms.MenuMerge.Add
 		Me.mnuAdv.Text = "Advanced Operations"
 		Me.mnuDomainOperations.Index = 0
 		Me.mnuDomainOperations.MergeType = System.Windows.Forms.MenuMerge.Remove

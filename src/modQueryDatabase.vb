@@ -313,7 +313,7 @@ Module modQueryDatabase
                         End If
 
                         For iNextWord = 2 To 9
-                            If EOF(iFileNumber) = False And i + iNextWord < iPageWordCount Then
+                            If EOF(iFileNumber) = False And i + iNextWord - 1 <= iPageWordCount Then
                                 FileGet(iFileNumber, iTempWordID)
                                 sReturnString = sReturnString & " " & sgVocabulary(iTempWordID)
                             End If

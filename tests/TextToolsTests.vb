@@ -101,8 +101,8 @@ Public Class TextToolsTests
                        Assert.Equal(8, sItems.Length)
                        Assert.Equal({"[1] URL: http://www.", "[2] URL: http://www."}, {Left(sItems(0), 20), Left(sItems(4), 20)})
                        Assert.Equal({"alpha.test/", "beta.test/"}, {Mid(sItems(0), 21), Mid(sItems(4), 21)}.OrderBy(Function(x) x))
-                       Assert.Contains("bicycle", sItems(2))
-                       Assert.Contains("bicycle", sItems(6))
+                       ' The phrase: up to three words before the word and eight after it
+                       Assert.Equal({"   alpha cycling bicycle cat cat sleep", "   dog chase bicycle"}, {sItems(2), sItems(6)}.OrderBy(Function(x) x))
                        o_Call(frmSearch, "cmdNext_Click", Nothing, EventArgs.Empty)
                        Assert.Equal("No more results to display!", frmSearch.lstProgress.Items(0))
                        frmSearch.txtStart.Text = "2"
@@ -149,15 +149,15 @@ Public Class TextToolsTests
                        mdiMainForm.DefInstance.mnuDomainOperations_Click(Nothing, EventArgs.Empty)
                        Dim frmDomains As frmDomainOperations = frmDomainOperations.DefInstance
                        frmDomains.txtDomainID.Text = "1"
+                       frmDomains.cmdFullWordCountSummaryOfDomains_Click(Nothing, EventArgs.Empty)
                        o_Call(frmDomains, "cmdListDomains_Click", Nothing, EventArgs.Empty)
                        Assert.Equal(3, frmDomains.lstDomains.Items.Count)
                        frmDomains.lstDomains.SelectedItem = "alpha.test"
-                       frmDomains.cmdFullWordCountSummaryOfDomains_Click(Nothing, EventArgs.Empty)
                    End Sub, "Yes", "Save=" & sOut & "run.txt")
         Dim sWords() As String = File.ReadAllLines("c:/del_dom_words.txt")
         Assert.Equal("alpha.test" & vbTab & "Word frequency table for 3 unique words, altogether: 3 max word freq: 1", sWords(0))
         Assert.Equal({"cat 1", "new 1", "read 1"}, sWords.Skip(1).Select(Function(l) Mid(l, InStr(l, " ") + 1)))
-        Assert.Equal({"Notepad c:\del_dom_words.txt", "Explorer " & sOut}, File.ReadAllLines(sOut & "stub.log"))
+        Assert.Equal({"Explorer " & sOut, "Notepad c:\del_dom_words.txt"}, File.ReadAllLines(sOut & "stub.log"))
         Assert.Contains(File.ReadAllLines(sOut & "run.txtall domains summary.txt"), Function(l) l.EndsWith(vbTab & "www.alpha.test" & vbTab & "www.alpha.test" & vbTab & "5" & vbTab & "6"))
     End Sub
 
