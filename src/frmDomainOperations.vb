@@ -306,6 +306,9 @@ Partial Friend Class frmDomainOperations
 		
 	End Sub
 	
+	' Number of vocabulary words found in each number of domains, from DomainFrequencyAnalysis.
+	Dim igNumberOfDomains() As Integer
+
 	Sub PrintDomainFrequencyAnalysis()
 		Dim iLoop As Integer
 		
@@ -313,7 +316,7 @@ Partial Friend Class frmDomainOperations
 		PrintLine(1, "DomainsContainingWord" & vbTab & "Frequency")
 		
 		For iLoop = 0 To igTotalNumberOfDomains
-			PrintLine(1, Format(iLoop) & vbTab & Format(igVocabularyDomainFrequency(iLoop)))
+			PrintLine(1, Format(iLoop) & vbTab & Format(igNumberOfDomains(iLoop)))
 		Next iLoop
 		
 		FileClose(1)
@@ -328,17 +331,16 @@ Partial Friend Class frmDomainOperations
 	
 	Sub DomainFrequencyAnalysis()
 		
-		Dim iNumberOfDomains() As Integer
 		Dim iThisDomain As Integer
 		Dim iLoop As Integer
 		
 		' Each word's domain frequency is used as an index, so it must lie between 0 and
 		' igTotalNumberOfDomains.
-		ReDim iNumberOfDomains(0 To igTotalNumberOfDomains)
+		ReDim igNumberOfDomains(0 To igTotalNumberOfDomains)
 		
 		For iLoop = 1 To igVocabularyTotal
 			iThisDomain = igVocabularyDomainFrequency(iLoop)
-			iNumberOfDomains(iThisDomain) = iNumberOfDomains(iThisDomain) + 1
+			igNumberOfDomains(iThisDomain) = igNumberOfDomains(iThisDomain) + 1
 		Next iLoop
 		
 	End Sub

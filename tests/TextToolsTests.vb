@@ -153,12 +153,17 @@ Public Class TextToolsTests
                        o_Call(frmDomains, "cmdListDomains_Click", Nothing, EventArgs.Empty)
                        Assert.Equal(3, frmDomains.lstDomains.Items.Count)
                        frmDomains.lstDomains.SelectedItem = "alpha.test"
+                       frmDomains.txtFrequenciesFileName.Text = sOut & "freq_"
+                       o_Call(frmDomains, "cmdWordFrequencyAnalysis_Click", Nothing, EventArgs.Empty)
                    End Sub, "Yes", "Save=" & sOut & "run.txt")
         Dim sWords() As String = File.ReadAllLines("c:/del_dom_words.txt")
         Assert.Equal("alpha.test" & vbTab & "Word frequency table for 3 unique words, altogether: 3 max word freq: 1", sWords(0))
         Assert.Equal({"cat 1", "new 1", "read 1"}, sWords.Skip(1).Select(Function(l) Mid(l, InStr(l, " ") + 1)))
         Assert.Equal({"Explorer " & sOut, "Notepad c:\del_dom_words.txt"}, File.ReadAllLines(sOut & "stub.log"))
         Assert.Contains(File.ReadAllLines(sOut & "run.txtall domains summary.txt"), Function(l) l.EndsWith(vbTab & "www.alpha.test" & vbTab & "www.alpha.test" & vbTab & "5" & vbTab & "6"))
+        ' Seven words are in one domain, bicycle and cat in two
+        Assert.Equal({"DomainsContainingWord" & vbTab & "Frequency", "0" & vbTab & "0", "1" & vbTab & "7", "2" & vbTab & "2", "3" & vbTab & "0"},
+                     File.ReadAllLines(sOut & "freq_domains.txt"))
     End Sub
 
     ''' <summary>The domain model, then the correlation matrix from Domain Operations (groups file given).</summary>
