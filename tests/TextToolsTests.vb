@@ -271,7 +271,7 @@ Public Class TextToolsTests
 
     <Fact>
     Public Sub WordsComeFromTitleAndBodyTextWithStopWordsPluralsAndStemming()
-        sgVocabulary = {"", "axis", "cat", "class", "color", "dog", "feee", "link", "motor", "my", "red", "tail", "the", "toy", "var"}
+        sgVocabulary = {"", "&amp;", "3d", "axis", "cat", "class", "color", "dog", "feee", "link", "motor", "my", "red", "tail", "the", "toy", "var"}
         igVocabularyTotal = sgVocabulary.Length - 1
         sgStopWords(1) = "and" : sgStopWords(2) = "the" : igTotalStopWords = 2
         bgBasicStemmingNoPlurals = True : bgPorterWordStemming = False : bgIgnoreWordsContainingNumbers = True
@@ -288,10 +288,9 @@ Public Class TextToolsTests
         Dim sCrawl As String = s_NewFolder("banned-index")
         Dim sLines As New List(Of String)
         For i As Integer = 0 To 10
-            sLines.Add(i & vbTab & "http://www.alpha.test/p" & i & ".html")
+            sLines.Add(i & vbTab & "http://www.alpha.test/" & If(i < 9, "p" & i & ".html", "frog/" & i & ".html"))
         Next
-        sLines(9) = "9" & vbTab & "http://www.alpha.test/frog/"
-        sLines(10) = "10" & vbTab & "http://www.alpha.test/frog/ten.html"
+        ' A page with two lines in index.txt is written with its last one
         sLines.Insert(3, "3" & vbTab & "http://www.alpha.test/old3.html")
         File.WriteAllLines(sCrawl & "index.txt", sLines)
         File.WriteAllText(sCrawl & "banned.txt", "[alpha.test]" & vbCrLf & "http://www.alpha.test/frog/" & vbCrLf)
@@ -301,7 +300,7 @@ Public Class TextToolsTests
                    o_Call(frmIndex, "MakeIndex1FromIndex", sCrawl, "www.alpha.test")
                    mdiMainForm.DefInstance.Dispose()
                End Sub)
-        Assert.Equal({sLines(9 + 1), sLines(10 + 1)}, File.ReadAllLines(sCrawl & "index1banned.txt"))
-        Assert.Equal(sLines.Take(9 + 1).Where(Function(l) l <> sLines(3)), File.ReadAllLines(sCrawl & "index1.txt"))
+        Assert.Equal(sLines.Where(Function(l) l.Contains("/frog/")), File.ReadAllLines(sCrawl & "index1banned.txt"))
+        Assert.Equal(sLines.Where(Function(l) Not l.Contains("/frog/") And Not l.Contains("old3")), File.ReadAllLines(sCrawl & "index1.txt"))
     End Sub
 End Class
