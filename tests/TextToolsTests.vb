@@ -63,6 +63,9 @@ Public Class TextToolsTests
                               aBody()
                           Finally
                               mdiMainForm.DefInstance.Dispose()
+                              ' The search engine keeps its crawl folders in the link tools' site names,
+                              ' which no session of the program reaches after the text tools.
+                              Array.Clear(sgSiteName, 0, sgSiteName.Length)
                           End Try
                       End Sub, sAnswers)
     End Function
