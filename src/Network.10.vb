@@ -164,25 +164,27 @@ Partial Public Class Network
         Next iNode
     End Sub
 
-    Private Sub mnuColourAllNodesMatchingText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuColourAllNodesMatchingText.Click
+    ''' <summary>
+    ''' Selects the nodes matching the text that the user gives, makes the change to the selected
+    ''' nodes when there are any, then leaves no node selected.
+    ''' </summary>
+    Private Sub ChangeNodesMatchingText(ByVal ehChangeSelectedNodes As EventHandler)
         SelectNodesMatchingText(InputBox("Enter text to find in node descriptions (e.g. a web site domain name)"))
-        If i_NodesSelected() > 0 Then mnuChangeColour_Click(sender, e)
+        If i_NodesSelected() > 0 Then ehChangeSelectedNodes(Nothing, EventArgs.Empty)
         UnselectAllNodes()
         Me.Invalidate()
+    End Sub
+
+    Private Sub mnuColourAllNodesMatchingText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuColourAllNodesMatchingText.Click
+        ChangeNodesMatchingText(AddressOf mnuChangeColour_Click)
     End Sub
 
     Private Sub mnuColourBordersOfAllNodesMatchingText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuColourBordersOfAllNodesMatchingText.Click
-        SelectNodesMatchingText(InputBox("Enter text to find in node descriptions (e.g. a web site domain name)"))
-        If i_NodesSelected() > 0 Then mnuChangeBorderColours_Click(sender, e)
-        UnselectAllNodes()
-        Me.Invalidate()
+        ChangeNodesMatchingText(AddressOf mnuChangeBorderColours_Click)
     End Sub
 
     Private Sub mnuResizeBorderOfAllNodesMatchingText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuResizeBorderOfAllNodesMatchingText.Click
-        SelectNodesMatchingText(InputBox("Enter text to find in node descriptions (e.g. a web site domain name)"))
-        If i_NodesSelected() > 0 Then mnuChangeBorderWidthOfSelectedNodes_Click(sender, e)
-        UnselectAllNodes()
-        Me.Invalidate()
+        ChangeNodesMatchingText(AddressOf mnuChangeBorderWidthOfSelectedNodes_Click)
     End Sub
 
     Private Sub mnuChangeBorderColours_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeBorderColours.Click

@@ -240,35 +240,29 @@ Module modPorter
     End Sub
 
     Private Sub PorterAlgorithmStep2(ByRef sWord As String)
-        On Error Resume Next
-
-        Dim i As Integer
-        Dim s As String
-
-        ' As in step 4, the first ending found stops the loop even when the measure test fails.
-        For i = 0 To 20
-            If b_WordEndsWith(sWord, step2(i, 0)) Then
-                s = s_TrimWordEnd(sWord, Len(step2(i, 0)))
-                If i_VowelConsontantSwapCountMeasure(s) > 0 Then
-                    sWord = s & step2(i, 1)
-                End If
-                Exit For
-            End If
-        Next i
-
+        ReplaceEndingIfMeasureAboveZero(sWord, step2)
     End Sub
 
     Private Sub PorterAlgorithmStep3(ByRef sWord As String)
+        ReplaceEndingIfMeasureAboveZero(sWord, step3)
+    End Sub
+
+    ''' <summary>
+    ''' Steps 2 and 3: the first ending of the table that the word has is replaced when the rest
+    ''' of the word has measure above 0. As in step 4, the first ending found stops the loop even
+    ''' when the measure test fails.
+    ''' </summary>
+    Private Sub ReplaceEndingIfMeasureAboveZero(ByRef sWord As String, ByRef sTable(,) As String)
         On Error Resume Next
 
         Dim i As Integer
         Dim s As String
 
-        For i = 0 To 6
-            If b_WordEndsWith(sWord, step3(i, 0)) Then
-                s = s_TrimWordEnd(sWord, Len(step3(i, 0)))
+        For i = 0 To UBound(sTable, 1)
+            If b_WordEndsWith(sWord, sTable(i, 0)) Then
+                s = s_TrimWordEnd(sWord, Len(sTable(i, 0)))
                 If i_VowelConsontantSwapCountMeasure(s) > 0 Then
-                    sWord = s & step3(i, 1)
+                    sWord = s & sTable(i, 1)
                 End If
                 Exit For
             End If
