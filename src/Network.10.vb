@@ -70,9 +70,7 @@ Partial Public Class Network
         ' Val gives 0 for Cancel or text, and a depth below 1 downloads nothing.
         Dim iDepth As Integer = CInt(Val(InputBox("How many levels of links to crawl from the selected node(s)?", , "2")))
         If iDepth < 1 Then Exit Sub
-        Dim sURLMustContain As String = InputBox("Only add links containing this text (leave blank for all links)")
-        Dim sURLMustNotContain As String = InputBox("Do not add links containing this text (leave blank to add all)")
-        DownloadSelectedNodes(iDepth, sURLMustContain, sURLMustNotContain)
+        DownloadSelectedNodes(iDepth, "", "")
         ShowGraphInfo()
     End Sub
 

@@ -278,9 +278,9 @@ Partial Public Class Network
             ' QUICKER THAN KEEPING A RUNNING TOTAL
             iNodeCount = iNodeCount - iInformationalNodes
 
-            ' Arrowheads are turned off only for an *Edges section; *Arcs and matrix files, and
-            ' files of vertices only, keep them.
-            If sLine Is Nothing OrElse sLine.IndexOf("*Edges") < 0 Then
+            ' Arrowheads are turned off only for an *Edges section; *Arcs and matrix files keep
+            ' them.
+            If sLine.IndexOf("*Edges") < 0 Then
                 bArrows = True
             Else
                 bArrows = False

@@ -4,7 +4,8 @@ Module TLDs
     ' country names, plus guesses of a country TLD for sites under generic TLDs.
 
     ' ISO 3166-1 alpha-2 codes as "code|Name" pairs separated by ";", with the usual ccTLD
-    ' exceptions: "uk" (ISO GB, "gb" is kept too), "eu" and "ac". Names must not hold "," or ";".
+    ' exceptions: "uk" (ISO GB, "gb" is kept too, after it so that estimates give "uk"), "eu" and
+    ' "ac". Names must not hold "|" or ";".
     Private Const COUNTRY_DATA As String = _
         "ac|Ascension Island;ad|Andorra;ae|United Arab Emirates;af|Afghanistan;ag|Antigua and Barbuda;" & _
         "ai|Anguilla;al|Albania;am|Armenia;ao|Angola;aq|Antarctica;ar|Argentina;as|American Samoa;" & _
@@ -18,7 +19,7 @@ Module TLDs
         "de|Germany;dj|Djibouti;dk|Denmark;dm|Dominica;do|Dominican Republic;dz|Algeria;ec|Ecuador;" & _
         "ee|Estonia;eg|Egypt;eh|Western Sahara;er|Eritrea;es|Spain;et|Ethiopia;eu|European Union;" & _
         "fi|Finland;fj|Fiji;fk|Falkland Islands;fm|Micronesia;fo|Faroe Islands;fr|France;ga|Gabon;" & _
-        "gb|United Kingdom;gd|Grenada;ge|Georgia;gf|French Guiana;gg|Guernsey;gh|Ghana;gi|Gibraltar;" & _
+        "gd|Grenada;ge|Georgia;gf|French Guiana;gg|Guernsey;gh|Ghana;gi|Gibraltar;" & _
         "gl|Greenland;gm|Gambia;gn|Guinea;gp|Guadeloupe;gq|Equatorial Guinea;gr|Greece;" & _
         "gs|South Georgia and the South Sandwich Islands;gt|Guatemala;gu|Guam;gw|Guinea-Bissau;" & _
         "gy|Guyana;hk|Hong Kong;hm|Heard Island and McDonald Islands;hn|Honduras;hr|Croatia;ht|Haiti;" & _
@@ -42,31 +43,16 @@ Module TLDs
         "sv|El Salvador;sx|Sint Maarten;sy|Syria;sz|Eswatini;tc|Turks and Caicos Islands;td|Chad;" & _
         "tf|French Southern Territories;tg|Togo;th|Thailand;tj|Tajikistan;tk|Tokelau;tl|Timor-Leste;" & _
         "tm|Turkmenistan;tn|Tunisia;to|Tonga;tr|Turkey;tt|Trinidad and Tobago;tv|Tuvalu;tw|Taiwan;" & _
-        "tz|Tanzania;ua|Ukraine;ug|Uganda;uk|United Kingdom;um|United States Minor Outlying Islands;" & _
+        "tz|Tanzania;ua|Ukraine;ug|Uganda;uk|United Kingdom;gb|United Kingdom;" & _
+        "um|United States Minor Outlying Islands;" & _
         "us|United States;uy|Uruguay;uz|Uzbekistan;va|Vatican City;" & _
         "vc|Saint Vincent and the Grenadines;ve|Venezuela;vg|British Virgin Islands;" & _
         "vi|US Virgin Islands;vn|Vietnam;vu|Vanuatu;wf|Wallis and Futuna;ws|Samoa;ye|Yemen;" & _
         "yt|Mayotte;za|South Africa;zm|Zambia;zw|Zimbabwe"
 
-    ' Extra place words for the estimates, as "code|word,word" groups. Words shorter than five
-    ' letters are ignored, as for country names. The US states guard against "india", "mexico" and
-    ' "jersey" hits, and "newsouthwales" against "wales".
-    Private Const PLACE_WORDS As String = _
-        "uk|unitedkingdom,greatbritain,britain,british,england,scotland,wales,northernireland," & _
-        "london,manchester,edinburgh;fr|paris,french;de|german,deutsch,berlin,munich;" & _
-        "ca|canadian,toronto,montreal,vancouver;au|sydney,melbourne,newsouthwales;" & _
-        "in|delhi,mumbai,bangalore;cn|chinese,beijing,shanghai;jp|tokyo,osaka;kr|korea,seoul;" & _
-        "es|spanish,espana,madrid,barcelona;it|italian,milan;nl|dutch,holland,amsterdam;ru|moscow;" & _
-        "ie|irish,dublin;mx|mexican;br|brasil,saopaulo;ch|swiss,zurich,geneva;at|vienna;" & _
-        "se|swedish,stockholm;dk|danish,copenhagen;gr|greek,athens;tr|turkish,istanbul;" & _
-        "eg|cairo;za|johannesburg,capetown;ng|lagos;nz|auckland;ar|buenosaires;id|jakarta;" & _
-        "th|bangkok;ae|dubai;il|telaviv;pt|lisbon;be|brussels;cz|czech,prague;" & _
-        "us|newyork,california,texas,indiana,newmexico,newjersey"
-
-    ' Rows of (code, country name), and rows of (code, lower case key) for the estimates, with
-    ' the place words ahead of the country names.
+    ' Rows of (code, country name), and rows of (code, lower case key) for the estimates.
     Private ReadOnly sgCountry(,) As String = s_SplitTable(COUNTRY_DATA, False)
-    Private ReadOnly sgPlaceKey(,) As String = s_SplitTable(PLACE_WORDS & ";" & COUNTRY_DATA, True)
+    Private ReadOnly sgPlaceKey(,) As String = s_SplitTable(COUNTRY_DATA, True)
 
     ''' <summary>
     ''' Returns the country name for a country-code TLD given without its dot, so "uk" gives
@@ -84,9 +70,8 @@ Module TLDs
 
     ''' <summary>
     ''' Guesses a country TLD, without its dot, for a URL under .com, .net, .org, .info or .name
-    ''' from place words in its host and path: a country name from the table with spaces, hyphens
-    ''' and apostrophes removed (five letters or more), or one of a short list of cities and
-    ''' adjectives. Case is ignored. The match starting earliest in the URL wins, and on a tie the
+    ''' from a country name of the table in its host and path, with spaces, hyphens and
+    ''' apostrophes removed (five letters or more). Case is ignored. The match starting earliest in the URL wins, and on a tie the
     ''' longer one, so "nigeria" beats "niger". Returns "" when nothing matches.
     ''' </summary>
     Public Function s_EstimateTLDFromGenericURL(ByVal sURL As String) As String
@@ -122,8 +107,8 @@ Module TLDs
 
     ''' <summary>
     ''' Splits "code|text" pairs separated by ";" into rows of (code, text). With bKeys, the text
-    ''' is split at "," and each part becomes its own row, lower case with spaces, hyphens and
-    ''' apostrophes removed; parts shorter than five letters are dropped.
+    ''' is made lower case with spaces, hyphens and apostrophes removed, and texts shorter than
+    ''' five letters are dropped.
     ''' </summary>
     Private Function s_SplitTable(ByVal sData As String, ByVal bKeys As Boolean) As String(,)
         Dim i As Integer
@@ -131,17 +116,10 @@ Module TLDs
         Dim sCodes As New List(Of String), sTexts As New List(Of String)
         For Each sEntry As String In sData.Split(";"c)
             sPair = sEntry.Split("|"c)
-            If bKeys Then
-                For Each sWord As String In sPair(1).Split(","c)
-                    sKey = LCase(sWord).Replace(" ", "").Replace("-", "").Replace("'", "")
-                    If Len(sKey) >= 5 Then
-                        sCodes.Add(sPair(0))
-                        sTexts.Add(sKey)
-                    End If
-                Next sWord
-            Else
+            sKey = If(bKeys, LCase(sPair(1)).Replace(" ", "").Replace("-", "").Replace("'", ""), sPair(1))
+            If Not bKeys OrElse Len(sKey) >= 5 Then
                 sCodes.Add(sPair(0))
-                sTexts.Add(sPair(1))
+                sTexts.Add(sKey)
             End If
         Next sEntry
         Dim sTable(sCodes.Count - 1, 1) As String

@@ -148,7 +148,7 @@ Public Class LinkToolsTests
         Dim sData As String = s_MakeProject("l2")
         Dim sInfo As String = sData & "proj\info\"
         Dim sLog As String = s_NewLog("l2")
-        sgExcelLocation = Path.Combine(PlatformTests.s_StubsFolder(), "excel") & " "
+        sgExcelLocation = Path.Combine(s_StubsFolder(), "excel") & " "
         Ui.Run(Sub()
                    Dim frmTools = frm_OpenTools(sData)
                    frmTools.lstMainReports.SelectedItem = "site interlinking"
@@ -188,7 +188,7 @@ Public Class LinkToolsTests
         Dim sData As String = s_MakeProject("l3")
         Dim sNets As String = sData & "proj\info\known\file\"
         Dim sLog As String = s_NewLog("l3")
-        sgPajekLocation = Path.Combine(PlatformTests.s_StubsFolder(), "pajek")
+        sgPajekLocation = Path.Combine(s_StubsFolder(), "pajek")
         Ui.Run(Sub()
                    Dim frmTools = frm_OpenTools(sData)
                    Click(frmTools, "cmdCalculatePajekMatrices_Click")
@@ -305,8 +305,8 @@ Public Class LinkToolsTests
     <Fact>
     Public Sub L9_ProgramLocationsSavedToTheIniFileAndUsed()
         Dim sData As String = s_MakeProject("l9")
-        Dim sPajek As String = Path.Combine(PlatformTests.s_StubsFolder(), "pajek")
-        Dim sExcel As String = Path.Combine(PlatformTests.s_StubsFolder(), "excel")
+        Dim sPajek As String = Path.Combine(s_StubsFolder(), "pajek")
+        Dim sExcel As String = Path.Combine(s_StubsFolder(), "excel")
         Dim sLog As String = s_NewLog("l9")
         sgPajekLocation = "C:\Program Files\Pajek\Pajek.exe"
         sgProgramLocation = s_NewFolder("l9-program")

@@ -278,7 +278,7 @@ Public Class NetworkTests
                                 o_Call(frmNet, "mnuReplaceURLsWithTLDs_Click", Nothing, EventArgs.Empty)
                                 Assert.Equal({"uk" & vbTab & "Alpha", "de" & vbTab & "Beta", "com" & vbTab, "uk" & vbTab, "fr" & vbTab}, s_Names(frmNet).Skip(1).Take(5).ToArray())
                                 frmNet.Dispose()
-                            End Sub, "Open=" & sNet, "OK=www.paris-hotels.com", "OK", "OK=4", "Yes", "OK=4", "No")
+                            End Sub, "Open=" & sNet, "OK=www.france-hotels.com", "OK", "OK=4", "Yes", "OK=4", "No")
         Assert.Equal("1 TLD replacements made.", lShown(2))
     End Sub
 
@@ -298,20 +298,24 @@ Public Class NetworkTests
                        o_Call(frmNet, "mnuDeleteWholeNetwork_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuSelectAllNodes_Click", Nothing, EventArgs.Empty)
+                       o_Call(frmNet, "mnuDownloadSelectedNode_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal({sHost & "home.html", sHost & "a.html", sHost & "b.html"}, s_Names(frmNet).Skip(1).Take(frmNet.igNodeCount).ToArray())
+                       Assert.Equal(2, frmNet.igArrowCount)
+                       o_Call(frmNet, "mnuSelectNodesMatchingText_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuDownloadSelectedNodes_Click", Nothing, EventArgs.Empty)
-                       Assert.Equal({sHost & "home.html", sHost & "a.html", sHost & "c.html"}, s_Names(frmNet).Skip(1).Take(frmNet.igNodeCount).ToArray())
-                       Assert.Equal(3, frmNet.igArrowCount)
+                       Assert.Equal(sHost & "c.html", s_Names(frmNet)(4))
+                       Assert.Equal(4, frmNet.igArrowCount)
                        o_Call(frmNet, "mnuGetLabelsForNodesFromWebPageTitles_Click", Nothing, EventArgs.Empty)
-                       Assert.Equal({sHost & "home.html" & vbTab & "Alpha Research Group", sHost & "a.html" & vbTab & "Papers", sHost & "c.html"}, s_Names(frmNet).Skip(1).Take(3).ToArray())
+                       Assert.Equal({sHost & "home.html" & vbTab & "Alpha Research Group", sHost & "a.html" & vbTab & "Papers", sHost & "b.html"}, s_Names(frmNet).Skip(1).Take(3).ToArray())
                        o_Call(frmNet, "mnuVisitWebPageOfOneSelectedNode_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuDeletePopularSearchEnginesStats_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuNamePopularSites_Click", Nothing, EventArgs.Empty)
-                       Assert.Equal({sHost & "c.html", "news.bbc.co.uk" & vbTab & "BBC News"}, s_Names(frmNet).Skip(3).Take(frmNet.igNodeCount - 2).ToArray())
+                       Assert.Equal({sHost & "c.html", "news.bbc.co.uk" & vbTab & "BBC News"}, s_Names(frmNet).Skip(4).Take(frmNet.igNodeCount - 3).ToArray())
                        frmNet.Dispose()
-                   End Sub, "Yes", "OK=" & sHost & "home.html", "OK=2", "OK", "OK=b.html", "OK=www.google.com", "OK=news.bbc.co.uk")
-            Assert.Equal("Explorer " & site.sgRoot & "home.html", File.ReadAllText(sLog).Trim())
+                   End Sub, "Yes", "OK=" & sHost & "home.html", "OK=a.html", "OK=2", "OK=www.google.com", "OK=news.bbc.co.uk")
+            Assert.Equal("Explorer " & site.sgRoot & "a.html", File.ReadAllText(sLog).Trim())
         End Using
     End Sub
 
@@ -355,17 +359,13 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
-    Public Sub LoaderReadsVerticesArcsEdgesAndMatrixAndRefusesOtherFiles()
+    Public Sub LoaderReadsMatrixAndRefusesOtherFiles()
         Dim sFolder As String = s_NewFolder("net-rules")
-        Dim sOnlyNodes As String = s_Write(sFolder, "nodes.net", "*Vertices 3" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "3 ""c""" & vbCrLf)
         Dim sMatrix As String = s_Write(sFolder, "matrix.net", "*Vertices 3" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "3 ""c""" & vbCrLf &
                                         "*Matrix" & vbCrLf & "0 2 0" & vbCrLf & "0 0 1" & vbCrLf & "1 0 0" & vbCrLf)
         Dim sBad As String = s_Write(sFolder, "bad.net", "Nodes 3" & vbCrLf & "1 2" & vbCrLf)
         Dim lShown = Ui.Run(Sub()
                                 Dim frmNet As Network = frm_Loaded()
-                                Assert.Equal(3, frmNet.igNodeCount)
-                                Assert.Equal(0, frmNet.igArrowCount)
-                                o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
                                 Assert.Equal(3, frmNet.igArrowCount)
                                 Dim iSource() As Integer = o_Field(frmNet, "igArrowSource")
                                 Dim iTarget() As Integer = o_Field(frmNet, "igArrowTarget")
@@ -373,7 +373,7 @@ Public Class NetworkTests
                                 Assert.Equal({"1>2:2", "2>3:1", "3>1:1"}, Enumerable.Range(1, 3).Select(Function(i) iSource(i) & ">" & iTarget(i) & ":" & fWidth(i)).ToArray())
                                 o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
                                 frmNet.Dispose()
-                            End Sub, "Open=" & sOnlyNodes, "Open=" & sMatrix, "Open=" & sBad)
+                            End Sub, "Open=" & sMatrix, "Open=" & sBad)
         Assert.Equal("Cannot process this type of Pajek Matrix or file error, sorry!", lShown.Last())
     End Sub
 End Class

@@ -65,6 +65,11 @@ Public Module Ui
         Return sFolder & "/"
     End Function
 
+    ''' <summary>The stand-ins folder of the checkout.</summary>
+    Public Function s_StubsFolder() As String
+        Return IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs"))
+    End Function
+
     ''' <summary>Calls a member that the form or module keeps private, as its event would.</summary>
     Public Function o_Call(ByVal oTarget As Object, ByVal sMethod As String, ByVal ParamArray oArgs() As Object) As Object
         Dim tType As Type = If(TypeOf oTarget Is Type, CType(oTarget, Type), oTarget.GetType())

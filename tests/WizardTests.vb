@@ -32,7 +32,7 @@ Public Class WizardTests
     <Fact>
     Public Sub W1FirstUseWritesIniBesideProgramAndRefusesBadEmail()
         Dim sProgram As String = s_NewFolder("w1")
-        Dim sStubs As String = PlatformTests.s_StubsFolder()
+        Dim sStubs As String = s_StubsFolder()
         Dim lShown = Ui.Run(Sub()
                                 Dim frmWizard As New frmCrawlWizard
                                 frmWizard.Show()
