@@ -258,9 +258,21 @@ Partial Public Class Network
         '==============================================================
 
         If Sort.b_ListIsSortedAscending(igArrowSource, 1, igArrowCount) = False Then
-            ' Only the source order is tested before sorting. The target and width arrays are
-            ' passed in with it.
-            Call Sort.QuickSortNumbersWith2NumbersAscending(igArrowSource, igArrowTarget, fgArrowWidth, 1, igArrowCount)
+            ' Only the source order is tested before sorting. The target array and each arrow's old
+            ' position are sorted with it, and the widths and colours are then taken from the old
+            ' positions.
+            Dim iOldPosition(igArrowCount) As Integer
+            Dim fWidth() As Single = CType(fgArrowWidth.Clone(), Single())
+            Dim cColor() As Color = CType(cgArrowColor.Clone(), Color())
+            Dim I As Integer
+            For I = 1 To igArrowCount
+                iOldPosition(I) = I
+            Next I
+            Call Sort.QuickSortNumbersWith2NumbersAscending(igArrowSource, igArrowTarget, iOldPosition, 1, igArrowCount)
+            For I = 1 To igArrowCount
+                fgArrowWidth(I) = fWidth(iOldPosition(I))
+                cgArrowColor(I) = cColor(iOldPosition(I))
+            Next I
         End If
 
     End Sub

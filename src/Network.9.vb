@@ -136,8 +136,9 @@ Partial Public Class Network
             "Community identification parameters", "2")), Integer)
 
         Call SortArrowsBySourceNodeIfNecessary()
+        ' The search sorts the arrow lists it is given, so it gets copies of the window's lists.
         Call GSAE.IdentifyCommunityFromSeed( _
-            i_SelectedNode(), igArrowSource, igArrowTarget, igArrowCount, igNodeCount, _
+            i_SelectedNode(), CType(igArrowSource.Clone(), Integer()), CType(igArrowTarget.Clone(), Integer()), igArrowCount, igNodeCount, _
             iReply, iNodeIDs, iNumReplyNodes)
 
         ' Found nodes are added to the selection. The seed and any other selected nodes stay
@@ -202,8 +203,9 @@ Partial Public Class Network
 
         ' K here is the node count plus the arrow count instead of a typed value. That is at least
         ' as large as any count this network has.
+        ' The search sorts the arrow lists it is given, so it gets copies of the window's lists.
         Call GSAE.IdentifyCommunityFromSeed( _
-            i_SelectedNode(), igArrowSource, igArrowTarget, igArrowCount, igNodeCount, _
+            i_SelectedNode(), CType(igArrowSource.Clone(), Integer()), CType(igArrowTarget.Clone(), Integer()), igArrowCount, igNodeCount, _
             igNodeCount + igArrowCount, iNodeIDs, iNumReplyNodes)
 
         For i = 1 To iNumReplyNodes
@@ -284,7 +286,7 @@ Partial Public Class Network
 
         Call SortArrowsBySourceNodeIfNecessary()
 
-        ' Capacity for the worst case, in which every existing arrow gets a reverse. The three
+        ' Capacity for the worst case, in which every existing arrow gets a reverse. The four
         ' arrays must grow together.
         If UBound(igArrowSource) <= (igArrowCount * 2) Then _
             ReDim Preserve igArrowSource(igArrowCount * 2)
@@ -292,6 +294,8 @@ Partial Public Class Network
             ReDim Preserve igArrowTarget(igArrowCount * 2)
         If UBound(fgArrowWidth) <= (igArrowCount * 2) Then _
             ReDim Preserve fgArrowWidth(igArrowCount * 2)
+        If UBound(cgArrowColor) <= (igArrowCount * 2) Then _
+            ReDim Preserve cgArrowColor(igArrowCount * 2)
 
         ' Only the arrows present before this pass are scanned and reversed. Arrows appended in
         ' the loop are never checked or reversed again.
@@ -318,8 +322,9 @@ Partial Public Class Network
                 igArrowCount += 1
                 igArrowSource(igArrowCount) = iOldEnd
                 igArrowTarget(igArrowCount) = iOldStart
-                ' The reverse arrow takes the width of the arrow it mirrors.
+                ' The reverse arrow takes the width and colour of the arrow it mirrors.
                 fgArrowWidth(igArrowCount) = fgArrowWidth(iArrowNumber)
+                cgArrowColor(igArrowCount) = cgArrowColor(iArrowNumber)
             End If
         Next iArrowNumber
 

@@ -131,6 +131,15 @@ Public Class NetworkTests
                End Sub, "Open=" & sNet)
     End Sub
 
+    ''' <summary>Each arrow as "source>target width colour".</summary>
+    Private Shared Function s_Arrows(ByVal frmNet As Network) As String()
+        Dim iSource() As Integer = o_Field(frmNet, "igArrowSource")
+        Dim iTarget() As Integer = o_Field(frmNet, "igArrowTarget")
+        Dim fWidth() As Single = o_Field(frmNet, "fgArrowWidth")
+        Dim cArrow() As Color = o_Field(frmNet, "cgArrowColor")
+        Return Enumerable.Range(1, frmNet.igArrowCount).Select(Function(i) iSource(i) & ">" & iTarget(i) & " " & fWidth(i) & " " & cArrow(i).Name).ToArray()
+    End Function
+
     <Fact>
     Public Sub N4_NodeMenusSelectColourReshapeRenameAndAddNodes()
         Dim sNet As String = s_Write(s_NewFolder("net-nodes"), "sites.net", sSmallNet)
@@ -165,16 +174,23 @@ Public Class NetworkTests
                                 Assert.Equal(5, frmNet.igNodeCount)
                                 Assert.Equal({"www.epsilon.org", "Universities"}, s_Names(frmNet).Skip(5).Take(2).ToArray())
                                 Assert.Equal(1, o_Field(frmNet, "igInformationalNodes"))
+                                Dim cArrow() As Color = o_Field(frmNet, "cgArrowColor")
+                                cArrow(3) = Color.Crimson
+                                Array.Clear(bSelected, 0, bSelected.Length)
+                                bSelected(1) = True
+                                o_Call(frmNet, "mnuSelectAllReachableNodes_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal(4, bSelected.Count(Function(b) b))
+                                Assert.Equal({"1>2 1 Silver", "2>3 2 Silver", "3>1 1 Crimson", "3>4 3 Silver"}, s_Arrows(frmNet))
                                 o_Call(frmNet, "mnuSelectAllNodes_Click", Nothing, EventArgs.Empty)
                                 o_Call(frmNet, "mnuRenameNode_Click", Nothing, EventArgs.Empty)
                                 frmNet.Dispose()
                             End Sub, "Open=" & sNet, "OK=ac.uk", "OK=ac.uk", "OK", "OK=beta", "OK", "OK=gamma", "OK=5",
-                            "No", "OK=25", "OK=3", "OK=Beta University", "OK=www.epsilon.org")
+                            "No", "OK=25", "OK=3", "OK=Beta University", "OK=www.epsilon.org", "OK")
         Assert.Equal("Sorry, exactly 1 node must be selected for this to work.", lShown.Last())
     End Sub
 
     <Fact>
-    Public Sub N5_ArrowMenusAddRemoveAndRemoveNarrowArrowsKeepingColours()
+    Public Sub N5_ArrowMenusAddRemoveRemoveNarrowAndMakeSymmetricKeepingColours()
         Dim sNet As String = s_Write(s_NewFolder("net-arrows"), "sites.net", sSmallNet)
         Dim lShown = Ui.Run(Sub()
                                 Dim frmNet As Network = frm_Loaded()
@@ -200,9 +216,12 @@ Public Class NetworkTests
                                 o_Call(frmNet, "mnuRemoveLinesNarrowerThanNumber_Click", Nothing, EventArgs.Empty)
                                 Assert.Equal({"2>3", "3>4"}, Enumerable.Range(1, frmNet.igArrowCount).Select(Function(i) iSource(i) & ">" & iTarget(i)).ToArray())
                                 Assert.Equal(Color.Crimson, cArrow(1))
+                                o_Call(frmNet, "mnuAddNewArrow_Click", Nothing, EventArgs.Empty)
+                                o_Call(frmNet, "mnuMakeSymmetricNetwork_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({"2>3 2 Crimson", "3>2 2 Crimson", "3>4 3 Silver", "4>3 1 Silver"}, s_Arrows(frmNet))
                                 frmNet.Dispose()
-                            End Sub, "Open=" & sNet, "OK=4", "OK=1", "OK", "OK=2", "Yes")
-        Assert.Equal("Are you sure you want to delete these 2 out of 4 arrows?", lShown.Last())
+                            End Sub, "Open=" & sNet, "OK=4", "OK=1", "OK", "OK=2", "Yes", "OK=4", "OK=3", "Yes")
+        Assert.Contains("Are you sure you want to delete these 2 out of 4 arrows?", lShown)
     End Sub
 
     <Fact>
