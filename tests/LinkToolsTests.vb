@@ -166,10 +166,14 @@ Public Class LinkToolsTests
                    CloseForms()
                End Sub, "Yes", YES_HOME)
         Dim lLog As List(Of String) = s_LogLines(sLog, 8)
-        For Each sExpected In {"Notepad " & sInfo & "known\site interlinking.txt", "Excel " & sInfo & "known\site interlinking.txt", "Explorer " & sInfo & "known\Selected external links with counts.htm",
-                               "Notepad " & sInfo & "known\file\random links 20 per site.txt", "Excel " & sInfo & "known\file\random links 20 per site.txt", "Explorer " & sInfo & "known\file\all links.htm",
-                               "Notepad " & sData & "proj\link results\" & BETA & ".txt", "Notepad " & sData & "proj\link results\known\file\" & ALPHA & ".txt"}
-            Assert.Contains(lLog, Function(s) s.StartsWith(sExpected))
+        ' Notepad and Excel name the file that they found; Excel counts its lines
+        Dim s_Found = Function(sGiven As String) sGiven & " -> " & sGiven.Replace("\", "/")
+        Dim sInterlinking As String = sInfo & "known\site interlinking.txt"
+        Dim sRandomLinks As String = sInfo & "known\file\random links 20 per site.txt"
+        For Each sExpected In {"Notepad " & s_Found(sInterlinking), "Excel " & s_Found(sInterlinking) & " " & s_Lines(sInterlinking).Length, "Explorer " & sInfo & "known\Selected external links with counts.htm",
+                               "Notepad " & s_Found(sRandomLinks), "Excel " & s_Found(sRandomLinks) & " " & s_Lines(sRandomLinks).Length, "Explorer " & sInfo & "known\file\all links.htm",
+                               "Notepad " & s_Found(sData & "proj\link results\" & BETA & ".txt"), "Notepad " & s_Found(sData & "proj\link results\known\file\" & ALPHA & ".txt")}
+            Assert.Contains(sExpected, lLog)
         Next
         Dim sHTML As String = File.ReadAllText(sData & "proj/info/known/Selected external links with counts.htm")
         Assert.Contains("Table 1 Links from alpha.example</h2>", sHTML)
@@ -205,7 +209,7 @@ Public Class LinkToolsTests
                End Sub, "Yes", YES_HOME)
         Dim lLog As List(Of String) = s_LogLines(sLog, 2)
         Assert.Contains(lLog, Function(s) s.StartsWith("Pajek " & sNets & ALPHA & ".net"))
-        Assert.Contains("Notepad " & sNets & BETA & ".net", lLog)
+        Assert.Contains("Notepad " & sNets & BETA & ".net -> " & sData & "proj/info/known/file/" & BETA & ".net", lLog)
         ' Alpha's known links: its two pages to beta's home and bob
         Assert.Equal({"*Vertices 4", " 1 ""beta.example/""", " 2 ""alpha.example/""", " 3 ""beta.example/people/bob.html""", " 4 ""alpha.example/about.html""", "*Arcs", " 2 1 1", " 4 3 1", " 4 1 1"},
                      s_Lines(sData & "proj/info/known/file/" & ALPHA & ".net"))
@@ -223,7 +227,7 @@ Public Class LinkToolsTests
                                                    CloseForms()
                                                End Sub, "Yes", YES_HOME, "Yes")
         Assert.StartsWith("About to write to the directory", lShown(2))
-        Assert.Equal({"Notepad " & sData & "proj\info\known\file\single combined.full.net"}, s_LogLines(sLog, 1))
+        Assert.Equal({"Notepad " & sData & "proj\info\known\file\single combined.full.net -> " & sData & "proj/info/known/file/single combined.full.net"}, s_LogLines(sLog, 1))
         ' Both sites' pages and their known links
         Assert.Equal({"*Vertices 4", " 1 ""beta.example/""", " 2 ""alpha.example/""", " 3 ""beta.example/people/bob.html""", " 4 ""alpha.example/about.html""", "*Arcs", " 2 1 1", " 4 3 1", " 4 1 1", " 1 2 1", " 3 4 1"},
                      s_Lines(sData & "proj/info/known/file/single combined.full.net"))
@@ -276,7 +280,7 @@ Public Class LinkToolsTests
                    Click(frmTools, "mnuAddBanned_Click")
                    CloseForms()
                End Sub, "OK", "Yes", YES_HOME, "Yes", "OK", "Yes")
-        Assert.Equal({"Notepad " & sData & "proj\info\banned.txt"}, s_LogLines(sLog, 1))
+        Assert.Equal({"Notepad " & sData & "proj\info\banned.txt -> " & sBanned}, s_LogLines(sLog, 1))
         Assert.True(File.Exists(sBanned))
         Assert.Equal(sAlphaLinks.Take(3).Concat({"alpha.example/" & vbTab & "1"}).Select(Function(s) s.Replace("/index.htm", "/")), s_Lines(sLinks & ALPHA & ".txt"))
         Assert.Equal({vbTab & "beta.example/people/bob.html", vbTab & "beta.example/", "alpha.example/about.html" & vbTab & "1"}, s_Lines(sLinks & "chucked banned/" & ALPHA & ".txt"))
@@ -343,6 +347,6 @@ Public Class LinkToolsTests
                                                End Sub, "Yes", YES_HOME, "OK", "OK", "OK", "No")
         Assert.Equal({"No information found, sorry.", "Unable to open help link http://help.example/calvolorhelp/tutorial1.htm", "Are you sure you want to quit?"}, {lShown(2), lShown(4), lShown(5)})
         Assert.StartsWith("CalvoLor version", lShown(3))
-        Assert.Equal({"Notepad " & sData & "proj\info\About.txt"}, s_LogLines(sLog, 1))
+        Assert.Equal({"Notepad " & sData & "proj\info\About.txt -> " & sData & "proj/info/About.txt"}, s_LogLines(sLog, 1))
     End Sub
 End Class

@@ -162,7 +162,8 @@ Public Class TextToolsTests
         Dim sWords() As String = File.ReadAllLines("c:/del_dom_words.txt")
         Assert.Equal("alpha.test" & vbTab & "Word frequency table for 3 unique words, altogether: 3 max word freq: 1", sWords(0))
         Assert.Equal({"cat 1", "new 1", "read 1"}, sWords.Skip(1).Select(Function(l) Mid(l, InStr(l, " ") + 1)))
-        Assert.Equal({"Explorer " & sOut, "Notepad c:\del_dom_words.txt"}, File.ReadAllLines(sOut & "stub.log"))
+        ' Mono writes the file into the folder c: or C:, whichever it comes to first; the stand-in finds it there
+        Assert.Equal({"Explorer " & sOut, "Notepad c:\del_dom_words.txt -> c:/del_dom_words.txt"}, File.ReadAllLines(sOut & "stub.log"), StringComparer.OrdinalIgnoreCase)
         Assert.Contains(File.ReadAllLines(sOut & "run.txtall domains summary.txt"), Function(l) l.EndsWith(vbTab & "www.alpha.test" & vbTab & "www.alpha.test" & vbTab & "5" & vbTab & "6"))
         ' Seven words are in one domain, bicycle and cat in two
         Assert.Equal({"DomainsContainingWord" & vbTab & "Frequency", "0" & vbTab & "0", "1" & vbTab & "7", "2" & vbTab & "2", "3" & vbTab & "0"},

@@ -122,8 +122,9 @@ Public Class WizardTests
         Assert.StartsWith("Do you also wish to delete the LINK FILE from the crawl : www.a.example-link structure ID 1.txt?", lShown(2))
         Assert.StartsWith("Please edit the next file", lShown(5))
         Assert.StartsWith("All crawls have now been deleted", lShown(6))
-        Assert.Equal({"Notepad " & sData.Replace("/crawler_data/", "/crawler_data\") & "proj\info\domain_names.txt",
-                      "Notepad " & sData.Replace("/crawler_data/", "/crawler_data\") & "proj\info\CrawlFileNames.txt"}, File.ReadAllLines(sLog))
+        ' The stand-in names the file that it found, before the project went
+        Assert.Equal({"Notepad " & sData.Replace("/crawler_data/", "/crawler_data\") & "proj\info\domain_names.txt -> " & sData & "proj/info/domain_names.txt",
+                      "Notepad " & sData.Replace("/crawler_data/", "/crawler_data\") & "proj\info\CrawlFileNames.txt -> " & sData & "proj/info/CrawlFileNames.txt"}, File.ReadAllLines(sLog))
         ' The guard keeps folders outside the data folders
         Dim sOther As String = s_NewFolder("w4-other")
         File.WriteAllText(sOther & "a.txt", "x")
