@@ -5,6 +5,9 @@ Partial Class mdiMainForm
 		If m_vb6FormDefInstance Is Nothing Then m_vb6FormDefInstance = Me
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
+		' Mono copies the menu bar for a maximized child when this window is first shown, before
+		' Load runs, so the flag is applied to Advanced Operations here first.
+		mdiMainForm_Load(Me, New System.EventArgs())
 	End Sub
 	'Form overrides dispose to clean up the component list.
 	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

@@ -31,7 +31,7 @@ Friend Class mdiMainForm
 	
 	''' <summary>
 	''' The designer always starts Advanced Operations disabled; this flag alone decides whether it
-	''' is turned on when the window loads.
+	''' is turned on when the window is made (New) and again when it loads.
 	''' </summary>
 	Private Sub mdiMainForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		If gbVectorAnalysisFunctionsDisabled = True Then

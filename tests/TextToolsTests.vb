@@ -149,7 +149,18 @@ Public Class TextToolsTests
         RunIndexed(Sub()
                        frmMakeFullSiteIndex.DefInstance.txtDomainID.Text = "1"
                        frmMakeFullSiteIndex.DefInstance.cmdMakeDomainModelOnly_Click(Nothing, EventArgs.Empty)
-                       mdiMainForm.DefInstance.mnuDomainOperations_Click(Nothing, EventArgs.Empty)
+                       ' Analyse TEXT on the indexed project opens a new window; the menu bar it shows
+                       ' (Mono's merged copy while the child is maximized) leads to Domain Operations
+                       mdiMainForm.DefInstance.Dispose()
+                       Dim frmWizard As New frmCrawlWizard
+                       frmWizard.lstProjects.Items.Add("proj")
+                       frmWizard.lstProjects.SelectedItem = "proj"
+                       o_Call(frmWizard, "cmdStartCyclist_Click", Nothing, EventArgs.Empty)
+                       frmWizard.Dispose()
+                       Dim mnuShown As MainMenu = o_Call(mdiMainForm.DefInstance, "get_ActiveMenu")
+                       Dim mnuAdv As MenuItem = mnuShown.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "Advanced Operations")
+                       Assert.True(mnuAdv.Enabled)
+                       mnuAdv.MenuItems.Cast(Of MenuItem)().Single(Function(m) m.Text = "Domain Operations").PerformClick()
                        Dim frmDomains As frmDomainOperations = frmDomainOperations.DefInstance
                        frmDomains.txtDomainID.Text = "1"
                        frmDomains.cmdFullWordCountSummaryOfDomains_Click(Nothing, EventArgs.Empty)
