@@ -23,6 +23,7 @@ Private sgTargetURL() As String
 
 
         Dim swOutFile As System.IO.StreamWriter = New System.IO.StreamWriter(sOutputFileAndPath, False)
+        Try
         If bPrintPagesSeparately = True Then
             ' if printing by separate pages
 
@@ -58,6 +59,7 @@ Private sgTargetURL() As String
 
             sr.Close()
             sw.Close()
+            System.IO.File.Delete(sTemp)
         Else
             'printing all together
             LoadTargetsIntoTrieAndCountFrequencies(sLinkStructureFileAndPath)
@@ -65,7 +67,9 @@ Private sgTargetURL() As String
             igURLTotal = 0
             igCurrentMaxURLs = 0
         End If
-        swOutFile.Close()
+        Finally
+            swOutFile.Close()
+        End Try
 
         ' Releasing the arrays frees memory, since each holds at least a million entries.
         sgTargetURL = Nothing
