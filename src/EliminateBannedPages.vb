@@ -504,6 +504,7 @@ end_for:
         Dim sLine As String
         Dim i As Integer, iMatchThisLinkStructFile, iMatchNotAllThisLinkStructFile As Integer
 
+        Try
         SrSource = New IO.StreamReader(sSourceLinkStructureFile)
         SwTargetMatching = New IO.StreamWriter(sTargetMatchingLinkStructureFile, False) 'don't append
         SwTargetNonmatching = New IO.StreamWriter(sTargetNonmatchingLinkStructureFile, False)
@@ -546,9 +547,11 @@ end_for:
             sLine = SrSource.ReadLine ' read the next line
         Loop
 
-        SrSource.Close()
-        SwTargetNonmatching.Close()
-        SwTargetMatching.Close()
+        Finally
+            If SrSource IsNot Nothing Then SrSource.Close()
+            If SwTargetNonmatching IsNot Nothing Then SwTargetNonmatching.Close()
+            If SwTargetMatching IsNot Nothing Then SwTargetMatching.Close()
+        End Try
     End Sub
 #End Region
 End Module
