@@ -682,23 +682,21 @@ Module GSAE_Matrices
                 temp(iRow, c) = A(iRow, c)
             Next c
         Next iRow
-        For iRow = 1 To n
-            t = temp(iRow, 1) * temp(iRow, 1)
-            For c = 2 To m
-                t = t + temp(iRow, c) * temp(iRow, c)
+        For iRow = 1 To m
+            t = temp(1, iRow) * temp(1, iRow)
+            For c = 2 To n
+                t = t + temp(c, iRow) * temp(c, iRow)
             Next c
             R(iRow, iRow) = Math.Sqrt(t)
-        Next iRow
-        For iRow = 1 To n
-            For c = 1 To m
-                Q(iRow, c) = temp(iRow, c) / R(iRow, iRow)
+            For c = 1 To n
+                Q(c, iRow) = temp(c, iRow) / R(iRow, iRow)
             Next c
-            For c = iRow + 1 To n
-                R(iRow, c) = Q(iRow, 1) * temp(1, c)
-                For c2 = 2 To m
-                    R(iRow, c) += Q(iRow, c2) * temp(c2, c)
+            For c = iRow + 1 To m
+                R(iRow, c) = Q(1, iRow) * temp(1, c)
+                For c2 = 2 To n
+                    R(iRow, c) += Q(c2, iRow) * temp(c2, c)
                 Next c2
-                For c2 = 1 To m
+                For c2 = 1 To n
                     temp(c2, c) = temp(c2, c) - R(iRow, c) * Q(c2, iRow)
                 Next c2
             Next c
@@ -1147,13 +1145,13 @@ Module GSAE_Matrices
                 Next r
 
                 ' The reflection maps the column segment to +||x|| e1 (see
-                ' GolubHouseholderVector). So the new subdiagonal is this positive norm, and no
-                ' sign needs tracking.
+                ' GolubHouseholderVector). So when a reflection is applied the new subdiagonal is
+                ' this positive norm; with Beta = 0 the entry is kept as it is.
                 d1 = 0
                 For r = k + 1 To n
                     d1 = d1 + B(r, k) * B(r, k)
                 Next r
-                B(k + 1, k) = Math.Sqrt(d1)
+                If fBeta <> 0 Then B(k + 1, k) = Math.Sqrt(d1)
                 B(k, k + 1) = B(k + 1, k)
 
                 ' B(k+1:n, k+1:n) = B(k+1:n, k+1:n) - w z^T - z w^T
@@ -1257,7 +1255,7 @@ Module GSAE_Matrices
             UnitiseVector(iDim, fEigenvector)
 
             ' just for testing
-            PrintVector("d:\tempvectorlist.txt", fEigenvector, iDim)
+            ' PrintVector("d:\tempvectorlist.txt", fEigenvector, iDim)
 
             ' UnitiseVector fixes the sign. Without that, a negative dominant eigenvalue would
             ' flip the sign on every step and the difference would never shrink. If iMaxIterations
