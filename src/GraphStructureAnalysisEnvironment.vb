@@ -430,6 +430,7 @@ Class GraphStructureAnalysisEnvironment
 
         Try
             ' File number 1 must not already be open elsewhere in the program.
+            If System.IO.File.Exists(sBinaryFileName) Then Kill(sBinaryFileName)
             Call FileOpen(1, sBinaryFileName, OpenMode.Binary, OpenAccess.Write)
             For iLinkListIndex = 1 To iLinkListCount
                 FilePut(1, iLinkListI(iLinkListIndex))
@@ -897,11 +898,13 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
             iDotCount = iNodeCount
         End If
 
-        ' In sparse mode the output name is derived: data.mat becomes data.net, and any other name
-        ' gets .net appended.
+        ' In sparse mode the output name is derived: data.mat becomes data.net, a .net name is kept,
+        ' and any other name gets .net appended.
         If bCondense = True Then
             If Right(sFileName, 4) = ".mat" Then
                 swOutfile = New System.IO.StreamWriter(Mid(sFileName, 1, Len(sFileName) - 3) & "net", False)
+            ElseIf Right(sFileName, 4) = ".net" Then
+                swOutfile = New System.IO.StreamWriter(sFileName, False)
             Else
                 swOutfile = New System.IO.StreamWriter(sFileName & ".net", False)
             End If
@@ -1013,6 +1016,7 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
             Do While Not sBufferString Is Nothing
                 If sBufferString.IndexOf(vbTab) >= 0 Then
                     iNodeCount = iNodeCount + 1
+                    If iNodeCount > UBound(sNodeLabels) Then ReDim Preserve sNodeLabels(iNodeCount)
                     sNodeLabels(iNodeCount) = sBufferString.Substring(sBufferString.IndexOf(vbTab) + 1)
                 End If
                 sBufferString = swNumKeyFile.ReadLine()
@@ -1072,7 +1076,8 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
                 sBufferString = swPajekFile.ReadLine()
                 If sBufferString Is Nothing Then
                     MsgBox("Can't find *Edges or *Arcs or *Matrix in Pajek file!" & vbCrLf & sFileName)
-                    End
+                    swPajekFile.Close()
+                    Exit Sub
                 End If
             Loop
             ' *Edges lines are read exactly like *Arcs lines; no reverse links are added.
@@ -1091,16 +1096,16 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
                     sSplitLine = Split(sBufferString, " ")
                     ' Lines written with Str start with a space, so Split gives an empty first
                     ' field and the numbers sit one place to the right.
-                    If UBound(sSplitLine) > 1 Then
+                    If UBound(sSplitLine) > 1 OrElse (UBound(sSplitLine) = 1 AndAlso sSplitLine(0) <> "") Then
                         If sSplitLine(0) <> "" Then
                             iNodeI = CInt(Val(sSplitLine(0)))
                             iNodeJ = CInt(Val(sSplitLine(1)))
                             ' Example: 0.5 becomes 5 and 1 becomes 10.
-                            iLinkValue = CInt(Val(sSplitLine(2)) * 10) ' link values 0 to 10
+                            If UBound(sSplitLine) > 1 Then iLinkValue = CInt(Val(sSplitLine(2)) * 10) Else iLinkValue = 10 ' link values 0 to 10
                         Else
                             iNodeI = CInt(Val(sSplitLine(1)))
                             iNodeJ = CInt(Val(sSplitLine(2)))
-                            iLinkValue = CInt(Val(sSplitLine(3)) * 10) ' link values 0 to 10
+                            If UBound(sSplitLine) > 2 Then iLinkValue = CInt(Val(sSplitLine(3)) * 10) Else iLinkValue = 10 ' link values 0 to 10
                         End If
                         iLinkListCount += 1
                         If iLinkListCount = iMaxSizeLinkList Then
@@ -1117,6 +1122,7 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
                 Loop
             Else
                 ReDim iMatrix(iNodeCount, iNodeCount)
+                iLinkListCount = 0
                 sBufferString = swPajekFile.ReadLine()
                 Do While Not sBufferString Is Nothing
                     If InStr(sBufferString, vbTab) > 0 Then

@@ -293,10 +293,9 @@ Partial Public Class Network
 
                     sTwoArrowsInOPL = Split(sLine, " ")
 
-                    ' Only lines that split into at least three pieces are read, so "1 2 1" is
-                    ' taken and "1 2" is not. Repeated spaces add empty pieces, which the loop
-                    ' below skips.
-                    If UBound(sTwoArrowsInOPL) > 1 Then
+                    ' Only lines that split into at least two pieces are read, so "1 2 1" and "1 2"
+                    ' are taken. Repeated spaces add empty pieces, which the loop below skips.
+                    If UBound(sTwoArrowsInOPL) > 0 Then
 
 
                         iCharPos = 0
