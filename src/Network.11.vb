@@ -129,9 +129,9 @@ Partial Public Class Network
             ' positions in drawing pixels, so the image must be drawn at the same scale.
             iNodeRadius = CInt(Int(f_NodeRadiusDrawn(I)))
             If iNodeRadius < 10 Then iNodeRadius = 10
-            sw.WriteLine("<area href=""" & sURL & """ shape=""circle"" coords=""" & _
-               igNodeX(I) & "," & igNodeY(I) & "," & iNodeRadius & """ alt=""" & sName & _
-                """ title=""" & sName & """ />")
+            sw.WriteLine("<area href=""" & System.Net.WebUtility.HtmlEncode(sURL) & """ shape=""circle"" coords=""" & _
+               igNodeX(I) & "," & igNodeY(I) & "," & iNodeRadius & """ alt=""" & System.Net.WebUtility.HtmlEncode(sName) & _
+                """ title=""" & System.Net.WebUtility.HtmlEncode(sName) & """ />")
         Next I
         sw.WriteLine("</map>" & vbNewLine)
         sw.WriteLine("<img src=""network.jpg"" usemap=""#Network_1"" />" & vbNewLine)
