@@ -362,7 +362,9 @@ Partial Public Class Network
     ' Replacement of URLs with TLDs
     ' -----------------------------------------------------------------------
     Private Sub mnuReplaceURLsWithTLDs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReplaceURLsWithTLDs.Click
-        Dim iSiteType As Integer = CInt(InputBox("What do you want to replace URL with? TLD=4 (e.g., .uk), STLD=3 (e.g., .ac.uk), Site=2 (e.g., univ.example), Domain=1 (e.g., www.univ.example), cancel=0, ", "Automatic node colouring", "0"))
+        Dim sSiteType As String = InputBox("What do you want to replace URL with? TLD=4 (e.g., .uk), STLD=3 (e.g., .ac.uk), Site=2 (e.g., univ.example), Domain=1 (e.g., www.univ.example), cancel=0, ", "Automatic node colouring", "0")
+        If Not IsNumeric(sSiteType) Then Exit Sub
+        Dim iSiteType As Integer = CInt(sSiteType)
         Select Case MsgBox("Replace URLs in Names rather than URLs?", MsgBoxStyle.YesNoCancel)
             Case MsgBoxResult.Yes
                 ReplaceURLsWithTLDs(1, igNodeCount, True, iSiteType)
