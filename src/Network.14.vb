@@ -10,7 +10,7 @@ Partial Public class Network
     Private Sub mnuSetAllArrowStrengthsConstant_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSetAllArrowStrengthsConstant.Click
         Dim fConstant As Single
         Try
-            fConstant = CSng(Val(InputBox("Enter constant value for all arrows", , "2")))
+            fConstant = CSng(InputBox("Enter constant value for all arrows", , "2"))
         Catch ex As Exception
             MsgBox("A valid number is needed" & vbCrLf & ex.Message)
             Exit Sub
@@ -150,10 +150,10 @@ Partial Public class Network
         iSpacing = igNodeY(iFirstKeyNode + 1) - igNodeY(iFirstKeyNode)
         iColWidth = igKeyMaxX - igKeyMinX + 10
 
-        ' Rows per column is the truncated quotient, so a remainder spills into an extra column.
-        ' For example, 9 nodes in 2 columns gives 4 rows, and the ninth node starts a third
+        ' Rows per column is rounded up, so the nodes fill no more than the requested columns.
+        ' For example, 9 nodes in 2 columns gives 5 rows, and the ninth node ends the second
         ' column.
-        iRowsPerCol = CInt(Int(iNodesPerCol / igKeyCols))
+        iRowsPerCol = CInt(Ceiling(iNodesPerCol / igKeyCols))
 
         ' for each key node...
         For i = iFirstKeyNode To iLastKeyNode
@@ -374,7 +374,9 @@ Partial Public class Network
                         ' aims for the base length and thinner arrows aim further out. For
                         ' example, base 50, widest arrow 4 and this arrow 2 give a target of 100;
                         ' a distance of 80 adds 20.
-                        fNetworkStress += Math.Abs(fDistance - ((fOptimalArrowLen * fMaxArrowWidth) / fgArrowWidth(iArrow)))
+                        If fgArrowWidth(iArrow) <> 0 Then
+                            fNetworkStress += Math.Abs(fDistance - ((fOptimalArrowLen * fMaxArrowWidth) / fgArrowWidth(iArrow)))
+                        End If
                     Catch ex As Exception
                         ' ignore division by 0 errors
                     End Try
@@ -430,9 +432,9 @@ Partial Public class Network
         Dim iShrinkType As Int32
         Try
 
-            iShrinkType = CInt(Val(InputBox( _
+            iShrinkType = CInt(InputBox( _
                                     "How would you like to shrink the lines? " & _
-                                    "0: to zero; 1: by 50%")))
+                                    "0: to zero; 1: by 50%"))
             ShrinkLinesConnectingOthewiseIsolatedNodes(iShrinkType)
             Invalidate()
         Catch ex As Exception
