@@ -131,7 +131,7 @@ Partial Public Class Network
             ' permissible distance (and based on Pythag also square not real distance) as defined 
             ' by f_GetMinimumPermissibleSquareDistanceBetweenNodes()
             fMinDistance *= fMinDistance
-            If fMinSquareDistance < (fMinDistance * fMinDistance) Then
+            If fMinSquareDistance < fMinDistance Then
                 Return iClosestArrow
             Else
                 Return 0 ' No closest arrow found
@@ -405,7 +405,7 @@ Partial Public Class Network
         iCentreY = CInt((iMinY + iMaxY) / 2)
 
         fRadius = CSng(Math.Min(iMaxX - iMinX, iMaxY - iMinY) / 2)
-        fPerimeterRadius = CSng((Math.Sqrt((iMaxX - iMinX) ^ 2 + (iMaxX - iMinX) ^ 2)) / 4)
+        fPerimeterRadius = CSng((Math.Sqrt((iMaxX - iMinX) ^ 2 + (iMaxY - iMinY) ^ 2)) / 4)
         If fPerimeterRadius < fRadius Then fRadius = fPerimeterRadius
 
         For iNode = 1 To iNodeCount
