@@ -100,6 +100,9 @@ Partial Public Class Network
         Next
 
         navyPen.Dispose()
+        For i As Integer = 1 To 6
+            arrowArray(i).Dispose()
+        Next
     End Sub
 
     Private Sub DrawKeyBox(ByRef g As Graphics)
@@ -148,6 +151,7 @@ Partial Public Class Network
         ptEnd.X = iKeyMaxX
         ptEnd.Y = iKeyMinY
         g.DrawLine(penBlack, ptStart, ptEnd)
+        penBlack.Dispose()
 
     End Sub
 
@@ -266,6 +270,7 @@ Partial Public Class Network
                 g.FillEllipse(fillBrush, rectFront)
                 g.DrawEllipse(nodePen, rectFront)
             End If
+            fillBrush.Dispose()
 
             If igMinDrawnX > igNodeX(iNode) - fNodeHalfWidth Then igMinDrawnX = CInt(igNodeX(iNode) - fNodeHalfWidth)
 
@@ -320,6 +325,7 @@ Partial Public Class Network
                         If mnuUseWhiteTextBackround.Checked = True Then
                             Dim bobb As New SolidBrush(Color.White)
                             g.FillRectangle(bobb, rectFront)
+                            bobb.Dispose()
                         End If
 
                         ' Only informational nodes widen the key box, and the title is excluded.
@@ -353,6 +359,7 @@ Partial Public Class Network
                         If mnuUseWhiteTextBackround.Checked = True Then
                             Dim bobb As New SolidBrush(Color.White)
                             g.FillRectangle(bobb, rectFront)
+                            bobb.Dispose()
                         End If
 
                         If Not (iNode <= igNodeCount OrElse (iNode = igNodeCount + 1 And bgUseTitle = True)) Then
@@ -369,6 +376,8 @@ Partial Public Class Network
             End If
         Next
         nodePen.Dispose()
+        nodeBrush.Dispose()
+        bkBrush.Dispose()
 
         DrawKeyBox(g)
 
@@ -706,7 +715,7 @@ Partial Public Class Network
     Private Sub mnuChangeColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeColour.Click
         Dim iNode As Integer
         cdgColor.AnyColor = False
-        If cdgColor.ShowDialog <> 0 Then
+        If cdgColor.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             For iNode = 1 To igNodeCount + igInformationalNodes
                 If bgNodeSelected(iNode) Then cgNodeFill(iNode) = cdgColor.Color
             Next
@@ -722,7 +731,7 @@ Partial Public Class Network
 
     Private Sub mnuChangeNodeFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeNodeFont.Click
         Dim iNode As Integer
-        If fdgFont.ShowDialog <> 0 Then
+        If fdgFont.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             For iNode = 1 To igNodeCount + igInformationalNodes
                 If bgNodeSelected(iNode) Then fngNodeFont(iNode) = fdgFont.Font
             Next
@@ -731,8 +740,9 @@ Partial Public Class Network
     End Sub
 
     Private Sub mnuChangeDefaultFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeDefaultFont.Click
-        fdgFont.ShowDialog()
-        fntgDefaultFont = fdgFont.Font
+        If fdgFont.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            fntgDefaultFont = fdgFont.Font
+        End If
 
         Me.Invalidate()
     End Sub
