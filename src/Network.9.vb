@@ -688,8 +688,11 @@ Partial Public Class Network
 
     Private Sub mnuNewmanN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewmanN.Click
         Dim iSeparations As Integer
+        Dim sReply As String
         ' The typed value is the exponent. Text that is not numeric gives 0.
-        iSeparations = CInt(Val(InputBox("Enter the power of 2 for the target number of communities (e.g., enter 4 to get 2^4=16 communities", "", "4")))
+        sReply = InputBox("Enter the power of 2 for the target number of communities (e.g., enter 4 to get 2^4=16 communities", "", "4")
+        If sReply = "" Then Exit Sub
+        iSeparations = CInt(Val(sReply))
 
         Call NewmanPartition(iSeparations, 0.0001) 'Min eigenvalue too small, and small eigenvalues seemt to be the irrelevant ones...
     End Sub
@@ -708,8 +711,11 @@ Partial Public Class Network
         ByVal e As System.EventArgs) Handles mnuNewmanThreshold.Click
 
         Dim dThreshold As Double
-        ' Text that is not numeric gives a threshold of 0.
-        dThreshold = CDbl(Val(InputBox("Enter the minimum threshold >0 for community formation (eigenvalue)", "", "2")))
+        Dim sReply As String
+        ' Cancel stops; other text that is not numeric gives a threshold of 0.
+        sReply = InputBox("Enter the minimum threshold >0 for community formation (eigenvalue)", "", "2")
+        If sReply = "" Then Exit Sub
+        dThreshold = CDbl(Val(sReply))
 
         Call NewmanPartition(igNodeCount, dThreshold) 'Min eigenvalue too small, and small eigenvalues seemt to be the irrelevant ones...
     End Sub
