@@ -116,7 +116,7 @@ Module RandomLinksAndLinkSelection
                     If iLinePageFrom > 0 Then
                         ' The page address is the text before the first tab on the page line.
                         sPageFrom = Mid(sgLinkFileLine(iLinePageFrom), 1, _
-                            InStr(sgLinkFileLine(iLinePageFrom), vbTab) - 1)
+                            InStr(sgLinkFileLine(iLinePageFrom) & vbTab, vbTab) - 1)
                     Else
                         sPageFrom = "missing"
                     End If
