@@ -180,10 +180,11 @@ Partial Class SocSciBotMain
         ' Put sPageName into the shortlist for future reference only if not already in list and if isn't disallowed
         If Not bBannedList Then
             igRobots = igRobots + 1
-            ' The count is raised before this test. Once the limit is passed, the function
-            ' returns False without searching the banned list.
+            ' The count is raised before this test. Once the limit is passed, the count goes back
+            ' and the function returns False without searching the banned list.
             If igRobots > 100000 Then
                 MsgBox(sPageName & " - Too many robots!")
+                igRobots = igRobots - 1
                 Exit Function
             End If
             sgRobots(igRobots) = sPageName
@@ -276,15 +277,18 @@ Partial Class SocSciBotMain
                             igBanned = igBanned + 1
                             If igBanned > 200000 Then
                                 MsgBox("Too many banned pages " & sLine & " from " & sRobotsPage)
-                            End If
-                            ' Paths are prefixed with the host so they can be prefix-matched
-                            ' against short URLs. Host "abc.com" with "/cgi-bin" gives
-                            ' "abc.com/cgi-bin". Unlike entries from the banned-list file,
-                            ' these are not checked for duplicates.
-                            If Mid(sLine, 1, 1) = "/" Then
-                                sgBanned(igBanned) = sPageName & sLine
+                                igBanned = igBanned - 1
                             Else
-                                sgBanned(igBanned) = sPageName & "/" & sLine
+                                ' Paths are prefixed with the host so they can be prefix-matched
+                                ' against short URLs. Host "abc.com" with "/cgi-bin" gives
+                                ' "abc.com/cgi-bin". Unlike entries from the banned-list file,
+                                ' these are not checked for duplicates.
+                                If Mid(sLine, 1, 1) = "/" Then
+                                    sgBanned(igBanned) = sPageName & sLine
+                                Else
+                                    sgBanned(igBanned) = sPageName & "/" & sLine
+                                End If
+                                bgbPattern(igBanned) = False
                             End If
                         End If
 
@@ -401,6 +405,7 @@ L10:        Debug.WriteLine(Err.Description)
             Dim iLine2 As Integer
             Do While igPos1 > 0
                 iLine2 = iLine2 + 1
+                If iLine2 + 1 > UBound(sgLine) Then ReDim Preserve sgLine(UBound(sgLine) * 2)
                 ' Changed to mid() as the old version contained a very subtle bug as substring only really worked for certain operations
                 sgLine(iLine2) = Mid(sText, igPos2 + iAddStr, igPos1 - igPos2 - iAddStr)
                 igPos2 = igPos1
@@ -408,7 +413,7 @@ L10:        Debug.WriteLine(Err.Description)
             Loop
             ' The text after the last separator counts as a line. So "a" & vbLf & "b" & vbLf
             ' gives 3 lines, the last one empty, and empty text gives 1 empty line.
-            sgLine(iLine2 + 1) = Mid(sText, igPos2 + 1) ' was end -igpos2 but considering you want the rest, this makes no sense
+            sgLine(iLine2 + 1) = Mid(sText, igPos2 + iAddStr) ' was end -igpos2 but considering you want the rest, this makes no sense
             s_GetLine = Str(iLine2 + 1)
         Else
             s_GetLine = sgLine(iLine)
@@ -590,12 +595,15 @@ L10:        Debug.WriteLine(Err.Description)
 
         If Mid(txtURL.Text, 1, 7) = "http://" Then
             sFileName = sFileName & Mid(txtURL.Text, 8)
+        ElseIf Mid(txtURL.Text, 1, 8) = "https://" Then
+            sFileName = sFileName & Mid(txtURL.Text, 9)
         Else
             sFileName = sFileName & txtURL.Text
         End If
         If Mid(txtURL.Text, Len(txtURL.Text)) = "/" Then
             sFileName = Mid(sFileName, 1, Len(sFileName) - 1)
         End If
+        sFileName = txtSaveDirectory.Text & Replace(Replace(Mid(sFileName, Len(txtSaveDirectory.Text) + 1), "/", "_"), ":", "_")
         If bFinished Then
             sFileName = sFileName & "-links.csv"
         Else
