@@ -91,8 +91,8 @@ Partial Class SocSciBotMain
 
                     ' site definition for the URL
                     Select Case iLevelForWebSite
-                        ' Scope values outside 0 to 3 add no site column, so the item ends up with
-                        ' two subitems instead of three.
+                        ' Scope values outside 0 to 3 add an empty site column, so the item still
+                        ' has three subitems.
                         Case 0
                             lviURLsAndDomains.Items(lviURLsAndDomains.Items.Count - 1).SubItems.Add(s_GetDomainNameFromURL(sLine))
                         Case 1
@@ -115,6 +115,8 @@ Partial Class SocSciBotMain
                         Case 3
                             ' URLs starting with...
                             lviURLsAndDomains.Items(lviURLsAndDomains.Items.Count - 1).SubItems.Add(sTempURL.Substring(sTempURL.IndexOf("//") + 2))
+                        Case Else
+                            lviURLsAndDomains.Items(lviURLsAndDomains.Items.Count - 1).SubItems.Add("")
                     End Select
 
                     ' empty extra columns
@@ -542,7 +544,6 @@ Partial Class SocSciBotMain
                         For j = i + 1 To UBound(sKeywordsFromPage)
                             If sKeywordsFromPage(i) = sKeywordsFromPage(j) Then
                                 sKeywordsFromPage(j) = ""
-                                Exit For
                             End If
                         Next
                     Next
