@@ -441,10 +441,10 @@ Partial Friend Class SocSciBotMain
                     Else
                         ' compare the last part of the page
                         iComparisonEnd = Len(sSourcePage) - iComparisonStart
-                        ' Mid with no length takes everything from iComparisonStart to the end.
-                        ' With the numbers above, that is the last 6,001 characters, and they must
+                        ' Mid with no length takes everything from iComparisonEnd to the end.
+                        ' That is the last part of the page, and it must
                         ' be found somewhere after the first character.
-                        If InStr(modSaveAndLoadNumerical.sgTempWebPage, Mid(sSourcePage, iComparisonStart), CompareMethod.Text) > 1 Then
+                        If InStr(modSaveAndLoadNumerical.sgTempWebPage, Mid(sSourcePage, iComparisonEnd), CompareMethod.Text) > 1 Then
                             bWeakSame = True
                         End If
                     End If
@@ -560,7 +560,7 @@ LoadEH:
                                 ' The warning repeats until the user answers Yes; after that it
                                 ' stays silent for the rest of the run.
                                 If Not bSaveErrorMessageSent Then
-                                    If MsgBox("Saved page size error! Saved page " & sOtherShortURL & " " & Str(igLinkSaveID(j)) & " has size " & Str(Len(modSaveAndLoadNumerical.sgTempWebPage)) & " but should have size" & Str(igSize(j)) & " The page is:" & vbCrLf & "$$" & Mid(modSaveAndLoadNumerical.sgTempWebPage, Len(modSaveAndLoadNumerical.sgTempWebPage) - 10) & "$", MsgBoxStyle.YesNo, "Click Yes to avoid sending this message again.") = MsgBoxResult.Yes Then
+                                    If MsgBox("Saved page size error! Saved page " & sOtherShortURL & " " & Str(igLinkSaveID(j)) & " has size " & Str(Len(modSaveAndLoadNumerical.sgTempWebPage)) & " but should have size" & Str(igSize(j)) & " The page is:" & vbCrLf & "$$" & Mid(modSaveAndLoadNumerical.sgTempWebPage, Math.Max(1, Len(modSaveAndLoadNumerical.sgTempWebPage) - 10)) & "$", MsgBoxStyle.YesNo, "Click Yes to avoid sending this message again.") = MsgBoxResult.Yes Then
                                         bSaveErrorMessageSent = True
                                     End If
 
