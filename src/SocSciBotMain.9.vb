@@ -66,19 +66,20 @@ Partial Class SocSciBotMain
 
 
 			bGood = True
+			iRecursiveDepth = 0
 
 			'check if in a banned file type list
 			If b_IgnoreURL(sOriginalURL) Then
 				bGood = False
 				igPageBanned += 1
-				LogIssue(httpClass.sgURL & VB.vbTab & " in banned list.")
+				LogIssue(sOriginalURL & VB.vbTab & " in banned list.")
 			Else
 				If chkUsePatternChecking.Checked Then
 					If b_FileNameAndFileExtensionPatternAreOK(sOriginalURL) Then
 						'no problem
 					Else
 						igPageBadPattern += 1
-						LogIssue(httpClass.sgURL + vbTab + "match banned patterns")
+						LogIssue(sOriginalURL + vbTab + "match banned patterns")
 						bGood = False
 					End If
 				End If
@@ -177,8 +178,9 @@ Partial Class SocSciBotMain
 							'add again - to the end of the to do list: will re-check when it gets to it
 							igTotalLinks += 1
 							sgLinks(igTotalLinks) = sOriginalURL
+							igLinkCrawl(igTotalLinks) = igLinkCrawl(igCurrentLink)
+							igLinkLevel(igTotalLinks) = igLinkLevel(igCurrentLink)
 						End If
-						igPageTempProblem += 1
 					Case 303
 						'redirection - so note it
 						'now add the real link to list to download
