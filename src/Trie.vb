@@ -18,6 +18,10 @@ Module Trie
         ' An empty tree is marked by iLastElement = 0. The first key becomes the root in slot 1
         ' without any comparison.
         If iLastElement = 0 Then
+            If Not bAddNew Then
+                ' nothing to find in an empty trie
+                Return -1
+            End If
             ' trie is brand new
             iLastElement = 1
             sArray(iLastElement) = sText
@@ -222,8 +226,8 @@ Module Trie
     End Function
 
     ''' <summary>
-    ''' This is the integer version of i_GetTriePositionForString. It returns -1 only when bAddNew
-    ''' is False and the number is missing from a tree that already has nodes.
+    ''' This is the integer version of i_GetTriePositionForString. It returns -1 when bAddNew is
+    ''' False and the number is missing.
     ''' </summary>
     Function i_GetTriePositionForInteger(ByRef iNumber As Integer, ByRef iArray() As Integer, ByRef iLessPointer() As Integer, ByRef iMorePointer() As Integer, ByRef iLastElement As Integer, Optional ByVal bAddNew As Boolean = True) As Integer
         ' go down the trie structure and find the position of this number. 
@@ -234,6 +238,10 @@ Module Trie
         Dim iLast As Integer
 
         If iLastElement = 0 Then
+            If Not bAddNew Then
+                ' nothing to find in an empty trie
+                Return -1
+            End If
             ' trie is brand new
             iLastElement = 1
             iArray(iLastElement) = iNumber
