@@ -102,10 +102,13 @@ Public Class WebDownload
             ' advances below.
             If sTagArgument = "" Then bAlreadyListedImage = True
             If s_GetHostFromURL(sTagArgument) = "" Then
-                ' A leading "/" is dropped before joining to the page's directory path, so
-                ' "/a.gif" and "a.gif" give the same address.
-                If Mid(sTagArgument, 1, 1) = "/" Then sTagArgument = Mid(sTagArgument, 2)
-                sTagArgument = sBaseURL & sTagArgument
+                ' A leading "/" is joined to the page's host; anything else is joined to the
+                ' page's directory path.
+                If Mid(sTagArgument, 1, 1) = "/" Then
+                    sTagArgument = s_RootURL(sURL) & sTagArgument
+                Else
+                    sTagArgument = sBaseURL & sTagArgument
+                End If
             End If
             If bAlreadyListedImage = False Then
                 For iLoop = 1 To ImageCount
@@ -146,8 +149,11 @@ Public Class WebDownload
             sTagArgument = s_GetTagArgument(iNameEnd, sHTML)
             If sTagArgument = "" Then bAlreadyListedLink = True
             If s_GetHostFromURL(sTagArgument) = "" Then
-                If Mid(sTagArgument, 1, 1) = "/" Then sTagArgument = Mid(sTagArgument, 2)
-                sTagArgument = sBaseURL & sTagArgument
+                If Mid(sTagArgument, 1, 1) = "/" Then
+                    sTagArgument = s_RootURL(sURL) & sTagArgument
+                Else
+                    sTagArgument = sBaseURL & sTagArgument
+                End If
             End If
             If bAlreadyListedLink = False Then
                 For iLoop = 1 To LinkCount
@@ -170,8 +176,23 @@ Public Class WebDownload
             ' i + 4 skips the blank-line separator, and sHTML is changed by reference to hold only
             ' what follows it.
             sHTML = Mid(sHTML, i + 4)
+            Return s_Header
         End If
         Return ""
+    End Function
+
+    ' scheme and host of sURL, without a trailing "/"
+    Private Shared Function s_RootURL(ByVal sURL As String) As String
+        If sURL.IndexOf("https://") = 0 Then Return "https://" & s_GetHostFromURL(sURL)
+        Return "http://" & s_GetHostFromURL(sURL)
+    End Function
+
+    ' True when the text before the first ":" holds no "/", "?" or "#", i.e. it names a protocol
+    Private Shared Function b_HasProtocol(ByVal sURL As String) As Boolean
+        Dim iColon As Integer = InStr(sURL, ":", CompareMethod.Text)
+        If iColon = 0 Then Return False
+        Dim sBefore As String = Mid(sURL, 1, iColon - 1)
+        Return InStr(sBefore, "/") = 0 And InStr(sBefore, "?") = 0 And InStr(sBefore, "#") = 0
     End Function
 
     Public Shared Sub ListLinks(ByRef sHTML As String, ByRef sURL As String)
@@ -421,9 +442,9 @@ Public Class WebDownload
             sURL = Mid(sURL, 1, InStr(sURL, "#", CompareMethod.Text) - 1)
         End If
 
-        ' if it contains a protocol and does not contain http: then exit sub
-        If InStr(sURL, ":", CompareMethod.Text) > 0 Then
-            If Mid(sURL, 1, 7) <> "http://" Then Exit Sub
+        ' if it contains a protocol other than http: or https: then exit sub
+        If b_HasProtocol(sURL) Then
+            If Mid(sURL, 1, 7) <> "http://" And Mid(sURL, 1, 8) <> "https://" Then Exit Sub
         Else
             ' if its a relative path then we need to add something to the URL.
 
@@ -431,7 +452,7 @@ Public Class WebDownload
                 IncludesRelativePaths = True
                 If igPageUsesHTMLBaseCommand Then
                     If Mid(sURL, 1, 1) = "/" Then
-                        sURL = sgBaseURL & Mid(sURL, 2)
+                        sURL = s_RootURL(sgBaseURL) & sURL
                     Else
                         sURL = sgBaseURL & sURL
                     End If
@@ -598,6 +619,33 @@ L0:
             End If
         End While
 
+        ' Text after the last tag is written with the same whitespace collapsing.
+        If bScriptMode = False And bPrintLeading = False Then
+            bStoredLeading = True
+            For iLoopUpTo = iLastPrintedIndex + 1 To PageSize
+                Select Case Mid(sHTML, iLoopUpTo, 1)
+                    Case vbLf, vbCr, vbTab, " "
+                        If bStoredLeading = False Then
+                            bStoredLeading = True
+                            If iAddABreak = 20 Then
+                                iAddABreak = 0
+                                o.WriteLine()
+                            Else
+                                iAddABreak = iAddABreak + 1
+                                o.Write(" ")
+                            End If
+                        End If
+                    Case Else
+                        o.Write(Mid(sHTML, iLoopUpTo, 1))
+                        bStoredLeading = False
+                End Select
+            Next iLoopUpTo
+            If iAddABreak > 0 Then
+                o.WriteLine()
+            ElseIf bStoredLeading = False Then
+                o.Write(" ")
+            End If
+        End If
 
         o.Close()
     End Sub
@@ -761,6 +809,7 @@ L0:
 
         ' "ntitled" matches both "Untitled" and "untitled".
         If sTitle = "" OrElse sTitle.IndexOf("ntitled") > 0 Then
+            iEnd = -1
             iStart = httpClass.sgHTML.IndexOf("<H1")
             If iStart > 0 Then
                 ' Start after the ">" of the opening tag so attributes are skipped; if there is
