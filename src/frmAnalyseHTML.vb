@@ -36,6 +36,7 @@ Friend Class frmAnalyseHTML
             ' Header columns must stay in the same order as the values written for each page
             ' below.
             FileOpen(1, sPath & "summarise HTML stats.txt", OpenMode.Output)
+            Try
             Print(1, "URL")
             If chkPageSizes.Checked = True Then
                 Print(1, vbTab & "PageCount")
@@ -100,8 +101,10 @@ Friend Class frmAnalyseHTML
                 End If
             Next
 
+            Finally
             FileClose(2)
             FileClose(1)
+            End Try
 
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Beep()
