@@ -82,6 +82,7 @@ Friend Class frmCorrelationMatrixCalculations
                     If i_LoadDomainSublists(sFirstGroupMemberListFileName) = 0 Then
                         Me.Cursor = Windows.Forms.Cursors.Default
                         Me.Text = "Aborted operation, because couldn't load groups"
+                        Me.cmdCalculateGroupInterIntraClusterSimilarityStatistics.Enabled = True
                         Exit Sub
                     End If
 
@@ -100,6 +101,7 @@ Friend Class frmCorrelationMatrixCalculations
                     FileClose(1)
 
                     Me.Cursor = Windows.Forms.Cursors.Default
+                    Me.cmdCalculateGroupInterIntraClusterSimilarityStatistics.Enabled = True
                 End If
             End If
         End If
