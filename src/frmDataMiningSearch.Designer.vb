@@ -515,6 +515,7 @@ Partial Class frmDataMiningSearch
         Me.txtWordsToFind.ForeColor = System.Drawing.SystemColors.WindowText
         Me.txtWordsToFind.Location = New System.Drawing.Point(16, 32)
         Me.txtWordsToFind.MaxLength = 0
+        Me.txtWordsToFind.Multiline = True
         Me.txtWordsToFind.Name = "txtWordsToFind"
         Me.txtWordsToFind.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.txtWordsToFind.Size = New System.Drawing.Size(297, 153)

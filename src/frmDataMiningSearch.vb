@@ -261,7 +261,7 @@ Friend Class frmDataMiningSearch
             End If
             lSiteSelectionCriteria = 1
         End If
-        sSearchTerm = txtWordsToFind.Text
+        sSearchTerm = Join(txtWordsToFind.Lines, " ")
         StripLeadingAndTrailingWhitespace(sSearchTerm)
         txtWordsToFind.Text = Replace(sSearchTerm, "  ", " ")
 
