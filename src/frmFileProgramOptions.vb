@@ -110,9 +110,11 @@ Friend Class frmFileProgramOptions
 				txtSaveDataFolder.Text = Mid(txtSaveDataFolder.Text, 1, Len(txtSaveDataFolder.Text) - 1)
 			End If
 		End If
-		' Any answer but Yes cancels validation and keeps focus in the box, even when the path was
-		' accepted.
-		If MsgBox("Warning! Changing this means all current data will not be accessible to the program any more! Are you sure you want to do this?", MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes Then Cancel = True
+		' Only a valid path that differs from the current folder asks; any answer but Yes then
+		' cancels validation and keeps focus in the box.
+		If Not Cancel AndAlso txtSaveDataFolder.Text <> Mid(sgCrawlerDataFolder, 1, Len(sgCrawlerDataFolder) - 1) Then
+			If MsgBox("Warning! Changing this means all current data will not be accessible to the program any more! Are you sure you want to do this?", MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes Then Cancel = True
+		End If
 		eventArgs.Cancel = Cancel
 	End Sub
 End Class
