@@ -547,6 +547,9 @@ Friend Class frmMakeFullSiteIndex
         If Directory.Exists(sFolder & sStopWordFile(iSubfolderCount) & "\index") Then
             iNumber = MsgBox("Previous index detected - do you wish to OVERWRITE THE individual site forward index FILES?" & vbNewLine & "Click Yes if the index is only partially complete," & vbNewLine & "No if it is complete but you wish to use the forward indexes already there, and Cancel to abort the whole process.", MsgBoxStyle.YesNoCancel)
             If iNumber = 2 Then
+                If bgReportWordFrequencyStatisticsForPages = True Then
+                    FileClose(111)
+                End If
                 Exit Sub
             End If
         Else
@@ -934,7 +937,7 @@ Friend Class frmMakeFullSiteIndex
                         ' Words beyond the limit are counted but not stored. That way the message
                         ' below can report the true total before the counter is cut back to the
                         ' limit.
-                        If iGlobalWordCounter > igMaxTotalWordsInOneSite Then
+                        If iGlobalWordCounter > UBound(iGlobalWordPageID) Then
                         Else
                             iGlobalWordPageID(iGlobalWordCounter) = iPageID
                             iGlobalWordWordID(iGlobalWordCounter) = iWordID
@@ -948,9 +951,9 @@ Friend Class frmMakeFullSiteIndex
             End If
         Loop
 
-        If iGlobalWordCounter > igMaxTotalWordsInOneSite Then
-            MsgBox("frmMakeFullSiteIndex.InvertPageIndex Error! Too many word in site " & sSiteFolder & ". Stopped at " & Format(igMaxTotalWordsInOneSite, "#,###,##0") & " out of " & Format(iGlobalWordCounter, "#,###,##0") & ". Continuing with the words that can fit.")
-            iGlobalWordCounter = igMaxTotalWordsInOneSite
+        If iGlobalWordCounter > UBound(iGlobalWordPageID) Then
+            MsgBox("frmMakeFullSiteIndex.InvertPageIndex Error! Too many word in site " & sSiteFolder & ". Stopped at " & Format(UBound(iGlobalWordPageID), "#,###,##0") & " out of " & Format(iGlobalWordCounter, "#,###,##0") & ". Continuing with the words that can fit.")
+            iGlobalWordCounter = UBound(iGlobalWordPageID)
         Else
             ' completed OK
             Text = Text & " of " & Format(iGlobalWordCounter, "#,###,##0") & " words"
@@ -1153,10 +1156,12 @@ Friend Class frmMakeFullSiteIndex
             If iPageID <> iPreviousPageID Then
                 ' next entry detected
                 ' if banned in BanArray (banned or not), if in banned file, then don't print
-                If i_FindIfAnyArrayStringsAreSubstringOfGivenString(sInputString, sgBannedArray, 1, igBannedArrayCount) Then
-                    PrintLine(3, sCurrent)
-                Else
-                    PrintLine(2, sCurrent)
+                If sCurrent IsNot Nothing Then
+                    If i_FindIfAnyArrayStringsAreSubstringOfGivenString(sInputString, sgBannedArray, 1, igBannedArrayCount) Then
+                        PrintLine(3, sCurrent)
+                    Else
+                        PrintLine(2, sCurrent)
+                    End If
                 End If
                 iPreviousPageID = iPageID
             End If
