@@ -69,9 +69,8 @@ Friend Class frmVectorAnalysis
         If Not chkReportForWholeSet.CheckState = System.Windows.Forms.CheckState.Checked Then
             If Not System.IO.File.Exists(txtSubsetOfDomains.Text) Then
                 ofdDomainNames.Title = "Please choose a domain sublist groups file."
-                ofdDomainNames.ShowDialog()
-                ' An empty file name is treated as cancel.
-                If ofdDomainNames.FileName = "" Then
+                ' Cancel, or an empty file name, cancels.
+                If ofdDomainNames.ShowDialog() <> System.Windows.Forms.DialogResult.OK OrElse ofdDomainNames.FileName = "" Then
                     Me.Text = "Action cancelled!"
                     Exit Sub
                 End If
@@ -84,8 +83,7 @@ Friend Class frmVectorAnalysis
 
         If System.IO.File.Exists(txtResultsFileName.Text) Then
             ofdDomainNames.Title = "File " & txtResultsFileName.Text & "exists! Please choose another one."
-            ofdDomainNames.ShowDialog()
-            If ofdDomainNames.FileName = "" Then
+            If ofdDomainNames.ShowDialog() <> System.Windows.Forms.DialogResult.OK OrElse ofdDomainNames.FileName = "" Then
                 Me.Text = "Action cancelled!"
                 Exit Sub
             End If
@@ -107,7 +105,10 @@ Friend Class frmVectorAnalysis
         Dim sDNFN As String = sVectorSpaceDataFN & "\Domain list.txt"
         LoadAdjustedDomainData(sDNFN)
 
-        If i_LoadDomainSublists(sFileList) = 0 Then Exit Sub
+        If i_LoadDomainSublists(sFileList) = 0 Then
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+            Exit Sub
+        End If
 
         EnableAllButtons(0)
         Dim lCMis As Integer = 0
