@@ -38,11 +38,12 @@ Friend Class frmWizardSubProject
     If MsgBox("This feature allows you to create a subproject, using only links containing a specified text selection, e.g. just links containing .ac.uk. Do you wish to continue?", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
       'prompt for new name
       slTargetTextFilter(1) = InputBox("Enter the text that must be contained in the links of your new subproject, e.g. .ac.uk", "Link text selection", ".ac.uk")
+      If slTargetTextFilter(1) = "" Then Exit Sub
       ' The folder is "_" plus the filter text, e.g. ".ac.uk" gives "link results\_.ac.uk". The
       ' list later strips the "_" and OK adds it back.
       sNewProjectName = sgProjectDirectory & "link results\" & "_" & slTargetTextFilter(1)
       'mkdir new directory here!
-      MkDir(sNewProjectName)
+      If Not System.IO.Directory.Exists(sNewProjectName) Then MkDir(sNewProjectName)
       ' The filter text sits at index 1 and the count passed is 1.
       Call EliminateBannedPages.SplitAllFilesLinkStructureFilesInFolderByLinkTargets(sgProjectDirectory & "link results", slTargetTextFilter, 1, sNewProjectName, "")
       Call LoadSubProjectList()
