@@ -190,6 +190,7 @@ Public Class httpClass
                 sgHTML = ""
                 Debug.WriteLine("Error getting URL:" & sURL & vbCrLf & exGetRequestError.Message)
                 igHttpResponseType = HttpTempDownloadError
+                hpResponse.Close()
                 Exit Sub
             End Try
         Else
@@ -198,6 +199,7 @@ Public Class httpClass
         ' This is reached for both success and protocol-error answers, but not when reading the
         ' body fails.
         FlagResponseStatus(hpResponse, sURL)
+        hpResponse.Close()
     End Sub
 
     Private Shared Sub FlagResponseStatus(ByRef hrsResponse As Net.HttpWebResponse, ByRef sURL As String)
@@ -221,8 +223,8 @@ Public Class httpClass
             Case HttpStatusCode.Moved, HttpStatusCode.MovedPermanently, HttpStatusCode.Redirect, HttpStatusCode.Found
                 sgChangedURL = hrsResponse.Headers.Get("location")
                 If InStr(sgChangedURL, "://") < 1 Then
-                    ' Not absolute, add hostname back in
-                    sgChangedURL = "http://" & s_GetHostFromURL(sURL) & sgChangedURL
+                    ' Not absolute, resolve against the requested URL
+                    sgChangedURL = New Uri(New Uri(sURL), sgChangedURL).AbsoluteUri
                 End If
                 igHttpResponseType = HttpChangedURL
             Case HttpStatusCode.NotFound, HttpStatusCode.Forbidden, HttpStatusCode.Gone, HttpStatusCode.Unauthorized
