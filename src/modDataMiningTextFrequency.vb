@@ -54,6 +54,7 @@ Module modDataMiningTextFrequency
         ' file stays open.
         iOutputResultsFileID = 123
         FileOpen(iOutputResultsFileID, sResultsFile, OpenMode.Output)
+        Try
         'output headings
         Print(iOutputResultsFileID, "ID" & vbTab & "URL" & vbTab & "Words")
         'there should always be at least one word in the lits.
@@ -78,15 +79,20 @@ Module modDataMiningTextFrequency
             bgBasicStemmingNoPlurals = bBasicStemming
             bgPorterWordStemming = bPorterStemming
 
+            Try
             For iSite = 1 To igTotalSites
                 LoadURLsInSiteIntoArrays(iSite)
                 MakeWordFrequencyListForSiteParsingHTML(iOnlyCheckForWordsInSegment, sSegmentStart, sSegmentEnd, iCheckPageRange, iStartID, iEndID, iWordIDList, iWordListLastID, sURLorIDListFile, iSite, iOutputResultsFileID)
             Next
+            Finally
             bgBasicStemmingNoPlurals = bSetTempVocabularyBasicStemming
             bgPorterWordStemming = bSetTempVocabularyPorterStemming
+            End Try
 
         End If
+        Finally
         FileClose(iOutputResultsFileID)
+        End Try
 
     End Sub
 
