@@ -140,6 +140,7 @@ Module modDomainOperations
    Public Function s_GetDomainNameAndPathFromURL(ByRef sURL As String) As String
       'new version of get domain name - also include path
       Dim iFirstDoubleOld As Integer
+      Dim iHostEnd As Integer
       iFirstDoubleOld = InStr(sURL, "//")
       If iFirstDoubleOld > 0 Then
          s_GetDomainNameAndPathFromURL = Mid(sURL, iFirstDoubleOld + 2)
@@ -160,12 +161,15 @@ Module modDomainOperations
          End If
       End If
 
-      iFirstDoubleOld = InStr(s_GetDomainNameAndPathFromURL, "@")
+      iHostEnd = InStr(s_GetDomainNameAndPathFromURL, "/")
+      If iHostEnd = 0 Then iHostEnd = Len(s_GetDomainNameAndPathFromURL) + 1
+      iFirstDoubleOld = InStr(Left(s_GetDomainNameAndPathFromURL, iHostEnd - 1), "@")
       If iFirstDoubleOld > 0 Then
          s_GetDomainNameAndPathFromURL = Mid(s_GetDomainNameAndPathFromURL, iFirstDoubleOld + 1)
       End If
+      ' A port is dropped only from a bare host; with a path it stays, as in the crawled links.
       iFirstDoubleOld = InStr(s_GetDomainNameAndPathFromURL, ":")
-      If iFirstDoubleOld > 0 Then
+      If iFirstDoubleOld > 0 And InStr(s_GetDomainNameAndPathFromURL, "/") = 0 Then
          s_GetDomainNameAndPathFromURL = Left(s_GetDomainNameAndPathFromURL, iFirstDoubleOld - 1)
       End If
    End Function
