@@ -13,6 +13,7 @@ Module modFileOperations
         'Code is in case of an error
         'Kill all the files at the top level of the folder tree
         On Error GoTo EndProc
+        iEmergencyBrake = 0
         Dim sFolder As String
         Dim sSubFolders() As String
         sFolder = sPath
@@ -35,8 +36,8 @@ Module modFileOperations
         Next sFolder
         Exit Sub
 EndProc:
-        ' This counter is module-wide and never reset here. Once 1000 errors have occurred across
-        ' all calls, any further error ends the current call instead of skipping the failing
+        ' This counter is module-wide and reset when each call starts. Once 1000 errors have
+        ' occurred, any further error ends the current call instead of skipping the failing
         ' statement.
         iEmergencyBrake = iEmergencyBrake + 1
         If iEmergencyBrake > 1000 Then
@@ -140,9 +141,9 @@ Trap:
 
         If bIncludeSiteSelfLinks And bIncludeKnownLinks And bIncludeUnknownLinks And Not bIgnoreSiteHomePages Then
             If sSubProjectName <> "" Then
-                ' With every link type on and home pages kept, the folder is the sub-project name
-                ' minus its last character, or "all".
-                s_SubProjectDirectory = Left(sSubProjectName, Len(sSubProjectName) - 1)
+                ' With every link type on and home pages kept, the folder is the sub-project name,
+                ' or "all".
+                s_SubProjectDirectory = sSubProjectName
             Else
                 s_SubProjectDirectory = "all"
             End If
@@ -289,10 +290,12 @@ Trap:
                 iPos = InStr(iStartPos, sURL, "/")
             Loop
 
+            iEndPos = InStr(iStartPos, sURL, "?")
+            If iEndPos = 0 Then iEndPos = Len(sURL) + 1
             iPos = InStr(iStartPos, sURL, ".")
-            If iPos > 0 Then
+            If iPos > 0 And iPos < iEndPos Then
 
-                Do While iPos > 0
+                Do While iPos > 0 And iPos < iEndPos
                     iStartPos = iPos + 1
                     iPos = InStr(iStartPos, sURL, ".")
                 Loop
