@@ -168,7 +168,7 @@ Module modFriendCrawling
       'Get Gender
       If InStr(sMainProfileTable, "Female") > 0 Then
         sGender = "Female"
-      ElseIf InStr(sHTML, "Male") > 0 Then
+      ElseIf InStr(sMainProfileTable, "Male") > 0 Then
         sGender = "Male"
       Else
         sGender = "Unknown"
@@ -273,7 +273,7 @@ Module modFriendCrawling
     If iCount - 1 <> iNumberOfComments Then
       'There have been errors in this processing - 
       'check "Should have been" in error log file
-      swgErrorLog.WriteLine("should have been" & Str(iNumberOfComments) & " comments but were" & Str(iCount) & " in " & sURL)
+      swgErrorLog.WriteLine("should have been" & Str(iNumberOfComments) & " comments but were" & Str(iCount - 1) & " in " & sURL)
     End If
 
     ' This returns the total stated in the page header, not the number of lines written.
