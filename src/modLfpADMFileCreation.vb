@@ -109,6 +109,9 @@ Module modLfpADMFileCreation
         Catch ex As Exception
             MsgBox("Error trying to open files to list external links to them" & vbCrLf & ex.Message & vbCrLf & _
                    "Please close SocSciBot, delete ALL files in the folder " & sInfoDirectoryWithOptions & " and try again", MsgBoxStyle.Critical, "ProcessAllFilesForADMsAndSummaryStatistics")
+            If swgAllExternalLinks IsNot Nothing Then swgAllExternalLinks.Close()
+            If swgKnownExternalLinks IsNot Nothing Then swgKnownExternalLinks.Close()
+            Exit Sub
         End Try
 
         ' Ensure that the standardising array of domain and site names is populated
