@@ -91,11 +91,8 @@ Module modLfpDomainNames
     Public Sub ListDuplicateFirstSiteNames()
         'note, please also call this sub when new site names are loaded and when site names are updated
         '
-        Static bRanAlready As Boolean
         Dim i, h As Integer
-        ' Because of the Static flag the tables are built on the first call only. Every later call
-        ' returns here, so names loaded afterwards are not reflected.
-        If bRanAlready Then Exit Sub
+        ' The tables are rebuilt on every call, so names loaded afterwards are reflected.
         bgDuplicateDomainNamesExist = False
         igDuplicateDomainNamesListCount = 0
         If igDuplicateDomainNamesListMax = 0 Then
@@ -129,7 +126,6 @@ Module modLfpDomainNames
                 End If
             Next
         Next
-        bRanAlready = True
     End Sub
 
     ''' <summary>
@@ -926,9 +922,9 @@ LoadDomainNames_Error:
     ''' </summary>
     Public Function s_Substitute(ByVal sString As String, ByRef sFind As String, ByRef sReplace As String) As String
         Dim i As Integer
-        ' End stops the whole program. An empty sReplace counts as contained, since InStr of ""
+        ' End stops the whole program. An empty sFind counts as contained, since InStr of ""
         ' returns 1, so it also ends the program.
-        If InStr(sFind, sReplace) Then
+        If InStr(sReplace, sFind) Then
             MsgBox("Fatal error! replacing find string with one that it is contained in!" & sFind & "-" & sReplace)
             End
         End If
