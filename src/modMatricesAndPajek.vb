@@ -817,7 +817,7 @@ Module modMatricesAndPajek
         Exit Sub
 ErrorHandler:
         MsgBox("[LoadMatrixFromPajekFile]Error in Pajek file? " & sFileName & vbCrLf & Err().Description)
-        sr.Close()
+        If Not sr Is Nothing Then sr.Close()
     End Sub
 	
     ''' <summary>
@@ -924,6 +924,8 @@ ErrorHandler:
         Exit Sub
 Error_Handler:
         MsgBox("Error converting link list " & sLinkListFile & " to Pajek matrix " & vbCrLf & Err().Description)
+        If Not sr Is Nothing Then sr.Close()
+        If Not sw Is Nothing Then sw.Close()
     End Sub
 
 
@@ -1017,6 +1019,8 @@ Error_Handler:
         Exit Sub
 Error_Handler:
         MsgBox("[MergeError] Error merging link list files in " & sSourcePath & " to " & sTargetFileNameAndPath & vbCrLf & Err.Description)
+        If Not sr Is Nothing Then sr.Close()
+        If Not sw Is Nothing Then sw.Close()
     End Sub
 
     ''' <summary>
