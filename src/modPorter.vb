@@ -410,7 +410,7 @@ Module modPorter
                 Case "yy"
                     If Len(sWord) > 2 Then
                         s = Right(sWord, 3)
-                        s = Left(sWord, 1)
+                        s = Left(s, 1)
                         If Not (s = "a" Or _
                            s = "e" Or _
                            s = "i" Or _
