@@ -18,7 +18,8 @@ Public igVocabMorePointer(,) As Integer
 Public igVocabularyTotal As Integer
 
 ''' <summary>
-''' Stop words go in slots 1 to 2000, and slot 0 is not used.
+''' Stop words go in slots from 1, and slot 0 is not used. The array starts with 2000 slots and grows
+''' when a longer list is loaded.
 ''' </summary>
 Public Const MAX_STOP_WORDS As Short = 2000
 Public sgStopWords(MAX_STOP_WORDS) As String
@@ -123,7 +124,7 @@ Public Sub CountWordsAZorStd(ByRef sHTML As String, ByRef iType As Integer)
         Select Case Mid(sHTML, i, 1)
         Case "<" 'i've found a new opening tag
             '... so check the last bit of text if necessary
-            If iPosStartWord > 0 And bTag = False And bWithinScript = False And (bWithinBody = True Or bWithinTitle = True) Then
+            If iPosStartWord > 0 And bTag = False And bWithinStyle = False And bWithinScript = False And (bWithinBody = True Or bWithinTitle = True) Then
                 sWord = Mid(sHTML, iPosStartWord, i - iPosStartWord)
                 AddToVocabularyAZorStd(sWord, iType)
             End If
@@ -391,8 +392,7 @@ Public Sub AddToVocabularyAZorStd(ByRef sWord As String, ByRef iType As Integer,
 
     'then check against banned words.
     If igTotalStopWords > 0 Then
-        ' Stop words are looked up in slots 1..igTotalStopWords in the order the file gave them.
-        ' Nothing here sorts them.
+        ' Stop words are looked up in slots 1..igTotalStopWords, which LoadStopWords sorts.
         If i_FindStringPositionInSortedArray(sWord, sgStopWords, 1, igTotalStopWords) > 0 Then
             Exit Sub
         End If
@@ -490,6 +490,7 @@ Public Sub LoadStopWords(ByRef sFileName As String)
     Do Until sLine Is Nothing
         If Not sLine = "" Then
             igTotalStopWords = igTotalStopWords + 1
+            If igTotalStopWords > UBound(sgStopWords) Then ReDim Preserve sgStopWords(igTotalStopWords * 2)
             lPos = InStr(sLine, vbTab)
             If lPos > 0 Then
                 sgStopWords(igTotalStopWords) = Mid(sLine, 1, lPos - 1)
@@ -500,6 +501,7 @@ Public Sub LoadStopWords(ByRef sFileName As String)
         sLine = objReader.ReadLine
     Loop
     objReader.Close()
+    Array.Sort(sgStopWords, 1, igTotalStopWords, StringComparer.Ordinal)
 End Sub
 
 Public Sub FullSortVocabularyByNumbersFast()
