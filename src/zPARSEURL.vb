@@ -152,7 +152,7 @@ Module zPARSEURL
             End If
         Next iCharNum
         'next conditional removes anything that has been added after the last slash
-        If InStr(8, sURL, "/") <> 0 Then
+        If InStr(InStr(sURL, "//") + 2, sURL, "/") <> 0 Then
             sURL = Left(sURL, iCharNum - 1)
         End If
         'following bit is in case there is no / on the end of the host path
@@ -530,6 +530,7 @@ Module zPARSEURL
         Dim sBase64 As String
         Dim sBinary As String
         Dim laugh As Double
+        Dim sOriginalCopy As String = sOriginalString
         Select Case Len(sOriginalString) Mod 3
             ' The "=" characters are added to the input and encoded as data, not written as output
             ' padding. Every 3 input characters give 4 output characters, none of them "=": "a" is
@@ -715,9 +716,10 @@ Module zPARSEURL
                 End If
             Next i
             ' sOriginalString is ByRef, so the caller's variable is padded above and cut by 3
-            ' characters on each pass, ending empty.
+            ' characters on each pass; its original value is put back before returning.
             sOriginalString = Mid(sOriginalString, 4)
         Next iCharsLooper
+        sOriginalString = sOriginalCopy
         Return sBase64
     End Function
 
@@ -817,7 +819,7 @@ Module zPARSEURL
     Function s_GetFullURL(ByRef sShortURL As String) As String
         If Mid(sShortURL, 1, 1) = "." Then
             Return "http://www" & sShortURL
-        ElseIf sShortURL.IndexOf("https://") = 0 Then
+        ElseIf sShortURL.IndexOf("https://") = 0 OrElse sShortURL.IndexOf("http://") = 0 Then
             Return sShortURL
         Else
             Return "http://" & sShortURL
