@@ -154,6 +154,9 @@ Public Class CrawlerTests
                        frm = frm_NewCrawler(sFolder, site1.sgRoot, True)
                        frm.optMultipleCrawls.Checked = True
                        o_Call(frm, "cmdLoadURLList_Click", Nothing, EventArgs.Empty)
+                       ' A site with a path keeps its port
+                       frm.txtAddURL.Text = site2.sgRoot & "wrong/"
+                       Assert.Equal(site2.sgRoot.Substring(7) & "wrong/", frm.txtSite1.Text)
                        For Each sURL In {site2.sgRoot & "wrong/", "http://127.0.0.1:1/gone/"}
                            frm.txtAddURL.Text = sURL
                            o_Call(frm, "txtAddURLtoList_Click", Nothing, EventArgs.Empty)
@@ -214,7 +217,7 @@ Public Class CrawlerTests
     <Fact>
     Public Sub C4KeywordsCountedFromPagesIntoTable()
         Using site As New LocalSite(New Dictionary(Of String, String) From {
-                {"pets.html", "<html><head><meta name=""keywords"" content=""cats, dogs, cats""></head><body>The cat sat. A cat (cat) and a dog.</body></html>"},
+                {"pets.html", "<html><head><meta name=""keywords"" content=""cats, dogs, cats, cats""></head><body>The cat sat. A cat (cat) and a dog.</body></html>"},
                 {"more.html", "<html><head><meta name=""keywords"" content=""dogs""></head><body>Catalogue of dogs</body></html>"}})
             Dim sFolder As String = s_NewFolder("c4")
             File.WriteAllText(sFolder & "urls.txt", "Pets" & vbCrLf & site.sgRoot & "pets.html" & vbCrLf & site.sgRoot & "more.html" & vbCrLf)

@@ -132,6 +132,7 @@ Public Class MySpaceTests
             {"film_logo.gif", 2, "Film"}, {"film_logo.gif mscomedy.gif", 2, "Comedy"}, {"musicnav mscomedy.gif", 2, "Music"}, {"", 2, "Normal"},
             {"<p>Female</p>", 3, "Female"}, {"Male", 3, "Male"}, {"", 3, "Unknown"},
             {"musicnav Female <a id=""ctl00_Main_ctl00_UserBasicInformation1_hlDefaultImage"">x</a><table class=""contactTable"">", 3, "Unknown"},
+            {"musicnav Male <a id=""ctl00_Main_ctl00_UserBasicInformation1_hlDefaultImage"">x</a><table class=""contactTable"">", 3, "Unknown"},
             {"This profile is set to private", 4, "Private"}, {"", 4, "Public"},
             {"<br> 31 years old", 1, "31"}, {"Canada, United States", 6, "United States"}, {"", 6, "Unknown"},
             {"<td id=""ProfileReligion:"">" & vbCrLf & vbTab & "Other faith" & vbCrLf & "</td>", 9, "Other faith"},

@@ -254,9 +254,14 @@ Public Class NetworkTests
                    Assert.Equal(2, cFill.Skip(1).Take(6).Distinct().Count())
                    Assert.Equal(cFill(1), cFill(3))
                    Assert.Equal(cFill(4), cFill(6))
+                   ' Cancel at the number of communities or at the threshold keeps the colours
+                   Dim cBefore() As Color = cFill.Skip(1).Take(6).ToArray()
+                   o_Call(frmNet, "mnuNewmanN_Click", Nothing, EventArgs.Empty)
+                   o_Call(frmNet, "mnuNewmanThreshold_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal(cBefore, CType(o_Field(frmNet, "cgNodeFill"), Color()).Skip(1).Take(6))
                    o_Call(frmNet, "mnuCountArrowsWithinAndBetweenGroups_Click", Nothing, EventArgs.Empty)
                    frmNet.Dispose()
-               End Sub, "Open=" & sNet, "Save=" & sFolder & "groups.txt")
+               End Sub, "Open=" & sNet, "Cancel", "Cancel", "Save=" & sFolder & "groups.txt")
         Assert.Equal({"Colour" & vbTab & "Nodes", "Blue" & vbTab & "3", "Red" & vbTab & "3", "", "From\To" & vbTab & "Blue" & vbTab & "Red",
                       "Blue" & vbTab & "3" & vbTab & "1", "Red" & vbTab & "0" & vbTab & "3"}, File.ReadAllLines(sFolder & "groups.txt").Take(7).ToArray())
     End Sub
@@ -296,6 +301,9 @@ Public Class NetworkTests
                                 Assert.Equal(4, o_Field(frmNet, "igInformationalNodes"))
                                 o_Call(frmNet, "mnuReplaceURLsWithTLDs_Click", Nothing, EventArgs.Empty)
                                 Assert.Equal({"uk" & vbTab & "Alpha", "de" & vbTab & "Beta", "com" & vbTab, "uk" & vbTab, "fr" & vbTab}, s_Names(frmNet).Skip(1).Take(5).ToArray())
+                                ' Cancel at the question leaves the names
+                                o_Call(frmNet, "mnuReplaceURLsWithTLDs_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal("uk" & vbTab & "Alpha", s_Names(frmNet)(1))
                                 frmNet.Dispose()
                             End Sub, "Open=" & sNet, "OK=www.france-hotels.com", "OK", "OK=4", "Yes", "OK=4", "No")
         Assert.Equal("1 TLD replacements made.", lShown(2))
@@ -306,7 +314,7 @@ Public Class NetworkTests
         Dim dPages As New Dictionary(Of String, String) From {
             {"home.html", "<html><head><title>Alpha Research Group</title></head><body><a href=""a.html"">A</a> <a href=""b.html"">B</a></body></html>"},
             {"a.html", "<html><head><title>Papers</title></head><body><a href=""c.html"">C</a> <a href=""home.html"">Back</a></body></html>"},
-            {"b.html", "<html><body>B</body></html>"}, {"c.html", "<html><body>C</body></html>"}}
+            {"b.html", "<html><head><title>Untitled Document</title></head><body>B</body></html>"}, {"c.html", "<html><body>C</body></html>"}}
         Dim sLog As String = s_NewFolder("net-web") & "stub.log"
         Environment.SetEnvironmentVariable("CALVOLOR_STUB_LOG", sLog)
         Using site As New LocalSite(dPages)
@@ -348,6 +356,11 @@ Public Class NetworkTests
                                 frmNet.cdgColor.Color = Color.Teal
                                 o_Call(frmNet, "mnuChangeAllNodeColours_Click", Nothing, EventArgs.Empty)
                                 Assert.All(CType(o_Field(frmNet, "cgNodeFill"), Color()).Skip(1).Take(frmNet.igNodeCount), Sub(c) Assert.Equal(Color.Teal, c))
+                                ' Cancel on the colour dialog for the selected nodes keeps their colour
+                                CType(o_Field(frmNet, "bgNodeSelected"), Boolean())(1) = True
+                                frmNet.cdgColor.Color = Color.Olive
+                                o_Call(frmNet, "mnuChangeColour_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal(Color.Teal, CType(o_Field(frmNet, "cgNodeFill"), Color())(1))
                                 frmNet.fdgFont.Font = New Font(FontFamily.GenericSerif, 14)
                                 o_Call(frmNet, "mnuChangeDefaultFont_Click", Nothing, EventArgs.Empty)
                                 Assert.Equal(14.0F, frmNet.fntgDefaultFont.Size)
@@ -355,10 +368,10 @@ Public Class NetworkTests
                                 o_Call(frmNet, "mnuHelpQuick_Click", Nothing, EventArgs.Empty)
                                 o_Call(frmNet, "mnuOnlineHelpManual_Click", Nothing, EventArgs.Empty)
                                 frmNet.Dispose()
-                            End Sub, "OK", "OK", "OK", "OK", "OK")
-        Assert.StartsWith("Network drawing and analysis", lShown(2))
-        Assert.StartsWith("Quick help", lShown(3))
-        Assert.Equal("Unable to open help link http://docs.example/networkhelp/", lShown(4))
+                            End Sub, "OK", "Cancel", "OK", "OK", "OK", "OK")
+        Assert.StartsWith("Network drawing and analysis", lShown(3))
+        Assert.StartsWith("Quick help", lShown(4))
+        Assert.Equal("Unable to open help link http://docs.example/networkhelp/", lShown(5))
     End Sub
 
     <Fact>
@@ -382,6 +395,7 @@ Public Class NetworkTests
         Dim sFolder As String = s_NewFolder("net-rules")
         Dim sMatrix As String = s_Write(sFolder, "matrix.net", "*Vertices 3" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "3 ""c""" & vbCrLf &
                                         "*Matrix" & vbCrLf & "0 2 0" & vbCrLf & "0 0 1" & vbCrLf & "1 0 0" & vbCrLf)
+        Dim sNoWidths As String = s_Write(sFolder, "nowidths.net", "*Vertices 3" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "3 ""c""" & vbCrLf & "*Arcs" & vbCrLf & "1 2" & vbCrLf & "2 3" & vbCrLf)
         Dim sBad As String = s_Write(sFolder, "bad.net", "Nodes 3" & vbCrLf & "1 2" & vbCrLf)
         Dim lShown = Ui.Run(Sub()
                                 Dim frmNet As Network = frm_Loaded()
@@ -390,9 +404,12 @@ Public Class NetworkTests
                                 Dim iTarget() As Integer = o_Field(frmNet, "igArrowTarget")
                                 Dim fWidth() As Single = o_Field(frmNet, "fgArrowWidth")
                                 Assert.Equal({"1>2:2", "2>3:1", "3>1:1"}, Enumerable.Range(1, 3).Select(Function(i) iSource(i) & ">" & iTarget(i) & ":" & fWidth(i)).ToArray())
+                                ' Arcs without a width have width 1
+                                o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
+                                Assert.Equal({"1>2 1", "2>3 1"}, s_Arrows(frmNet).Select(Function(s) s.Substring(0, 5)))
                                 o_Call(frmNet, "mnuLoadPajekOrWebNetwork_Click", Nothing, EventArgs.Empty)
                                 frmNet.Dispose()
-                            End Sub, "Open=" & sMatrix, "Open=" & sBad)
+                            End Sub, "Open=" & sMatrix, "Open=" & sNoWidths, "Open=" & sBad)
         Assert.Equal("Cannot process this type of Pajek Matrix or file error, sorry!", lShown.Last())
     End Sub
 End Class

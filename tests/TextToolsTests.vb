@@ -78,6 +78,14 @@ Public Class TextToolsTests
         Assert.Equal({"alpha" & vbTab & "1", "bicycle" & vbTab & "2", "cat" & vbTab & "3", "chase" & vbTab & "1", "cycling" & vbTab & "1",
                       "dog" & vbTab & "1", "new" & vbTab & "1", "read" & vbTab & "1", "sleep" & vbTab & "1"},
                      File.ReadAllLines(sProject & "System Files/vocabulary.txt"))
+        ' With page statistics on, Cancel at the overwrite question leaves the next index free to run
+        s_MakeProject("t1-cancel")
+        Dim lShown = RunIndexed(Sub()
+                                    frmMakeFullSiteIndex.DefInstance.chkReportWordFrequencyStatisticsForPages.Checked = True
+                                    frmMakeFullSiteIndex.DefInstance.cmdMakeIndex_Click(Nothing, EventArgs.Empty)
+                                    frmMakeFullSiteIndex.DefInstance.cmdMakeIndex_Click(Nothing, EventArgs.Empty)
+                                End Sub, "No", "No", "Cancel", "No", "Cancel")
+        Assert.Equal(5, lShown.Count)
     End Sub
 
     <Fact>
@@ -199,6 +207,7 @@ Public Class TextToolsTests
                        MakeCorrelations(sOut)
                        mdiMainForm.DefInstance.mnuCorrelationMatrixCalculations_Click(Nothing, EventArgs.Empty)
                        o_Call(frmCorrelationMatrixCalculations.DefInstance, "cmdCalculateGroupInterIntraClusterSimilarityStatistics_Click", Nothing, EventArgs.Empty)
+                       Assert.True(frmCorrelationMatrixCalculations.DefInstance.cmdCalculateGroupInterIntraClusterSimilarityStatistics.Enabled)
                    End Sub, "Open=" & sOut & "corr.txt", "Open=" & sOut & "System Files/domain0a 1-1/Domain list.txt", "Open=" & sOut & "groups.txt")
         Dim sNames() As String = File.ReadAllLines(sOut & "corr.txt.domain names.txt")
         Dim fMatrix = File.ReadAllLines(sOut & "corr.txt").Select(Function(l) l.TrimEnd(vbTab).Split(vbTab).Select(Function(v) Val(v)).ToArray()).ToArray()
@@ -228,7 +237,15 @@ Public Class TextToolsTests
                        frmVectorAnalysis.DefInstance.txtSubsetOfDomains.Text = sOut & "groups.txt"
                        frmVectorAnalysis.DefInstance.txtResultsFileName.Text = sOut & "weights.txt"
                        o_Call(frmVectorAnalysis.DefInstance, "cmdReportWordWeightsForSet_Click", Nothing, EventArgs.Empty)
-                   End Sub)
+                       ' A results file that exists asks for another; Cancel there writes nothing
+                       File.WriteAllText(sOut & "weights2.txt", "")
+                       File.WriteAllText(sOut & "weights3.txt", "")
+                       frmVectorAnalysis.DefInstance.txtResultsFileName.Text = sOut & "weights2.txt"
+                       o_Call(frmVectorAnalysis.DefInstance, "cmdReportWordWeightsForSet_Click", Nothing, EventArgs.Empty)
+                       frmVectorAnalysis.DefInstance.txtResultsFileName.Text = sOut & "weights2.txt"
+                       o_Call(frmVectorAnalysis.DefInstance, "cmdReportWordWeightsForSet_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal("Action cancelled!", frmVectorAnalysis.DefInstance.Text)
+                   End Sub, "Open=" & sOut & "weights3.txt", "Cancel")
         Dim sLines() As String = File.ReadAllLines(sOut & "weights.txt")
         Assert.Equal("Word" & vbTab & "Freq" & vbTab & "Domains" & vbTab & "Gp0(0)" & vbTab & "Gp1(2)" & vbTab & "Gp2(1)", sLines(0))
         ' dog is only in www.beta.test (group 2), cat only in the alpha domains (group 1)
@@ -294,6 +311,11 @@ Public Class TextToolsTests
         Assert.Equal({"my", "cat", "dog", "toy", "axis", "class", "feee", "link"},
                      s_IndexedWords("<html><head><title>My Cats</title><style>p {color: red}</style><script>var dogs = 1;</script></head>" &
                                     "<body><p>Dogs' toys, the (axis) class!</p> 3d &amp; feee" & vbCrLf & "<a href=x>link</a> tail"))
+        ' A stop word file need not be sorted
+        Dim sStopWords As String = s_NewFolder("stopwords") & "stop.txt"
+        File.WriteAllLines(sStopWords, {"the", "toy", "red", "and", "dog"})
+        LoadStopWords(sStopWords)
+        Assert.Equal({"cat", "tail"}, s_IndexedWords("<body>the toy red and dog cat tail </body>"))
         bgBasicStemmingNoPlurals = False : bgPorterWordStemming = True : igTotalStopWords = 0
         Assert.Equal({"motor", "the", "cat"}, s_IndexedWords("<body>Motoring the cats </body>"))
     End Sub
