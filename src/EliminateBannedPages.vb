@@ -121,7 +121,7 @@ Module EliminateBannedPages
         Dim iCount As Integer
         ' One keep (1) or chuck (0) flag per counted source line, from index 1. More than
         ' 1,000,000 source lines in one file overflow it.
-        Dim sar(1000000) As Integer
+        Dim iKeepLine(1000000) As Integer
         Dim i, j As Integer
         Dim sSource As String
         Dim iPos, ipos2 As Integer
@@ -136,7 +136,7 @@ Module EliminateBannedPages
             If Len(sLine) > 0 Then
                 If Mid(sLine, 1, 1) <> vbTab Then 'irrelevance marker
                     iCount += 1 'counter
-                    sar(iCount) = 1 'action = accept
+                    iKeepLine(iCount) = 1 'action = accept
                     ipos2 = InStr(sLine, vbTab) 'find 1st tab
                     If ipos2 > 0 Then
                         sSource = Mid(sLine, 1, ipos2 - 1) 'get first field(the source field)
@@ -145,7 +145,7 @@ Module EliminateBannedPages
                         If bgExcludeQueryURLSourcePages Then
                             ' A query source is flagged but still runs through the site checks,
                             ' and any hit just sets the same flag.
-                            If InStr(sSource, "?") > 0 Then sar(iCount) = 0
+                            If InStr(sSource, "?") > 0 Then iKeepLine(iCount) = 0
                         End If
                         iLen = Len(sSource)
                         ' Only the entries of the best-matching [site] are tested, so an entry
@@ -161,11 +161,11 @@ Module EliminateBannedPages
                                     ' to be at least as long as the entry.
                                     If igBannedIsPatternMatch(i) Then
                                         If InStr(sSource, sgBanned(i)) > 0 Then
-                                            sar(iCount) = 0
+                                            iKeepLine(iCount) = 0
                                             GoTo end_for
                                         End If
                                     ElseIf Mid(sSource, 1, igBannedLen(i)) = sgBanned(i) Then
-                                        sar(iCount) = 0
+                                        iKeepLine(iCount) = 0
                                         GoTo end_for
                                     End If
                                 End If
@@ -192,7 +192,7 @@ end_for:
             ' The flag index advances only after a source line is written, so tab-led target lines
             ' and blank lines go with the next source line's flag. This pass assumes target lines
             ' come before the source line they belong to, as in the split routine below.
-            If sar(iCount) = 1 Then
+            If iKeepLine(iCount) = 1 Then
                 PrintLine(2, sLine) 'put to file handle 2
             Else
                 PrintLine(3, sLine) 'put to file handle 3

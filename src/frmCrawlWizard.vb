@@ -730,7 +730,7 @@ CannotKillDirectory:
         sgSubProjectDirectory = ""
         sgProjectName = Mid(sgActiveProjectName, 1, Len(sgActiveProjectName) - 1)
         ' A read-only project only triggers a warning; the tools still open.
-        bgWritableProjectDirectory = i_CanWriteToFolder(sgCrawlerDataFolder & sgActiveProjectName)
+        bgWritableProjectDirectory = b_CanWriteToFolder(sgCrawlerDataFolder & sgActiveProjectName)
         If Not bgWritableProjectDirectory Then
             MsgBox("You do not seem to have permission to write to the data folder so you may not be able to create new reports." & vbCrLf & vbCrLf & " You also many not be able to view any of the Pajek networks. To view the Pajek networks you may need to copy the file to a directory where you do have write permission, e.g. a memory stick.")
         End If

@@ -153,7 +153,7 @@ ErrorHandler:
        End Sub
        Sub RemoveFileEndingsAndConsolidateLinkListFile(ByRef sSourceLinkListFile As String, ByRef sEndingToRemove() As String, ByRef iLastEnding As Integer, ByRef sTargetLinkListFile As String)
            Dim i As Integer
-           Dim dMaxDocs As Integer
+           Dim iMaxDocs As Integer
            Dim iPartialURLLoc() As Integer
            Dim iFullURLTLoc() As Integer
            Dim iLinkCount() As Integer
@@ -168,11 +168,11 @@ ErrorHandler:
 
            On Error GoTo ErrorHandler
 
-           dMaxDocs = 10000
-           ReDim sFullURL(dMaxDocs)
-           ReDim iPartialURLLoc(dMaxDocs)
-           ReDim iFullURLTLoc(dMaxDocs)
-           ReDim iLinkCount(dMaxDocs)
+           iMaxDocs = 10000
+           ReDim sFullURL(iMaxDocs)
+           ReDim iPartialURLLoc(iMaxDocs)
+           ReDim iFullURLTLoc(iMaxDocs)
+           ReDim iLinkCount(iMaxDocs)
 
            InFile = New System.IO.StreamReader(sSourceLinkListFile)
            sInputLineFromFile = InFile.ReadLine
@@ -182,12 +182,12 @@ ErrorHandler:
                    i = i + 1
                    ' Slot 0 is never used. When i reaches the top index, all four arrays double
                    ' together, e.g. 10000 to 20000, so their indices stay aligned.
-                   If i >= dMaxDocs Then
-                       dMaxDocs = dMaxDocs * 2
-                       ReDim Preserve sFullURL(dMaxDocs)
-                       ReDim Preserve iPartialURLLoc(dMaxDocs)
-                       ReDim Preserve iFullURLTLoc(dMaxDocs)
-                       ReDim Preserve iLinkCount(dMaxDocs)
+                   If i >= iMaxDocs Then
+                       iMaxDocs = iMaxDocs * 2
+                       ReDim Preserve sFullURL(iMaxDocs)
+                       ReDim Preserve iPartialURLLoc(iMaxDocs)
+                       ReDim Preserve iFullURLTLoc(iMaxDocs)
+                       ReDim Preserve iLinkCount(iMaxDocs)
                    End If
 
                    ' The text before the first tab is pruned before the lookup, so pruned forms

@@ -112,65 +112,65 @@ Module modDomainOperations
       i_LoadDomainWordFrequency = iIndexOfKeywordsInPage
    End Function
    Public Function s_GetDomainNameFromURL(ByRef sURL As String) As String
-      Dim iFirstDoubleOld As Integer
-      iFirstDoubleOld = InStr(sURL, "//")
-      If iFirstDoubleOld > 0 Then
-         s_GetDomainNameFromURL = Mid(sURL, iFirstDoubleOld + 2)
+      Dim iPos As Integer
+      iPos = InStr(sURL, "//")
+      If iPos > 0 Then
+         s_GetDomainNameFromURL = Mid(sURL, iPos + 2)
       Else
          s_GetDomainNameFromURL = sURL
       End If
       'chop everything up to the domain name
-      iFirstDoubleOld = InStr(s_GetDomainNameFromURL, "/")
-      If iFirstDoubleOld > 0 Then
-         s_GetDomainNameFromURL = Left(s_GetDomainNameFromURL, iFirstDoubleOld - 1)
+      iPos = InStr(s_GetDomainNameFromURL, "/")
+      If iPos > 0 Then
+         s_GetDomainNameFromURL = Left(s_GetDomainNameFromURL, iPos - 1)
       End If
 
       ' "@" is stripped before ":" so that a colon in "user:password@" does not cut the host
       ' short.
-      iFirstDoubleOld = InStr(s_GetDomainNameFromURL, "@")
-      If iFirstDoubleOld > 0 Then
-         s_GetDomainNameFromURL = Mid(s_GetDomainNameFromURL, iFirstDoubleOld + 1)
+      iPos = InStr(s_GetDomainNameFromURL, "@")
+      If iPos > 0 Then
+         s_GetDomainNameFromURL = Mid(s_GetDomainNameFromURL, iPos + 1)
       End If
-      iFirstDoubleOld = InStr(s_GetDomainNameFromURL, ":")
-      If iFirstDoubleOld > 0 Then
-         s_GetDomainNameFromURL = Left(s_GetDomainNameFromURL, iFirstDoubleOld - 1)
+      iPos = InStr(s_GetDomainNameFromURL, ":")
+      If iPos > 0 Then
+         s_GetDomainNameFromURL = Left(s_GetDomainNameFromURL, iPos - 1)
       End If
    End Function
 
    Public Function s_GetDomainNameAndPathFromURL(ByRef sURL As String) As String
       'new version of get domain name - also include path
-      Dim iFirstDoubleOld As Integer
+      Dim iPos As Integer
       Dim iHostEnd As Integer
-      iFirstDoubleOld = InStr(sURL, "//")
-      If iFirstDoubleOld > 0 Then
-         s_GetDomainNameAndPathFromURL = Mid(sURL, iFirstDoubleOld + 2)
+      iPos = InStr(sURL, "//")
+      If iPos > 0 Then
+         s_GetDomainNameAndPathFromURL = Mid(sURL, iPos + 2)
       Else
          s_GetDomainNameAndPathFromURL = sURL
       End If
       'chop everything up to the domain name
-      iFirstDoubleOld = InStr(s_GetDomainNameAndPathFromURL, "/")
+      iPos = InStr(s_GetDomainNameAndPathFromURL, "/")
 
       'new version - include path
-      If iFirstDoubleOld > 0 Then
-         If iFirstDoubleOld <> InStrRev(s_GetDomainNameAndPathFromURL, "/") Then
+      If iPos > 0 Then
+         If iPos <> InStrRev(s_GetDomainNameAndPathFromURL, "/") Then
             'if not ".../" in the path, then add everything up to the last "/" to the path
             s_GetDomainNameAndPathFromURL = Left(s_GetDomainNameAndPathFromURL, InStrRev(s_GetDomainNameAndPathFromURL, "/"))
          Else
             'punt
-            s_GetDomainNameAndPathFromURL = Left(s_GetDomainNameAndPathFromURL, iFirstDoubleOld - 1)
+            s_GetDomainNameAndPathFromURL = Left(s_GetDomainNameAndPathFromURL, iPos - 1)
          End If
       End If
 
       iHostEnd = InStr(s_GetDomainNameAndPathFromURL, "/")
       If iHostEnd = 0 Then iHostEnd = Len(s_GetDomainNameAndPathFromURL) + 1
-      iFirstDoubleOld = InStr(Left(s_GetDomainNameAndPathFromURL, iHostEnd - 1), "@")
-      If iFirstDoubleOld > 0 Then
-         s_GetDomainNameAndPathFromURL = Mid(s_GetDomainNameAndPathFromURL, iFirstDoubleOld + 1)
+      iPos = InStr(Left(s_GetDomainNameAndPathFromURL, iHostEnd - 1), "@")
+      If iPos > 0 Then
+         s_GetDomainNameAndPathFromURL = Mid(s_GetDomainNameAndPathFromURL, iPos + 1)
       End If
       ' A port is dropped only from a bare host; with a path it stays, as in the crawled links.
-      iFirstDoubleOld = InStr(s_GetDomainNameAndPathFromURL, ":")
-      If iFirstDoubleOld > 0 And InStr(s_GetDomainNameAndPathFromURL, "/") = 0 Then
-         s_GetDomainNameAndPathFromURL = Left(s_GetDomainNameAndPathFromURL, iFirstDoubleOld - 1)
+      iPos = InStr(s_GetDomainNameAndPathFromURL, ":")
+      If iPos > 0 And InStr(s_GetDomainNameAndPathFromURL, "/") = 0 Then
+         s_GetDomainNameAndPathFromURL = Left(s_GetDomainNameAndPathFromURL, iPos - 1)
       End If
    End Function
 End Module

@@ -52,8 +52,8 @@ EndProc:
         Dim sFolderAndFileName As String
         Dim sFileName As String
         Dim sTrailingPattern As String
-        Dim sFileDate As Date
-        Dim sMostRecentDate As Date
+        Dim dFileDate As Date
+        Dim dMostRecentDate As Date
         If Len(sPartialPattern) > 0 Then
             If sPartialPattern <> "*.*" Then
                 ' Only leading-wildcard patterns are understood. "*.txt" keeps ".txt" and matches
@@ -66,9 +66,9 @@ EndProc:
                 End If
             End If
         End If
-        Dim vCandidateFolders() As String
-        vCandidateFolders = Directory.GetFiles(sFolder)
-        For Each sFolderAndFileName In vCandidateFolders
+        Dim sFiles() As String
+        sFiles = Directory.GetFiles(sFolder)
+        For Each sFolderAndFileName In sFiles
             sFileName = Mid(sFolderAndFileName, InStrRev(Replace(sFolderAndFileName, "/", "\"), "\") + 1)
             If sPartialPattern <> "" Then
                 If Len(sFileName) < Len(sPartialPattern) Then
@@ -78,13 +78,13 @@ EndProc:
                 End If
             End If
             If sFileName <> "" Then
-                sFileDate = FileDateTime(sFolderAndFileName)
-                If sMostRecentDate < sFileDate Then
-                    sMostRecentDate = sFileDate
+                dFileDate = FileDateTime(sFolderAndFileName)
+                If dMostRecentDate < dFileDate Then
+                    dMostRecentDate = dFileDate
                 End If
             End If
         Next sFolderAndFileName
-        d_FindMostRecentFileDateInDirectory = sMostRecentDate
+        d_FindMostRecentFileDateInDirectory = dMostRecentDate
         Exit Function
 Trap:
         ' Errors give the OLE Automation zero date, which differs from the default Date returned
@@ -97,28 +97,28 @@ Trap:
         On Error GoTo Trap
         Dim sFolderAndFileName As String
         Dim sFileName As String
-        Dim sFileDate As Date
-        Dim sMostRecentDate As Date
+        Dim dFileDate As Date
+        Dim dMostRecentDate As Date
         Dim iFilesFound As Integer
-        Dim vCandidateFolders() As String
-        vCandidateFolders = Directory.GetFiles(sFolder, sPartialPattern)
-        For Each sFolderAndFileName In vCandidateFolders
+        Dim sFiles() As String
+        sFiles = Directory.GetFiles(sFolder, sPartialPattern)
+        For Each sFolderAndFileName In sFiles
             iFilesFound = iFilesFound + 1
             sFileName = Mid(sFolderAndFileName, InStrRev(Replace(sFolderAndFileName, "/", "\"), "\") + 1)
-            sFileDate = FileDateTime(sFolderAndFileName)
+            dFileDate = FileDateTime(sFolderAndFileName)
             If iFilesFound = 1 Then
-                sMostRecentDate = sFileDate
+                dMostRecentDate = dFileDate
             Else
                 ' Keeps the smaller date, so the result is the oldest matching file. The first
                 ' file seeds the value so the default date cannot win.
-                If sMostRecentDate > sFileDate Then
-                    sMostRecentDate = sFileDate
+                If dMostRecentDate > dFileDate Then
+                    dMostRecentDate = dFileDate
                 End If
             End If
         Next sFolderAndFileName
         ' With no matching file this is the default Date, not the OLE Automation zero date
         ' returned on error.
-        d_FindLatestFileDateInDirectory = sMostRecentDate
+        d_FindLatestFileDateInDirectory = dMostRecentDate
         Exit Function
 Trap:
         d_FindLatestFileDateInDirectory = Date.FromOADate(0)
@@ -334,7 +334,7 @@ Trap:
     ''' <summary>
     ''' Any error, including denied access, returns False.
     ''' </summary>
-    Public Function i_CanWriteToFolder(ByRef sFolder As String) As Boolean
+    Public Function b_CanWriteToFolder(ByRef sFolder As String) As Boolean
 
         'Code is in case of error
         On Error GoTo Trap
@@ -362,13 +362,13 @@ Trap:
 
         If File.Exists(sPath) Then
             Kill((sPath))
-            i_CanWriteToFolder = True
+            b_CanWriteToFolder = True
         End If
 
         Exit Function
 
 Trap:
-        i_CanWriteToFolder = False
+        b_CanWriteToFolder = False
 
     End Function
     Public Function i_CountLinesInFile(ByRef sFileName As String) As Integer
@@ -400,16 +400,16 @@ Trap:
         Dim iRightArray() As Integer
         Dim iQueuedArray() As Integer
         Dim sResultsLines() As String
-        Dim iFile2LineCount As Integer
+        Dim iTotalLineCount As Integer
 
         ' The arrays are sized to the lines of both files together, so every key from either file
         ' has room.
-        iFile2LineCount = i_CountLinesInFile(sFile1Name) + i_CountLinesInFile(sFile2Name)
-        ReDim sResultsLines(iFile2LineCount)
-        ReDim iQueuedArray(iFile2LineCount)
-        ReDim sResultsWords(iFile2LineCount)
-        ReDim iLeftArray(iFile2LineCount)
-        ReDim iRightArray(iFile2LineCount)
+        iTotalLineCount = i_CountLinesInFile(sFile1Name) + i_CountLinesInFile(sFile2Name)
+        ReDim sResultsLines(iTotalLineCount)
+        ReDim iQueuedArray(iTotalLineCount)
+        ReDim sResultsWords(iTotalLineCount)
+        ReDim iLeftArray(iTotalLineCount)
+        ReDim iRightArray(iTotalLineCount)
 
         ' Column numbers arrive 1-based and are made 0-based for indexing the Split result.
         iFile1ComColNo = iFile1ComColNo - 1
@@ -565,15 +565,15 @@ Trap:
 
     Public Sub ReadPartialURLList(ByRef sFileName As String, ByRef sMatchingLinks() As String, ByVal iInitalMaxLinks As Integer, ByRef iMatchingLinksCount As Integer)
 
-        Dim sPartialURLList As String
+        Dim sPartialURL As String
 
         Dim objFileReader As New System.IO.StreamReader(sFileName)
 
-        sPartialURLList = objFileReader.ReadLine
-        While Not sPartialURLList Is Nothing
+        sPartialURL = objFileReader.ReadLine
+        While Not sPartialURL Is Nothing
             ' Lines are trimmed in place and blank ones are skipped.
-            StripLeadingAndTrailingWhitespace(sPartialURLList)
-            If sPartialURLList <> "" Then
+            StripLeadingAndTrailingWhitespace(sPartialURL)
+            If sPartialURL <> "" Then
 
                 iMatchingLinksCount = iMatchingLinksCount + 1
                 If iMatchingLinksCount > iInitalMaxLinks Then
@@ -584,9 +584,9 @@ Trap:
                     ' array's bounds, or doubling cannot make room.
                     ReDim Preserve sMatchingLinks(iInitalMaxLinks)
                 End If
-                sMatchingLinks(iMatchingLinksCount) = sPartialURLList
+                sMatchingLinks(iMatchingLinksCount) = sPartialURL
             End If
-            sPartialURLList = objFileReader.ReadLine
+            sPartialURL = objFileReader.ReadLine
         End While
         objFileReader.Close()
 

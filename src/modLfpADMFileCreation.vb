@@ -193,10 +193,10 @@ Module modLfpADMFileCreation
         Dim iColumn As Int32  ' used for inlinks and outlinks
         Dim iLoop1 As Int32
         Dim iLoop2 As Int32
-        Dim iPageCount(3, 1000) As Int32 'used for page count
+        Dim iSiteInlinks(3, 1000) As Int32
         ' [0] = From site in sequence
         ' [1] = type of link (0 = page, 1 = directory, 2 = domain  3 = site
-        Dim iSiteInlinks(3, 1000) As Int32
+        Dim iSiteOutlinks(3, 1000) As Int32
         ' Prepare output files all external links, selected links and unknown links
         Dim swgPageMatrix As StreamWriter
         Dim swgDirMatrix As StreamWriter
@@ -239,15 +239,15 @@ Module modLfpADMFileCreation
                         swgSiteMatrix.WriteLine(sgDomainNames(iLoop1, 1) & vbTab & sgDomainNames(iLoop2, 1) & vbTab & Format(igLinkCount(3, iLoop1, iLoop2), ""))
                     End If
                     ' inlinks to the target site
-                    iPageCount(0, iLoop2) = iPageCount(0, iLoop2) + igLinkCount(0, iLoop1, iLoop2)
-                    iPageCount(1, iLoop2) = iPageCount(1, iLoop2) + igLinkCount(1, iLoop1, iLoop2)
-                    iPageCount(2, iLoop2) = iPageCount(2, iLoop2) + igLinkCount(2, iLoop1, iLoop2)
-                    iPageCount(3, iLoop2) = iPageCount(3, iLoop2) + igLinkCount(3, iLoop1, iLoop2)
+                    iSiteInlinks(0, iLoop2) = iSiteInlinks(0, iLoop2) + igLinkCount(0, iLoop1, iLoop2)
+                    iSiteInlinks(1, iLoop2) = iSiteInlinks(1, iLoop2) + igLinkCount(1, iLoop1, iLoop2)
+                    iSiteInlinks(2, iLoop2) = iSiteInlinks(2, iLoop2) + igLinkCount(2, iLoop1, iLoop2)
+                    iSiteInlinks(3, iLoop2) = iSiteInlinks(3, iLoop2) + igLinkCount(3, iLoop1, iLoop2)
                     ' outlinks from the source site
-                    iSiteInlinks(0, iLoop1) = iSiteInlinks(0, iLoop1) + igLinkCount(0, iLoop1, iLoop2)
-                    iSiteInlinks(1, iLoop1) = iSiteInlinks(1, iLoop1) + igLinkCount(1, iLoop1, iLoop2)
-                    iSiteInlinks(2, iLoop1) = iSiteInlinks(2, iLoop1) + igLinkCount(2, iLoop1, iLoop2)
-                    iSiteInlinks(3, iLoop1) = iSiteInlinks(3, iLoop1) + igLinkCount(3, iLoop1, iLoop2)
+                    iSiteOutlinks(0, iLoop1) = iSiteOutlinks(0, iLoop1) + igLinkCount(0, iLoop1, iLoop2)
+                    iSiteOutlinks(1, iLoop1) = iSiteOutlinks(1, iLoop1) + igLinkCount(1, iLoop1, iLoop2)
+                    iSiteOutlinks(2, iLoop1) = iSiteOutlinks(2, iLoop1) + igLinkCount(2, iLoop1, iLoop2)
+                    iSiteOutlinks(3, iLoop1) = iSiteOutlinks(3, iLoop1) + igLinkCount(3, iLoop1, iLoop2)
                 End If
             Next iLoop2
         Next iLoop1
@@ -271,10 +271,10 @@ Module modLfpADMFileCreation
                 ofList.Write(sgDomainNames(iLoop, 1) & vbTab)
             End If
             For iColumn = 0 To 3
-                ofList.Write(Format(iPageCount(iColumn, iLoop), "") & vbTab)
+                ofList.Write(Format(iSiteInlinks(iColumn, iLoop), "") & vbTab)
             Next iColumn
             For iColumn = 0 To 3
-                ofList.Write(Format(iSiteInlinks(iColumn, iLoop), "") & vbTab)
+                ofList.Write(Format(iSiteOutlinks(iColumn, iLoop), "") & vbTab)
             Next iColumn
             ofList.WriteLine()
         Next iLoop
@@ -289,14 +289,14 @@ Module modLfpADMFileCreation
                     ' Totals are divided by staff: 120 inlinks with 40 staff give 3. Zero staff
                     ' writes "nostaff" instead of an infinite ratio.
                     If fgSiteStaff(iLoop) <> 0 Then
-                        ofList.Write(Format(iPageCount(iColumn, iLoop) / fgSiteStaff(iLoop), "#.####") & vbTab)
+                        ofList.Write(Format(iSiteInlinks(iColumn, iLoop) / fgSiteStaff(iLoop), "#.####") & vbTab)
                     Else
                         ofList.Write("nostaff" & vbTab)
                     End If
                 Next iColumn
                 For iColumn = 0 To 3
                     If fgSiteStaff(iLoop) <> 0 Then
-                        ofList.Write(Format(iSiteInlinks(iColumn, iLoop) / fgSiteStaff(iLoop), "#.####") & vbTab)
+                        ofList.Write(Format(iSiteOutlinks(iColumn, iLoop) / fgSiteStaff(iLoop), "#.####") & vbTab)
                     Else
                         ofList.Write("nostaff" & vbTab)
                     End If
@@ -343,7 +343,7 @@ Module modLfpADMFileCreation
     'the known sites that it links to, followed by a line naming the site itself
     Public Sub ConvertSetOfLinkStructureFilesToSiteADMKnownInterSiteLinkStructureFile(ByRef sSourceFileDirectory As String, ByRef sTargetFile As String)
         Dim sAllFiles() As String, sFileName As String, sData As String
-        Dim iLoop As Int32, iLoop2 As Int32, iSiteNumber As Int32, iSlashPos As Int32
+        Dim iLoop As Int32, iLoop2 As Int32, iSiteNumber As Int32, iTabPos As Int32
         Dim sr As StreamReader
         Dim OutputFile As StreamWriter
         Dim bKnownDestinationSite() As Boolean
@@ -374,9 +374,9 @@ Module modLfpADMFileCreation
             Do Until sData Is Nothing
                 ' IndexOf is zero based, so 0 means the line starts with a tab, which marks a
                 ' target.
-                iSlashPos = sData.IndexOf(vbTab)  ' vbTab indicates blank URL which explains destination
+                iTabPos = sData.IndexOf(vbTab)  ' vbTab indicates blank URL which explains destination
 
-                If iSlashPos = 0 Then
+                If iTabPos = 0 Then
                     ' find target site number from URL and note it
                     bKnownDestinationSite(i_FindBestMatchingFirstSiteNamePickingLongestWhenDuplicate(sData.Substring(1), iSiteNumber)) = True
                 End If
@@ -437,9 +437,9 @@ Module modLfpADMFileCreation
         Dim iSiteNumber As Int32
         Dim iModelSectionSize As Int32 = iModelSize
         Dim bIncludeSelfLinks As Boolean  'Used to work out if self links must always be included
-        Dim iWIFDebugCount As Int32 ' Used to remove bogus slashes
+        Dim iFirstSlashPos As Int32 ' Used to remove bogus slashes
         Dim iLoop1 As Int32
-        Dim iSlashPos As Int32
+        Dim iTabPos As Int32
         Dim iZipLen As Int32
         Dim sTargetFile As String
         Dim sInputPart2 As String
@@ -489,11 +489,11 @@ Module modLfpADMFileCreation
         sData = sr.ReadLine
         Do Until sData Is Nothing
             ' Find a tab
-            iSlashPos = InStr(sData, vbTab)  ' vbTab indicates blank URL which explains destination
-            If iSlashPos > 0 Then
+            iTabPos = InStr(sData, vbTab)  ' vbTab indicates blank URL which explains destination
+            If iTabPos > 0 Then
                 ' Test to see if the initial slash position of the URL is zero
                 ' It is only zero at the beginning of a line if this line has a start URL
-                If iSlashPos = 1 Then
+                If iTabPos = 1 Then
                     ' Actually doesn't do subdomains/ - yet
                     sData = Mid(sData, 2)
 
@@ -556,20 +556,20 @@ Module modLfpADMFileCreation
                         ' Establish if any home indexes need to be excluded.
                         ' File should not contain "index." and should not contain "home.htm
                         ' Better approach is to look for a page with just a subdirectory or no subdirectory 
-                        iWIFDebugCount = InStr(sData, "/")
-                        If iWIFDebugCount = 0 Then
+                        iFirstSlashPos = InStr(sData, "/")
+                        If iFirstSlashPos = 0 Then
                             ' Anomaly/warning - The line began with a tab !!
                             ' Reject it but ignore it.
                             bValidated = False
-                        ElseIf iWIFDebugCount = Len(sData) Then
+                        ElseIf iFirstSlashPos = Len(sData) Then
                             ' Is a link to the root of a server. Very annoying... why do some
                             ' people leave in these links to the root of the current server ??
                             ' Anyway, reject it.. I don't like to see this !!
                             bValidated = False
-                        ElseIf InStr(iWIFDebugCount + 1, sData, "/") < 1 Then
+                        ElseIf InStr(iFirstSlashPos + 1, sData, "/") < 1 Then
                             ' This site is actually a root - ie only one slash!
                             ' This is almost the same as a home page... so see if it is a home page
-                            sTargetFile = Mid(sData, iWIFDebugCount + 1)
+                            sTargetFile = Mid(sData, iFirstSlashPos + 1)
                             Select Case sTargetFile
                                 Case "home.htm"
                                     ' Most common, and home.htm seems to be one of the most common
@@ -702,8 +702,8 @@ Module modLfpADMFileCreation
 
                         ' Show it in this format.... with actual byte values  [1] = 34 char   [n] = 3 bytes
                         ' link  &  number
-                        sInputPart2 = Mid(sData, iSlashPos) ' don't send target on to file
-                        sData = Mid(sData, 1, iSlashPos - 1)
+                        sInputPart2 = Mid(sData, iTabPos) ' don't send target on to file
+                        sData = Mid(sData, 1, iTabPos - 1)
 
                         'Actually doesn't do subdomains/ - yet
                         sData = LCase(s_StandardiseSiteLeavePathAlone(sData, igCurrentInputFileSite))
@@ -1377,12 +1377,12 @@ Module modLfpADMFileCreation
         ' Basically removes page structure and just lists all of one type 
         ' e.g. file or directory based model
         Dim sr As StreamReader
-        Dim iMyFile As StreamWriter
+        Dim swMyFile As StreamWriter
 
         Dim sAllFiles() As String, sFileName As String, sData As String
         Dim sFileNameOnly As String, sBasename As String
 
-        iMyFile = New StreamWriter(sTargetFilename, False)
+        swMyFile = New StreamWriter(sTargetFilename, False)
 
         ' Get a file listing of input (link structure) files
         sAllFiles = Directory.GetFiles(sSourceFolder, "*.txt")
@@ -1407,17 +1407,17 @@ Module modLfpADMFileCreation
                     ' Target lines keep their leading tab, so each file's block ends with its site
                     ' line, the same layout as the link structure files.
                     If Left(sData, 1) = vbTab Then
-                        iMyFile.WriteLine(sData)
+                        swMyFile.WriteLine(sData)
                     End If
                 End If
                 sData = sr.ReadLine
             Loop
             sr.Close()
             ' Denote which site these all came from by adding a siteline to the link
-            iMyFile.WriteLine(sBasename & vbTab & "1")
+            swMyFile.WriteLine(sBasename & vbTab & "1")
         Next sFileName
 
-        iMyFile.Close()
+        swMyFile.Close()
     End Sub
 
 End Module

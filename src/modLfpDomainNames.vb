@@ -519,18 +519,18 @@ LoadDomainNames_Error:
     Public Function s_ChopFileName(ByRef sPartialURL As String) As String
         ' not currently called by anything - also not defined properly. removes slash and short file name from tail of domain
         Dim iFirst As Integer
-        Dim iOldFirst As Integer
+        Dim iPos As Integer
         Dim iLast As Integer
         iFirst = InStr(sPartialURL, "/")
         If iFirst = 0 Then
             Return sPartialURL
         End If
         iLast = Len(sPartialURL)
-        For iOldFirst = iLast To iFirst Step -1
-            If Mid(sPartialURL, iOldFirst, 1) = "/" Then
-                Return Left(sPartialURL, iOldFirst - 1)
+        For iPos = iLast To iFirst Step -1
+            If Mid(sPartialURL, iPos, 1) = "/" Then
+                Return Left(sPartialURL, iPos - 1)
             End If
-        Next iOldFirst
+        Next iPos
         Return Left(sPartialURL, iFirst - 1)
     End Function
     ''' <summary>
@@ -689,14 +689,14 @@ LoadDomainNames_Error:
             sInputLine = sr.ReadLine
         End While
         sr.Close()
-        Dim iError As Boolean = False
+        Dim bError As Boolean = False
         For i = 1 To igSites
             If fgSiteRAE(i) * fgSiteStaff(i) = 0 Then
                 MsgBox("missing " & sgDomainNames(i, 1) & " data in stats file:" & sFileName)
-                iError = True
+                bError = True
             End If
         Next i
-        Return Not iError
+        Return Not bError
     End Function
     ''' <summary>
     ''' Returns 0 for a valid host, 1 when the only problem is a leading dot, and 4 when invalid.
@@ -704,7 +704,7 @@ LoadDomainNames_Error:
     ''' </summary>
     Public Function i_ValidateDomain(ByRef sDomain As String) As Integer
         Dim iAts As Integer
-        Dim iPeriods As Integer
+        Dim iColons As Integer
         Dim iPos As Integer
         Dim sChar As String
         Dim bLastWasPeriod As Boolean
@@ -723,10 +723,10 @@ LoadDomainNames_Error:
             ElseIf sChar = ":" Then
                 ' OK but followed by a number - a port
                 bLastWasPeriod = False
-                ' iPeriods counts colons; dots are checked only for doubling and for a trailing
+                ' Dots are checked only for doubling and for a trailing
                 ' dot. Below, more than two colons, two colons without "@", one "@" without a
                 ' colon, or two "@" make the host invalid.
-                iPeriods += 1
+                iColons += 1
                 If iPos = 1 Then iRetVal = 4
                 If iPos = Len(sDomain) Then iRetVal = 4
             ElseIf sChar = "@" Then
@@ -747,9 +747,9 @@ LoadDomainNames_Error:
             End If
         Next iPos
         If iAts > 1 Then iRetVal = 4
-        If iAts = 1 And iPeriods = 0 Then iRetVal = 4
-        If iPeriods > 2 Then iRetVal = 4
-        If iPeriods = 2 And iAts = 0 Then iRetVal = 4
+        If iAts = 1 And iColons = 0 Then iRetVal = 4
+        If iColons > 2 Then iRetVal = 4
+        If iColons = 2 And iAts = 0 Then iRetVal = 4
         If Left(sDomain, 1) = "-" Then iRetVal = 4
         If Right(sDomain, 1) = "." Then iRetVal = 4
         If Right(sDomain, 1) = "-" Then iRetVal = 4

@@ -102,7 +102,7 @@ Module modLinkList
 
    Sub SaveLinkListInLinkFileFormat(ByRef sFileName As String)
 
-      Dim sCurrentURL As Integer
+      Dim iCurrentSource As Integer
       Dim i As Integer
       If System.IO.File.Exists(sFileName) Then
          If MsgBox("File " + sFileName + " exists! Do you wish to overwrite it?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
@@ -115,11 +115,11 @@ Module modLinkList
       ' (4,2) with labels A-D write "\tB", "\tC", "A\t1", "\tB", "D\t1". Each source label follows
       ' its targets.
       PrintLine(1, vbTab + sgLinkListLabels(igLinkListTarget(1)))
-      sCurrentURL = igLinkListSource(1)
+      iCurrentSource = igLinkListSource(1)
       For i = 2 To igLinkListLinkCount
-         If sCurrentURL <> igLinkListSource(i) Then
-            PrintLine(1, sgLinkListLabels(sCurrentURL) + vbTab + "1")
-            sCurrentURL = igLinkListSource(i)
+         If iCurrentSource <> igLinkListSource(i) Then
+            PrintLine(1, sgLinkListLabels(iCurrentSource) + vbTab + "1")
+            iCurrentSource = igLinkListSource(i)
          End If
          PrintLine(1, vbTab + sgLinkListLabels(igLinkListTarget(i)))
       Next

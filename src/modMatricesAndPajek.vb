@@ -36,7 +36,7 @@ Module modMatricesAndPajek
 	''' With counts, a repeated source-target pair keeps the last count, not the sum. Without
 	''' counts, every link is 1.
 	''' </summary>
-	Public Sub LoadLinkMatrixFromLinkList(ByRef iWithLabels As Boolean)
+	Public Sub LoadLinkMatrixFromLinkList(ByRef bWithLabels As Boolean)
 		Dim i As Integer
 		
 		sgLinkMatrixName = sgLinkListName
@@ -60,7 +60,7 @@ Module modMatricesAndPajek
 			Next 
 		End If
 		
-		If iWithLabels Then
+		If bWithLabels Then
 			ReDim sgLinkMatrixLabels(igLinkMatrixDim)
 			For i = 1 To igLinkMatrixDim
 				sgLinkMatrixLabels(i) = sgLinkListLabels(i)
@@ -713,7 +713,7 @@ Module modMatricesAndPajek
 		Dim sFiles() As String
 		Dim sFileName, sDirectory, s2 As String
 		Dim sCurrentFile As String
-		Dim s1() As String
+		Dim sSubFolders() As String
 		sFiles = Directory.GetFiles(sRootPath, "*.xml")
 		
 		For Each sFileName In sFiles
@@ -721,8 +721,8 @@ Module modMatricesAndPajek
 			Call ReadXMLFileAndAddURLsToStack(sFileName, sStack, iStackLessPtr, iStackMorePtr, iLastRow, iMaxRows, iDuplicateCount, iCitingURLCount, iLinkCount, iJustUseHttp, iRemoveInitialText)
 		Next 
 		
-		s1 = Directory.GetDirectories(sRootPath)
-		For Each sDirectory In s1
+		sSubFolders = Directory.GetDirectories(sRootPath)
+		For Each sDirectory In sSubFolders
 			s2 = sDirectory & "\"
 			Call ReadXMLFilesInDirectoryAndAddURLsToStack(s2, sStack, iStackLessPtr, iStackMorePtr, iLastRow, iMaxRows, iDuplicateCount, iCitingURLCount, iLinkCount, iJustUseHttp, iRemoveInitialText)
 		Next 
@@ -833,7 +833,7 @@ ErrorHandler:
         Dim s_ThisRowLeft As String
         Dim i_MaxLinks As Integer
         Dim i_LinkIdx As Integer
-        Dim i_Link As Integer
+        Dim i_TabPos As Integer
         Dim j As Integer
         Dim iTrieStackWithLinks() As Integer
         Dim sTrieStack(i_TrieRows) As String
@@ -858,12 +858,12 @@ ErrorHandler:
             If sLine = "" Then
                 'Do nothing
             Else
-                i_Link = InStr(sLine, vbTab)
-                If i_Link > 0 Then
-                    If i_Link = 1 Then
+                i_TabPos = InStr(sLine, vbTab)
+                If i_TabPos > 0 Then
+                    If i_TabPos = 1 Then
                         s_ThisRowLeft = Mid(sLine, 2)
                     Else
-                        s_ThisRowLeft = Left(sLine, i_Link - 1)
+                        s_ThisRowLeft = Left(sLine, i_TabPos - 1)
                     End If
                     ' A leading dot is dropped from names longer than one character and names are
                     ' lowercased, so ".abc.com" and "ABC.com" share a vertex.
@@ -872,7 +872,7 @@ ErrorHandler:
                     End If
                     sLowerTrimmedRowLeft = s_ThisRowLeft.ToLower
                     i_Source = Trie.i_GetTriePositionForString(sLowerTrimmedRowLeft, sTrieStack, iTrieStackLessPtr, iTrieStackMorePtr, i_TrieLastRow, True)
-                    If i_Link > 1 Then
+                    If i_TabPos > 1 Then
                         i_LinkIdx = i_LinkIdx + 1
                         iTrieStackWithLinks(i_LinkIdx) = i_Source
                     End If
@@ -897,9 +897,9 @@ ErrorHandler:
             If sLine = "" Then
                 'Do nothing
             Else
-                i_Link = InStr(sLine, vbTab)
-                If i_Link > 0 Then
-                    If i_Link = 1 Then
+                i_TabPos = InStr(sLine, vbTab)
+                If i_TabPos > 0 Then
+                    If i_TabPos = 1 Then
                         s_ThisRowLeft = Mid(sLine, 2)
                         If s_ThisRowLeft.Length > 1 AndAlso s_ThisRowLeft.Substring(0, 1) = "." Then
                             s_ThisRowLeft = s_ThisRowLeft.Substring(1)
