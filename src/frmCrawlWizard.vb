@@ -726,7 +726,7 @@ CannotKillDirectory:
         bgIncludeSiteSelfLinks = False
         bgIncludeUnknownIntersiteLinks = False
         bgIgnoreSiteHomePages = False
-        igADMSelected = 1
+        igADMSelected = ADM_FILE
         sgSubProjectDirectory = ""
         sgProjectName = Mid(sgActiveProjectName, 1, Len(sgActiveProjectName) - 1)
         ' A read-only project only triggers a warning; the tools still open.
@@ -745,7 +745,7 @@ CannotKillDirectory:
 
         sgProjectDirectory = sgCrawlerDataFolder & sgActiveProjectName
 
-        igADMSelected = 1
+        igADMSelected = ADM_FILE
         Me.Hide()
 
         ' The wizard is already hidden at this point, so a missing folder ends the program with

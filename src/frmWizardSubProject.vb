@@ -65,16 +65,16 @@ Friend Class frmWizardSubProject
     ' These codes must match the ones LoadSubProjectList maps back: File=1, Directory=2, Domain=3,
     ' Site=0.
     If optFile.Checked Then
-      igADMSelected = 1
+      igADMSelected = ADM_FILE
     End If
     If optDirectory.Checked Then
-      igADMSelected = 2
+      igADMSelected = ADM_DIR
     End If
     If optDomain.Checked Then
-      igADMSelected = 3
+      igADMSelected = ADM_DOM
     End If
     If optSite.Checked Then
-      igADMSelected = 0
+      igADMSelected = ADM_SITE
     End If
     bgIncludeSiteSelfLinks = (chkSiteSelfLinks.Checked = True)
     bgIncludeKnownIntersiteLinks = (chkInterSiteLinks.Checked = True)
@@ -137,10 +137,10 @@ Friend Class frmWizardSubProject
     Dim asPath() As String
     Dim j As Integer
 
-    If igADMSelected = 1 Then optFile.Checked = True
-    If igADMSelected = 2 Then optDirectory.Checked = True
-    If igADMSelected = 3 Then optDomain.Checked = True
-    If igADMSelected = 0 Then optSite.Checked = True
+    If igADMSelected = ADM_FILE Then optFile.Checked = True
+    If igADMSelected = ADM_DIR Then optDirectory.Checked = True
+    If igADMSelected = ADM_DOM Then optDomain.Checked = True
+    If igADMSelected = ADM_SITE Then optSite.Checked = True
     If bgIncludeSiteSelfLinks Then
       ' CheckState 1 is Checked and 0 is Unchecked.
       chkSiteSelfLinks.CheckState = 1

@@ -208,11 +208,11 @@ Trap:
         End If
 
         Select Case iADMSelected
-            Case 2
+            Case ADM_DIR
                 s_ReportProjectAndSubProjectInformation = s_ReportProjectAndSubProjectInformation & vbCrLf & "The directory/folder ADM is being used"
-            Case 3
+            Case ADM_DOM
                 s_ReportProjectAndSubProjectInformation = s_ReportProjectAndSubProjectInformation & vbCrLf & "The domain ADM is being used"
-            Case 0
+            Case ADM_SITE
                 s_ReportProjectAndSubProjectInformation = s_ReportProjectAndSubProjectInformation & vbCrLf & "The site ADM is being used"
         End Select
 

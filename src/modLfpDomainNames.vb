@@ -1011,11 +1011,11 @@ LoadDomainNames_Error:
     ''' </summary>
     Public Function s_NameADM(ByRef iADMSelected As Integer) As String
         Select Case iADMSelected
-            Case 2
+            Case ADM_DIR
                 Return "dir"
-            Case 3
+            Case ADM_DOM
                 Return "dom"
-            Case 0
+            Case ADM_SITE
                 Return "site"
             Case Else
                 Return "file"

@@ -250,9 +250,9 @@ Module modLinkList
       igLinkListMaxLinksCount = iEstimatedMaxLinks
       ReDim igLinkListSource(igLinkListMaxLinksCount)
       ReDim igLinkListTarget(igLinkListMaxLinksCount)
-      ' Per-link counts are only kept when the flag is above 0 (ADM_WHOLE is 0). At those levels
+      ' Per-link counts are only kept when the flag is above ADM_WHOLE. At those levels
       ' several page links can merge into one pair.
-      If iADMFlag > 0 Then
+      If iADMFlag > ADM_WHOLE Then
          ReDim igLinkListCount(igLinkListMaxLinksCount)
          igLinkListCountsUsed = True
       Else
@@ -295,7 +295,7 @@ Module modLinkList
       igLinkListMaxLinksCount = iEstimatedMaxLinks
       ReDim igLinkListSource(igLinkListMaxLinksCount)
       ReDim igLinkListTarget(igLinkListMaxLinksCount)
-      If iADMFlag > 0 Then
+      If iADMFlag > ADM_WHOLE Then
          ReDim igLinkListCount(igLinkListMaxLinksCount)
          igLinkListCountsUsed = True
       Else
