@@ -126,8 +126,7 @@ Private sgTargetURL() As String
                             ReDim Preserve igTargetURLCount(0 To igCurrentMaxURLs)
                         End If
                         ' Drops the leading tab, leaving only the target URL.
-                        Dim sTargetURL As String = Mid(sLine, 2)
-                        Call i_GetTriePositionForStringAndRecordCount(sTargetURL, 1, sgTargetURL, igTargetURLCount, igLessPtr, igMorePtr, igURLTotal)
+                        Call i_GetTriePositionForStringAndRecordCount(Mid(sLine, 2), 1, sgTargetURL, igTargetURLCount, igLessPtr, igMorePtr, igURLTotal)
                     End If
                     sLine = srLinkStructureFile.ReadLine
                 End While
@@ -162,8 +161,7 @@ Private sgTargetURL() As String
                     ReDim Preserve igMorePtr(0 To igCurrentMaxURLs)
                     ReDim Preserve igTargetURLCount(0 To igCurrentMaxURLs)
                 End If
-                Dim sTargetURL As String = Mid(sLine, 2)
-                Call i_GetTriePositionForStringAndRecordCount(sTargetURL, 1, sgTargetURL, igTargetURLCount, igLessPtr, igMorePtr, igURLTotal)
+                Call i_GetTriePositionForStringAndRecordCount(Mid(sLine, 2), 1, sgTargetURL, igTargetURLCount, igLessPtr, igMorePtr, igURLTotal)
             End If
             sLine = srLinkStructureFile.ReadLine
         End While

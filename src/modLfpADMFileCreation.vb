@@ -92,8 +92,7 @@ Module modLfpADMFileCreation
     'Can take some time to execute.
     Public Sub ProcessAllFilesForADMsAndSummaryStatistics(sSourceRawLinkStructureFilesFolder As String, sTargetProcessedLinkStructureDirectoryWithOptionsPath As String,
                                                           sInfoDirectoryWithOptions As String, Optional sUniDataStatisticsFile As String = "")
-        Dim sAllFiles() As String, sFileName As String, s As String, sTargetFileName As String
-        Dim bLoadArrays As Boolean 'True if data structures should be initialised
+        Dim sAllFiles() As String, sFileName As String, sTargetFileName As String
 
         'Ensure info directory exists
         SafeMakeFolder(sInfoDirectoryWithOptions)
@@ -116,10 +115,8 @@ Module modLfpADMFileCreation
 
         ' Ensure that the standardising array of domain and site names is populated
         ' possibly overkill, but just in case it hasn't already been done...
-        s = ""
-        LoadDomainNames(s)
-        s = ""
-        LoadSiteNames(s)
+        LoadDomainNames()
+        LoadSiteNames()
 
         ' Ensure target path exists
         SafeMakeFolder(sTargetProcessedLinkStructureDirectoryWithOptionsPath)
@@ -127,10 +124,9 @@ Module modLfpADMFileCreation
         If InStrRev(sTargetProcessedLinkStructureDirectoryWithOptionsPath, "\") <> Len(sTargetProcessedLinkStructureDirectoryWithOptionsPath) Then sTargetProcessedLinkStructureDirectoryWithOptionsPath = sTargetProcessedLinkStructureDirectoryWithOptionsPath & "\"
 
         'Initialise working arrays and counters
-        bLoadArrays = True
         ' Must run before the first file, because loading fills these arrays up to the current
         ' capacities.
-        LoadOrDestroyModuleArrays(bLoadArrays)
+        LoadOrDestroyModuleArrays(True)
 
         ' Get a file listing of input (link structure) files
         sAllFiles = Directory.GetFiles(sSourceRawLinkStructureFilesFolder, "*.txt")
@@ -156,10 +152,9 @@ Module modLfpADMFileCreation
         Next sFileName
 
         ' Destroy module wide variables.
-        bLoadArrays = False
         ' The summary reads only igLinkCount and the name and staff tables, so the large arrays
         ' can be released first.
-        LoadOrDestroyModuleArrays(bLoadArrays)
+        LoadOrDestroyModuleArrays(False)
 
         ' Close the external link list files
         Try

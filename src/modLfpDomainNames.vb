@@ -1144,17 +1144,14 @@ LoadDomainNames_Error:
 
     Public Function s_GetSTLDFromURL(ByRef sURL As String) As String
         ' will return SLD of a URL
-        Dim sDomainName As String = s_GetDomainNameFromURL(sURL)
-        Return s_GetSLDFromDomainName(sDomainName)
+        Return s_GetSLDFromDomainName(s_GetDomainNameFromURL(sURL))
     End Function
     Public Function s_GetTLDFromURL(ByRef sURL As String) As String
         ' will return "au" from "sgdomainname.unimelb.edu.au"
-        Dim sDomainName As String = s_GetDomainNameFromURL(sURL)
-        Return s_GetTLDFromDomainName(sDomainName)
+        Return s_GetTLDFromDomainName(s_GetDomainNameFromURL(sURL))
     End Function
     Public Function s_GetSiteFromURL(ByRef sURL As String) As String
-        Dim sDomainName As String = s_GetDomainNameFromURL(sURL)
-        Return s_GetSiteNameFromDomainName(sDomainName, False)
+        Return s_GetSiteNameFromDomainName(s_GetDomainNameFromURL(sURL), False)
     End Function
     ''' <summary>
     ''' Returns the text after the last dot, "0" when the name ends in a digit, and the whole name

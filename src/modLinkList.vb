@@ -163,7 +163,6 @@ Module modLinkList
       Dim iSource As Integer
       Dim i As Integer
       Dim iTarget As Integer
-      Dim sLabelsFileName As String
       If System.IO.File.Exists(sFileName) = False Then b_LoadLinkListFromLinkListFile = 0 : Exit Function
       'Pass 1 - calculate the no. of links required
       igLinkListLinkCount = 0
@@ -218,8 +217,7 @@ Module modLinkList
       End If
 
       If iLoadLabelsToo Then
-         sLabelsFileName = sFileName + ".labels.txt"
-         Call b_LoadLinkListLabelsFromLinkListFile(sLabelsFileName)
+         Call b_LoadLinkListLabelsFromLinkListFile(sFileName + ".labels.txt")
       End If
 
       b_LoadLinkListFromLinkListFile = -1
@@ -358,10 +356,8 @@ Module modLinkList
       Loop
 
       'Call self for each folder
-      Dim sRecurseRootPath As String
       For i = 1 To iDirCount
-         sRecurseRootPath = sRootPath + sFolders(i) + "\"
-         Call ReadXMLFilesInDirectoryAndAddToLinkList(sRecurseRootPath, frmForm, iDuplicateCount, iCitingURLCount, iJustUseHttp, iADMFlag, iRemoveInitialText, iCeilingForLinksPerPage)
+         Call ReadXMLFilesInDirectoryAndAddToLinkList(sRootPath + sFolders(i) + "\", frmForm, iDuplicateCount, iCitingURLCount, iJustUseHttp, iADMFlag, iRemoveInitialText, iCeilingForLinksPerPage)
       Next i
       Erase iUseURL
 

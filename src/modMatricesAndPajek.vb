@@ -711,7 +711,7 @@ Module modMatricesAndPajek
 	''' </summary>
 	Public Sub ReadXMLFilesInDirectoryAndAddURLsToStack(ByRef sRootPath As String, ByRef sStack() As String, ByRef iStackLessPtr() As Integer, ByRef iStackMorePtr() As Integer, ByRef iLastRow As Integer, ByRef iMaxRows As Integer, ByRef iDuplicateCount As Integer, ByRef iCitingURLCount As Integer, ByRef iLinkCount As Integer, ByRef iJustUseHttp As Integer, ByRef iRemoveInitialText As Integer)
 		Dim sFiles() As String
-		Dim sFileName, sDirectory, s2 As String
+		Dim sFileName, sDirectory As String
 		Dim sCurrentFile As String
 		Dim sSubFolders() As String
 		sFiles = Directory.GetFiles(sRootPath, "*.xml")
@@ -723,8 +723,7 @@ Module modMatricesAndPajek
 		
 		sSubFolders = Directory.GetDirectories(sRootPath)
 		For Each sDirectory In sSubFolders
-			s2 = sDirectory & "\"
-			Call ReadXMLFilesInDirectoryAndAddURLsToStack(s2, sStack, iStackLessPtr, iStackMorePtr, iLastRow, iMaxRows, iDuplicateCount, iCitingURLCount, iLinkCount, iJustUseHttp, iRemoveInitialText)
+			Call ReadXMLFilesInDirectoryAndAddURLsToStack(sDirectory & "\", sStack, iStackLessPtr, iStackMorePtr, iLastRow, iMaxRows, iDuplicateCount, iCitingURLCount, iLinkCount, iJustUseHttp, iRemoveInitialText)
 		Next 
 	End Sub
 	
