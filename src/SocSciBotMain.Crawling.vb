@@ -323,41 +323,41 @@ Partial Class SocSciBotMain
 	End Sub
 	Public Sub MakeFileName()
 		'advanced stuff: makes a very technical filename describing the run state
-		Dim sSalt As String
+		Dim sFileName As String
 		Dim sTimeSinceMidnight As String
 
 		' The run ID is seconds since midnight, so the text and link file names share the same
 		' number.
 		sTimeSinceMidnight = Format(i_SecondsSinceMidnight(), "####")
-		sSalt = txtTextResultsFileName.Text & "-text structure ID " & sTimeSinceMidnight & ".txt"
-		txtTextResultsFileName.Text = (sSalt)
-		sSalt = txtLinkResultsFileName.Text & "-link structure ID " & sTimeSinceMidnight
+		sFileName = txtTextResultsFileName.Text & "-text structure ID " & sTimeSinceMidnight & ".txt"
+		txtTextResultsFileName.Text = (sFileName)
+		sFileName = txtLinkResultsFileName.Text & "-link structure ID " & sTimeSinceMidnight
 		' The suffixes record the settings in force for this run, so result files from different
 		' settings don't share a name.
-		If chkRedirection.Checked = False Then sSalt += "-nored"
-		If chkHTMLForFileDuplication.Checked = False Then sSalt += "-nocHTML"
-		If chkWeakHTML.Checked = True Then sSalt += "-wkHTML"
+		If chkRedirection.Checked = False Then sFileName += "-nored"
+		If chkHTMLForFileDuplication.Checked = False Then sFileName += "-nocHTML"
+		If chkWeakHTML.Checked = True Then sFileName += "-wkHTML"
 
 		'technical stuff in the filename
 		Select Case cboRequest.SelectedIndex
 			Case 0
-				sSalt += "-get"
+				sFileName += "-get"
 			' Index 1 adds no suffix.
 			Case 1 'mozz depreccated
 			Case 2
-				sSalt += "-Net4.7"
+				sFileName += "-Net4.7"
 			Case 3
-				sSalt += "-IE3"
+				sFileName += "-IE3"
 			Case 4
-				sSalt += "-ITC"
+				sFileName += "-ITC"
 			Case 5
-				sSalt += "-IE5"
+				sFileName += "-IE5"
 			Case 6
-				sSalt += "-other"
+				sFileName += "-other"
 		End Select
 
 		' The link name gets ".txt" only here, after all suffixes; the text name got it above.
-		Me.txtLinkResultsFileName.Text = sSalt & ".txt"
+		Me.txtLinkResultsFileName.Text = sFileName & ".txt"
 	End Sub
 
 #End Region

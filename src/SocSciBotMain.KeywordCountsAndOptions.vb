@@ -13,7 +13,7 @@ Partial Friend Class SocSciBotMain
 	Public Sub CountKeywordsInText(ByRef sPageText As String, ByRef sKeywordsList() As String, ByRef iKeywordsListCount As Integer, ByRef iKeywordCount() As Integer)
 		Dim iPointer As Integer
 		Dim iLength As Integer
-		Dim bLetter1, bLetter2 As String
+		Dim sCharBefore, sCharAfter As String
 		Dim i As Integer
 		Dim sPartCharBefore, sPartCharAfter As String
 		Dim iStringLength As Integer
@@ -31,30 +31,30 @@ Partial Friend Class SocSciBotMain
 				'get the previous and next letters
 				If iPointer > 0 Then sPartCharBefore = sPageText.Substring(iPointer - 1, 1) Else sPartCharBefore = ""
 				If iPointer + iLength < iStringLength Then sPartCharAfter = sPageText.Substring(iPointer + iLength, 1) Else sPartCharAfter = ""
-				bLetter1 = sPartCharBefore
-				bLetter2 = sPartCharAfter
+				sCharBefore = sPartCharBefore
+				sCharAfter = sPartCharAfter
 
 				' A hit counts only if both neighbours are a boundary: text start or end, space,
 				' comma, colon, semicolon, full stop, double quote or bracket. For "cat", "(cat)"
 				' counts but "cat's" and "cat-like" do not, and neither does a tab or newline.
-				If bLetter1 = "" _
- Or bLetter1 = " " _
- Or bLetter1 = "," _
- Or bLetter1 = ":" _
- Or bLetter1 = ";" _
- Or bLetter1 = "." _
- Or bLetter1 = ControlChars.Quote _
- Or bLetter1 = "(" _
- Or bLetter1 = ")" Then
-					If bLetter2 = "" _
-	 Or bLetter2 = " " _
-	 Or bLetter2 = "," _
-	 Or bLetter2 = ":" _
-	 Or bLetter2 = ";" _
-	 Or bLetter2 = "." _
-	 Or bLetter2 = ControlChars.Quote _
-	 Or bLetter2 = "(" _
-	 Or bLetter2 = ")" Then
+				If sCharBefore = "" _
+ Or sCharBefore = " " _
+ Or sCharBefore = "," _
+ Or sCharBefore = ":" _
+ Or sCharBefore = ";" _
+ Or sCharBefore = "." _
+ Or sCharBefore = ControlChars.Quote _
+ Or sCharBefore = "(" _
+ Or sCharBefore = ")" Then
+					If sCharAfter = "" _
+	 Or sCharAfter = " " _
+	 Or sCharAfter = "," _
+	 Or sCharAfter = ":" _
+	 Or sCharAfter = ";" _
+	 Or sCharAfter = "." _
+	 Or sCharAfter = ControlChars.Quote _
+	 Or sCharAfter = "(" _
+	 Or sCharAfter = ")" Then
 						iKeywordCount(i) += 1
 					End If
 				End If

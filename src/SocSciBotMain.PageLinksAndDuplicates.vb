@@ -6,7 +6,7 @@ Partial Friend Class SocSciBotMain
 	
 	Private Sub PrintLinksInCurrentPageAndAddToDownloadList(ByVal sShortURLValue As String)
 		
-		Dim i As Boolean
+		Dim bFirstLinkChecked As Boolean
 		Dim iCount As Integer
 		Dim sLink As String
 		Dim sSaveLink As String
@@ -20,7 +20,7 @@ Partial Friend Class SocSciBotMain
             MsgBox("Less than 5Gb drive space free!")
         End If
 
-        i = False
+        bFirstLinkChecked = False
 
         sShortURL = sShortURLValue
         sSaveLink = sShortURLValue
@@ -57,14 +57,14 @@ Partial Friend Class SocSciBotMain
                 sLink = s_ShortenLink(WebDownload.sgLink(iCount))
                 ' When this flag is set, only the first link is tested. If that link lacks the
                 ' cache host, it is stored and the routine returns before any link is queued or
-                ' written. i becomes True only after that first test passes.
+                ' written. bFirstLinkChecked becomes True only after that first test passes.
                 If bgExitOnExternalLink Then
-                    If Not i Then
+                    If Not bFirstLinkChecked Then
                         If InStr(sLink, "wwwcache.ja.net") = 0 Then
                             sgExternalLink = sLink
                             Exit Sub
                         End If
-                        i = True
+                        bFirstLinkChecked = True
                     End If
                 End If
 

@@ -415,8 +415,8 @@ Partial Friend Class SocSciBotMain
 		Dim astrStartListURLs() As String
 		Dim aiStartListLineOrder() As Integer
 		Dim arnStartListLineOrderRandomSequence() As Double
-		Dim bLinkAlreadyAdded As Boolean = False
-		Dim bSkipURLIfStartedWithWWW As Boolean = False
+		Dim bMendeleyURLSeen As Boolean = False
+		Dim bAcademiaSettingsApplied As Boolean = False
 		Dim iLinesInFile As Integer
 		
 		iLinesInFile = i_CountLinesInFile(sFileName)
@@ -456,7 +456,7 @@ Partial Friend Class SocSciBotMain
 		For j = 1 To i
 			' Once a mendeley.com catalogue URL has been seen, neither site check in this block
 			' runs again, so the question is asked at most once per list.
-			If Not bLinkAlreadyAdded Then
+			If Not bMendeleyURLSeen Then
 				If chkHTMLForFileDuplication.Checked AndAlso astrStartListURLs(aiStartListLineOrder(j)).IndexOf(".academia.edu/users/") > 0 AndAlso astrStartListURLs(aiStartListLineOrder(j)).IndexOf("/stats") > 0 Then
 					chkHTMLForFileDuplication.Checked = False
 					' The delay is only raised to 1000 ms, never lowered, if the user already set
@@ -473,17 +473,17 @@ Partial Friend Class SocSciBotMain
 						chkHTMLForFileDuplication.Checked = False
 						System.Windows.Forms.Application.DoEvents()
 					End If
-					bLinkAlreadyAdded = True
+					bMendeleyURLSeen = True
 				End If
 			End If
 			
-			If Not bSkipURLIfStartedWithWWW AndAlso astrStartListURLs(aiStartListLineOrder(j)).IndexOf(".academia.edu") > 0 Then
+			If Not bAcademiaSettingsApplied AndAlso astrStartListURLs(aiStartListLineOrder(j)).IndexOf(".academia.edu") > 0 Then
 				If Val(Me.txtMillisecsDelay.Text) < 1000 Then
 					Me.txtMillisecsDelay.Text = "1000"
 				End If
 				' Makes this academia.edu adjustment run once, however many academia.edu URLs the
 				' list holds.
-				bSkipURLIfStartedWithWWW = True
+				bAcademiaSettingsApplied = True
 				optUTF8.Checked = True
 				System.Windows.Forms.Application.DoEvents()
 			End If

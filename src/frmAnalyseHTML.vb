@@ -15,7 +15,7 @@ Friend Class frmAnalyseHTML
         Dim iFilesToProcess As Integer
         Dim sPath As String
         Dim i As Integer
-        Dim z, m As Integer
+        Dim iAcUkLinks, m As Integer
         Dim iNextDuplicateNumber As Integer
         Dim sRC As String
 
@@ -87,13 +87,13 @@ Friend Class frmAnalyseHTML
                     If chkPageSizes.Checked = True Then Print(1, vbTab & Format(Len(sgHTML)))
                     If chkNumberOfAcUcLinks.Checked = True Then
                         ListLinks(sgHTML, sgURL)
-                        z = 0
+                        iAcUkLinks = 0
                         For m = 1 To LinkCount
                             ' This is a substring test, so a link containing ".ac.uk" anywhere is
                             ' counted.
-                            If InStr(sgLink(m), ".ac.uk") > 0 Then z = z + 1
+                            If InStr(sgLink(m), ".ac.uk") > 0 Then iAcUkLinks = iAcUkLinks + 1
                         Next
-                        Print(1, vbTab & Format(z))
+                        Print(1, vbTab & Format(iAcUkLinks))
                         Print(1, vbTab & Format(LinkCount))
                     End If
 

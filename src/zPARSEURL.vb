@@ -235,47 +235,47 @@ Module zPARSEURL
     '<link arg href=”abc.html arg”>
     '             ^iStart,             ^returns
     Function s_GetTagArgument(ByRef iStart As Integer, ByRef sHTML As String) As String
-        Dim sEnd As Integer
-        Dim sOpener As Integer
+        Dim iValueEnd As Integer
+        Dim iValueStart As Integer
         Dim sCloser As String
         Dim sLetter As String
         'keep a pointer to start of search
-        sOpener = InStr(iStart, sHTML, "=") + 1
+        iValueStart = InStr(iStart, sHTML, "=") + 1
         'abort if equals or char does not occur after iStart
-        If sOpener < 2 Then
+        If iValueStart < 2 Then
             ' InStr returned 0: there is no "=" at or after iStart.
             Return ""
         End If
         'trim preceding spaces
-        sCloser = Mid(sHTML, sOpener, 1)
+        sCloser = Mid(sHTML, iValueStart, 1)
         ' Spaces and line breaks between "=" and the value are skipped, stopping at the last
         ' character of the text.
-        Do While (sCloser = Chr(13) Or sCloser = " " Or sCloser = Chr(10) Or sCloser = Chr(13) & Chr(10)) And sOpener < Len(sHTML)
-            sOpener = sOpener + 1
-            sCloser = Mid(sHTML, sOpener, 1)
+        Do While (sCloser = Chr(13) Or sCloser = " " Or sCloser = Chr(10) Or sCloser = Chr(13) & Chr(10)) And iValueStart < Len(sHTML)
+            iValueStart = iValueStart + 1
+            sCloser = Mid(sHTML, iValueStart, 1)
         Loop
         'keep a pointer to end of search
-        sEnd = sOpener
+        iValueEnd = iValueStart
         'if char is " or ' still search until end
         If (sCloser = Chr(34) Or sCloser = "'") Then
             ' A quoted value ends only at the same quote character that opened it: href='say "hi"'
             ' gives say "hi".
-            Do While sEnd < Len(sHTML)
-                sEnd = sEnd + 1
-                If Mid(sHTML, sEnd, 1) = sCloser Then
-                    Return Mid(sHTML, sOpener + 1, sEnd - sOpener - 1)
+            Do While iValueEnd < Len(sHTML)
+                iValueEnd = iValueEnd + 1
+                If Mid(sHTML, iValueEnd, 1) = sCloser Then
+                    Return Mid(sHTML, iValueStart + 1, iValueEnd - iValueStart - 1)
                 End If
             Loop
         Else
             'otherwise if the char is not special, search for white space or > as terminator
-            Do While sEnd < Len(sHTML)
+            Do While iValueEnd < Len(sHTML)
                 ' An unquoted value ends at a space, line break, quote or ">": "href=abc.html>"
                 ' gives "abc.html". With no terminator before the end of the text, "" is returned.
-                sEnd = sEnd + 1
-                sLetter = Mid(sHTML, sEnd, 1)
+                iValueEnd = iValueEnd + 1
+                sLetter = Mid(sHTML, iValueEnd, 1)
                 Select Case sLetter
                     Case " ", "'", Chr(34), Chr(13), Chr(10), Chr(13) & Chr(10), ">"
-                        Return Mid(sHTML, sOpener, sEnd - sOpener)
+                        Return Mid(sHTML, iValueStart, iValueEnd - iValueStart)
                 End Select
             Loop
         End If
@@ -409,12 +409,12 @@ Module zPARSEURL
 
     'takes a URL and returns its type e.g. html gif etc.
     Function s_FileType(ByRef sFileName As String) As String
-        Dim LoopObject As Integer
-        For LoopObject = Len(sFileName) To 1 Step -1
-            If Mid(sFileName, LoopObject, 1) = "." Then
-                Return Mid(sFileName, LoopObject + 1)
+        Dim iCharPos As Integer
+        For iCharPos = Len(sFileName) To 1 Step -1
+            If Mid(sFileName, iCharPos, 1) = "." Then
+                Return Mid(sFileName, iCharPos + 1)
             End If
-        Next LoopObject
+        Next iCharPos
         Return ""
     End Function
 
@@ -523,13 +523,13 @@ Module zPARSEURL
 
     'This function encodes text in base64 and returns it
     Function s_DorrariaEncodeBase64(ByRef sOriginalString As String) As String
-        Dim bDecimal As Integer
+        Dim iCharCode As Integer
         Dim i As Integer
         Dim iBitLooper As Integer
         Dim iCharsLooper As Integer
         Dim sBase64 As String
         Dim sBinary As String
-        Dim laugh As Double
+        Dim fSixBits As Double
         Dim sOriginalCopy As String = sOriginalString
         Select Case Len(sOriginalString) Mod 3
             ' The "=" characters are added to the input and encoded as data, not written as output
@@ -544,36 +544,36 @@ Module zPARSEURL
             'reset binary string
             sBinary = ""
             'get first letter
-            bDecimal = Asc(Left(sOriginalString, 1))
+            iCharCode = Asc(Left(sOriginalString, 1))
             'load first byte
             For iBitLooper = 7 To 0 Step -1
                 ' Each character code is written as 8 binary digits, most significant first; a
                 ' code of 0 to 255 fills exactly 8 digits.
-                If 2 ^ iBitLooper <= bDecimal Then
+                If 2 ^ iBitLooper <= iCharCode Then
                     sBinary = sBinary & "1"
-                    bDecimal = bDecimal - (2 ^ iBitLooper)
+                    iCharCode = iCharCode - (2 ^ iBitLooper)
                 Else
                     sBinary = sBinary & "0"
                 End If
             Next iBitLooper
             'then second letter
-            bDecimal = Asc(Mid(sOriginalString, 2, 1))
+            iCharCode = Asc(Mid(sOriginalString, 2, 1))
             'load second byte
             For iBitLooper = 7 To 0 Step -1
-                If 2 ^ iBitLooper <= bDecimal Then
+                If 2 ^ iBitLooper <= iCharCode Then
                     sBinary = sBinary & "1"
-                    bDecimal = bDecimal - (2 ^ iBitLooper)
+                    iCharCode = iCharCode - (2 ^ iBitLooper)
                 Else
                     sBinary = sBinary & "0"
                 End If
             Next iBitLooper
             'then third letter
-            bDecimal = Asc(Mid(sOriginalString, 3, 1))
+            iCharCode = Asc(Mid(sOriginalString, 3, 1))
             'load third byte
             For iBitLooper = 7 To 0 Step -1
-                If 2 ^ iBitLooper <= bDecimal Then
+                If 2 ^ iBitLooper <= iCharCode Then
                     sBinary = sBinary & "1"
-                    bDecimal = bDecimal - (2 ^ iBitLooper)
+                    iCharCode = iCharCode - (2 ^ iBitLooper)
                 Else
                     sBinary = sBinary & "0"
                 End If
@@ -584,134 +584,134 @@ Module zPARSEURL
                 ' Val reads the six binary digits as a decimal number, so "010011" becomes 10011.
                 ' That is why each branch below compares against a decimal-looking value. The
                 ' groups start at digits 1, 7, 13 and 19 of the 24.
-                laugh = Val(Mid(sBinary, i, 6))
-                If laugh = 0 Then
+                fSixBits = Val(Mid(sBinary, i, 6))
+                If fSixBits = 0 Then
                     sBase64 = sBase64 & "A"
-                ElseIf laugh = 1 Then
+                ElseIf fSixBits = 1 Then
                     sBase64 = sBase64 & "B"
-                ElseIf laugh = 10 Then
+                ElseIf fSixBits = 10 Then
                     sBase64 = sBase64 & "C"
-                ElseIf laugh = 11 Then
+                ElseIf fSixBits = 11 Then
                     sBase64 = sBase64 & "D"
-                ElseIf laugh = 100 Then
+                ElseIf fSixBits = 100 Then
                     sBase64 = sBase64 & "E"
-                ElseIf laugh = 101 Then
+                ElseIf fSixBits = 101 Then
                     sBase64 = sBase64 & "F"
-                ElseIf laugh = 110 Then
+                ElseIf fSixBits = 110 Then
                     sBase64 = sBase64 & "G"
-                ElseIf laugh = 111 Then
+                ElseIf fSixBits = 111 Then
                     sBase64 = sBase64 & "H"
-                ElseIf laugh = 1000 Then
+                ElseIf fSixBits = 1000 Then
                     sBase64 = sBase64 & "I"
-                ElseIf laugh = 1001 Then
+                ElseIf fSixBits = 1001 Then
                     sBase64 = sBase64 & "J"
-                ElseIf laugh = 1010 Then
+                ElseIf fSixBits = 1010 Then
                     sBase64 = sBase64 & "K"
-                ElseIf laugh = 1011 Then
+                ElseIf fSixBits = 1011 Then
                     sBase64 = sBase64 & "L"
-                ElseIf laugh = 1100 Then
+                ElseIf fSixBits = 1100 Then
                     sBase64 = sBase64 & "M"
-                ElseIf laugh = 1101 Then
+                ElseIf fSixBits = 1101 Then
                     sBase64 = sBase64 & "N"
-                ElseIf laugh = 1110 Then
+                ElseIf fSixBits = 1110 Then
                     sBase64 = sBase64 & "O"
-                ElseIf laugh = 1111 Then
+                ElseIf fSixBits = 1111 Then
                     sBase64 = sBase64 & "P"
-                ElseIf laugh = 10000 Then
+                ElseIf fSixBits = 10000 Then
                     sBase64 = sBase64 & "Q"
-                ElseIf laugh = 10001 Then
+                ElseIf fSixBits = 10001 Then
                     sBase64 = sBase64 & "R"
-                ElseIf laugh = 10010 Then
+                ElseIf fSixBits = 10010 Then
                     sBase64 = sBase64 & "S"
-                ElseIf laugh = 10011 Then
+                ElseIf fSixBits = 10011 Then
                     sBase64 = sBase64 & "T"
-                ElseIf laugh = 10100 Then
+                ElseIf fSixBits = 10100 Then
                     sBase64 = sBase64 & "U"
-                ElseIf laugh = 10101 Then
+                ElseIf fSixBits = 10101 Then
                     sBase64 = sBase64 & "V"
-                ElseIf laugh = 10110 Then
+                ElseIf fSixBits = 10110 Then
                     sBase64 = sBase64 & "W"
-                ElseIf laugh = 10111 Then
+                ElseIf fSixBits = 10111 Then
                     sBase64 = sBase64 & "X"
-                ElseIf laugh = 11000 Then
+                ElseIf fSixBits = 11000 Then
                     sBase64 = sBase64 & "Y"
-                ElseIf laugh = 11001 Then
+                ElseIf fSixBits = 11001 Then
                     sBase64 = sBase64 & "Z"
-                ElseIf laugh = 11010 Then
+                ElseIf fSixBits = 11010 Then
                     sBase64 = sBase64 & "a"
-                ElseIf laugh = 11011 Then
+                ElseIf fSixBits = 11011 Then
                     sBase64 = sBase64 & "b"
-                ElseIf laugh = 11100 Then
+                ElseIf fSixBits = 11100 Then
                     sBase64 = sBase64 & "c"
-                ElseIf laugh = 11101 Then
+                ElseIf fSixBits = 11101 Then
                     sBase64 = sBase64 & "d"
-                ElseIf laugh = 11110 Then
+                ElseIf fSixBits = 11110 Then
                     sBase64 = sBase64 & "e"
-                ElseIf laugh = 11111 Then
+                ElseIf fSixBits = 11111 Then
                     sBase64 = sBase64 & "f"
-                ElseIf laugh = 100000 Then
+                ElseIf fSixBits = 100000 Then
                     sBase64 = sBase64 & "g"
-                ElseIf laugh = 100001 Then
+                ElseIf fSixBits = 100001 Then
                     sBase64 = sBase64 & "h"
-                ElseIf laugh = 100010 Then
+                ElseIf fSixBits = 100010 Then
                     sBase64 = sBase64 & "i"
-                ElseIf laugh = 100011 Then
+                ElseIf fSixBits = 100011 Then
                     sBase64 = sBase64 & "j"
-                ElseIf laugh = 100100 Then
+                ElseIf fSixBits = 100100 Then
                     sBase64 = sBase64 & "k"
-                ElseIf laugh = 100101 Then
+                ElseIf fSixBits = 100101 Then
                     sBase64 = sBase64 & "l"
-                ElseIf laugh = 100110 Then
+                ElseIf fSixBits = 100110 Then
                     sBase64 = sBase64 & "m"
-                ElseIf laugh = 100111 Then
+                ElseIf fSixBits = 100111 Then
                     sBase64 = sBase64 & "n"
-                ElseIf laugh = 101000 Then
+                ElseIf fSixBits = 101000 Then
                     sBase64 = sBase64 & "o"
-                ElseIf laugh = 101001 Then
+                ElseIf fSixBits = 101001 Then
                     sBase64 = sBase64 & "p"
-                ElseIf laugh = 101010 Then
+                ElseIf fSixBits = 101010 Then
                     sBase64 = sBase64 & "q"
-                ElseIf laugh = 101011 Then
+                ElseIf fSixBits = 101011 Then
                     sBase64 = sBase64 & "r"
-                ElseIf laugh = 101100 Then
+                ElseIf fSixBits = 101100 Then
                     sBase64 = sBase64 & "s"
-                ElseIf laugh = 101101 Then
+                ElseIf fSixBits = 101101 Then
                     sBase64 = sBase64 & "t"
-                ElseIf laugh = 101110 Then
+                ElseIf fSixBits = 101110 Then
                     sBase64 = sBase64 & "u"
-                ElseIf laugh = 101111 Then
+                ElseIf fSixBits = 101111 Then
                     sBase64 = sBase64 & "v"
-                ElseIf laugh = 110000 Then
+                ElseIf fSixBits = 110000 Then
                     sBase64 = sBase64 & "w"
-                ElseIf laugh = 110001 Then
+                ElseIf fSixBits = 110001 Then
                     sBase64 = sBase64 & "x"
-                ElseIf laugh = 110010 Then
+                ElseIf fSixBits = 110010 Then
                     sBase64 = sBase64 & "y"
-                ElseIf laugh = 110011 Then
+                ElseIf fSixBits = 110011 Then
                     sBase64 = sBase64 & "z"
-                ElseIf laugh = 110100 Then
+                ElseIf fSixBits = 110100 Then
                     sBase64 = sBase64 & "0"
-                ElseIf laugh = 110101 Then
+                ElseIf fSixBits = 110101 Then
                     sBase64 = sBase64 & "1"
-                ElseIf laugh = 110110 Then
+                ElseIf fSixBits = 110110 Then
                     sBase64 = sBase64 & "2"
-                ElseIf laugh = 110111 Then
+                ElseIf fSixBits = 110111 Then
                     sBase64 = sBase64 & "3"
-                ElseIf laugh = 111000 Then
+                ElseIf fSixBits = 111000 Then
                     sBase64 = sBase64 & "4"
-                ElseIf laugh = 111001 Then
+                ElseIf fSixBits = 111001 Then
                     sBase64 = sBase64 & "5"
-                ElseIf laugh = 111010 Then
+                ElseIf fSixBits = 111010 Then
                     sBase64 = sBase64 & "6"
-                ElseIf laugh = 111011 Then
+                ElseIf fSixBits = 111011 Then
                     sBase64 = sBase64 & "7"
-                ElseIf laugh = 111100 Then
+                ElseIf fSixBits = 111100 Then
                     sBase64 = sBase64 & "8"
-                ElseIf laugh = 111101 Then
+                ElseIf fSixBits = 111101 Then
                     sBase64 = sBase64 & "9"
-                ElseIf laugh = 111110 Then
+                ElseIf fSixBits = 111110 Then
                     sBase64 = sBase64 & "+"
-                ElseIf laugh = 111111 Then
+                ElseIf fSixBits = 111111 Then
                     sBase64 = sBase64 & "/"
                 End If
             Next i
