@@ -239,14 +239,14 @@ ErrorHandler:
     Public Sub SetNextLink()
         Dim igLoop As Integer
         Select Case LINK_CRAWLING_ALGORITHM
-            Case 1
+            Case ALGORITHM_BREADTH_FIRST
                 'Crawl the links in the order that they arrive
                 igCurrentLink = igCurrentLink + 1
                 igLinksCrawled = igLinksCrawled + 1
                 ' In arrival order the crawl position and the order entry are the same number, so
                 ' igLinkOrder(i) = i.
                 igLinkOrder(igCurrentLink) = igCurrentLink
-            Case 2
+            Case ALGORITHM_RANDOM
                 'Finds links in a random order
                 igCurrentLink = 0
                 Randomize()

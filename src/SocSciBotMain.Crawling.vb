@@ -109,14 +109,14 @@ Partial Class SocSciBotMain
 				End If
 			End If 'bgood
 
-			If httpClass.igHttpResponseType = 200 And bGood = True Then
+			If httpClass.igHttpResponseType = httpClass.HttpOK And bGood = True Then
 				'save file size - so Excel can work out the median size
 				igSize(igCurrentLink) = WebDownload.PageSize
 
 				' An empty 200 response is treated as a temporary failure, so it can be queued
 				' again.
 				If WebDownload.PageSize = 0 Then
-					httpClass.igHttpResponseType = 505
+					httpClass.igHttpResponseType = httpClass.HttpTempDownloadError
 				Else
 
 					'we may have downloaded an ad instead here
@@ -129,10 +129,10 @@ Partial Class SocSciBotMain
 						'cope with possibility that even with forcing no-cache, the first request was from a cache
 						If InStr(httpClass.sgHTML, "/body", CompareMethod.Text) < 2 And InStr(httpClass.sgHTML, "/html", CompareMethod.Text) < 2 And httpClass.sgHTML <> sPreviousHTML Then
 							LogIssue("Warning: " & sOriginalURL & " no /body, no /html and 2 different copies but no download error flagged!")
-							httpClass.igHttpResponseType = 505
+							httpClass.igHttpResponseType = httpClass.HttpTempDownloadError
 						End If
 					End If
-					If httpClass.igHttpResponseType = 200 Then
+					If httpClass.igHttpResponseType = httpClass.HttpOK Then
 						PrintLinksInCurrentPageAndAddToDownloadList(sOriginalURL)
 					End If
 				End If
@@ -145,18 +145,18 @@ Partial Class SocSciBotMain
 				' (preceded by a tab-indented line with the target), 5 permanent error or blocked.
 				' Duplicates write nothing.
 				Select Case httpClass.igHttpResponseType
-					Case 200	 'Good
+					Case httpClass.HttpOK	 'Good
 						If bgDuplicatePage Then
 							igPageDuplicate += 1
 						Else
 							swgLinkData.WriteLine(s_ChopHTTPS(sOriginalURL) & VB.vbTab & "1")
 							igPageOK += 1
 						End If
-					Case 404 'Bad non-link
+					Case httpClass.HttpPermanentDownloadError 'Bad non-link
 						LogIssue(sOriginalURL & vbTab & "fatal download error")
 						swgLinkData.WriteLine(s_ChopHTTPS(sOriginalURL) & VB.vbTab & "5")
 						igPagePermanentProblem += 1
-					Case 505 'bad (but momentary hopefully!) problem
+					Case httpClass.HttpTempDownloadError 'bad (but momentary hopefully!) problem
 						igPageTempProblem += 1
 						'allow pages with lots of URLs to declare a lot of errors
 						'in proportion to how big the site is
@@ -181,7 +181,7 @@ Partial Class SocSciBotMain
 							igLinkCrawl(igTotalLinks) = igLinkCrawl(igCurrentLink)
 							igLinkLevel(igTotalLinks) = igLinkLevel(igCurrentLink)
 						End If
-					Case 303
+					Case httpClass.HttpChangedURL
 						'redirection - so note it
 						'now add the real link to list to download
 						igSize(igCurrentLink) = 0

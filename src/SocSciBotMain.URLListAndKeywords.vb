@@ -293,8 +293,8 @@ Partial Class SocSciBotMain
         If NewOpenFileDialogResult = Windows.Forms.DialogResult.OK Then
             iTempNumberOfLines = i_CountLinesInFile(ofdOpenFile.FileName)
             ' The size limit is checked before anything is added to the list.
-            If iTempNumberOfLines > 50000 Then
-                MsgBox("Sorry, the maximum number of crawls is " & 50000 & " but your file contains " & iTempNumberOfLines & " lines.")
+            If iTempNumberOfLines > MAX_CRAWLS Then
+                MsgBox("Sorry, the maximum number of crawls is " & MAX_CRAWLS & " but your file contains " & iTempNumberOfLines & " lines.")
                 Return
             End If
             If optIndividualURLs.Checked Then
@@ -514,7 +514,7 @@ Partial Class SocSciBotMain
                 WebDownload.Download(sTemp)
 
                 ' BGS600+ because a 303 means the URL is REALLY somewhere else
-                If httpClass.igHttpResponseType = 303 Then WebDownload.Download(httpClass.sgChangedURL)
+                If httpClass.igHttpResponseType = httpClass.HttpChangedURL Then WebDownload.Download(httpClass.sgChangedURL)
 
                 If WebDownload.PageSize > 0 Then
                     ' page has been downloaded so don't go back round the loop

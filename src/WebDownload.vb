@@ -42,8 +42,8 @@ Public Class WebDownload
         ETag = s_GetHeaderArgument(httpClass.sgResponseHeader, "ETag:")
         ' An empty body with status 200 is recorded as 505 so it is not processed as a normal
         ' page.
-        If httpClass.sgHTML = "" And httpClass.igHttpResponseType = 200 Then
-            httpClass.igHttpResponseType = 505
+        If httpClass.sgHTML = "" And httpClass.igHttpResponseType = httpClass.HttpOK Then
+            httpClass.igHttpResponseType = httpClass.HttpTempDownloadError
             LogNonFatalError("HTML page  of type " & MIME_Type & " is empty!" & vbTab & httpClass.sgURL)
         End If
         ' PageSize bounds every igCharPos scan in this class (ListLinks, s_TagArgument, s_TagName,
@@ -54,7 +54,7 @@ Public Class WebDownload
         ' larger pages that merely mention it are kept.
         If PageSize < 6000 Then
             If InStr(httpClass.sgHTML, "wwwcache.ja.net", CompareMethod.Text) > 0 Then
-                httpClass.igHttpResponseType = 404
+                httpClass.igHttpResponseType = httpClass.HttpPermanentDownloadError
                 httpClass.sgChangedURL = ""
             End If
         End If
