@@ -101,7 +101,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim iNum, iTab1, iTab2, iFilesInDomainList As Integer
-        Dim sLine, sOneDomain, sErrorDescription, sTemp, sDomainToSearchFor As String
+        Dim sLine, sOneDomain, sTemp, sDomainToSearchFor As String
         Dim sStreamReader As StreamReader
         Dim sFilesInDomainList As String
         Dim sOurStreamWriter As StreamWriter
@@ -183,8 +183,7 @@ ErrorHandler:
 
 ' Any read or write failure ends the whole program after the message.
 ErrorHandler:
-        sErrorDescription = Err.Description
-        MsgBox("Fatal error! There is a problem with domain names, probably reading or writing to the file " & txtDomainNames.Text & vbCrLf & vbCrLf & sErrorDescription)
+        MsgBox("Fatal error! There is a problem with domain names, probably reading or writing to the file " & txtDomainNames.Text & vbCrLf & vbCrLf & Err.Description)
         End
     End Function
 	

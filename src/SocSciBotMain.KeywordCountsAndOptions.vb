@@ -15,7 +15,6 @@ Partial Friend Class SocSciBotMain
 		Dim iLength As Integer
 		Dim sCharBefore, sCharAfter As String
 		Dim i As Integer
-		Dim sPartCharBefore, sPartCharAfter As String
 		Dim iStringLength As Integer
 
 		iStringLength = Len(sPageText)
@@ -29,10 +28,8 @@ Partial Friend Class SocSciBotMain
 			Do Until iPointer < 0
 
 				'get the previous and next letters
-				If iPointer > 0 Then sPartCharBefore = sPageText.Substring(iPointer - 1, 1) Else sPartCharBefore = ""
-				If iPointer + iLength < iStringLength Then sPartCharAfter = sPageText.Substring(iPointer + iLength, 1) Else sPartCharAfter = ""
-				sCharBefore = sPartCharBefore
-				sCharAfter = sPartCharAfter
+				If iPointer > 0 Then sCharBefore = sPageText.Substring(iPointer - 1, 1) Else sCharBefore = ""
+				If iPointer + iLength < iStringLength Then sCharAfter = sPageText.Substring(iPointer + iLength, 1) Else sCharAfter = ""
 
 				' A hit counts only if both neighbours are a boundary: text start or end, space,
 				' comma, colon, semicolon, full stop, double quote or bracket. For "cat", "(cat)"
@@ -70,12 +67,9 @@ Partial Friend Class SocSciBotMain
 	'reads the keywords from the supplied file into the supplied array
 	Public Sub ReadKeywords(ByRef sKeywordsFile As String, ByRef sKeywordsList() As String, ByRef iKeywordsCount As Integer)
 
-		Dim getKeywordListLineCount As Integer
-
 		' The extra slot leaves index 0 unused, e.g. a 3-line file gives slots 0 to 4. Blank lines
 		' are skipped, so the count can be lower than the line count.
-		getKeywordListLineCount = i_CountLinesInFile(sKeywordsFile) + 1
-		ReDim sKeywordsList(getKeywordListLineCount)
+		ReDim sKeywordsList(i_CountLinesInFile(sKeywordsFile) + 1)
 		iKeywordsCount = 0
 
 		Dim sLine As String

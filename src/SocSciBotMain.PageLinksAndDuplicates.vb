@@ -11,12 +11,10 @@ Partial Friend Class SocSciBotMain
 		Dim sLink As String
 		Dim sSaveLink As String
 		Dim sShortURL As String
-		Dim sTempDrive As String
 
         ' Takes the drive letter and colon, e.g. "C:\crawl\" gives "C:". The free-space check only
         ' warns; the crawl continues.
-        sTempDrive = Mid(txtSaveDirectory.Text, 1, 2)
-        If f_DriveFreeSpace(sTempDrive) < 5000000000 Then
+        If f_DriveFreeSpace(Mid(txtSaveDirectory.Text, 1, 2)) < 5000000000 Then
             MsgBox("Less than 5Gb drive space free!")
         End If
 

@@ -12,7 +12,6 @@ Partial Friend Class SocSciBotMain
 	Private Function b_FileNameAndFileExtensionPatternAreOK(ByRef sShortURL As String) As Boolean
 
 		Dim sFileNameWithNoPath As String = zPARSEURL.s_GetFileNameFromURL(sShortURL)
-		Dim sRet As String
 
 		' Option Compare Text makes these comparisons case-insensitive, so "Makefile" also
 		' matches. Only an exact whole-name match counts; "makefile.txt" falls through to the
@@ -24,8 +23,7 @@ Partial Friend Class SocSciBotMain
 				b_FileNameAndFileExtensionPatternAreOK = False
 			Case Else
 				' Unlike name matches, files rejected by extension are not logged.
-				sRet = zPARSEURL.s_FileType(sFileNameWithNoPath)
-				Select Case sRet
+				Select Case zPARSEURL.s_FileType(sFileNameWithNoPath)
 					' Also case-insensitive; entries listed twice, such as "ttf" and "o", change
 					' nothing.
 					Case "gif", "jpg", "jpeg", "pdf", "png", "doc", "docx", "wrl", "xls", "xlsx", "exe", "mdb", "bmp", "zip", "wav", "mpg", "mpeg", "avi", "mov", "qtw", "java", "map", "ra", "au", "hqx", "mp3", "ps", "text", "txt", "ppt", "pptx", "rtf", "ftp", "gz", "z", "tex", "ref", "eps", "pdb", "log", "f", "prn", "bib", "ppm", "pgm", "c", "tif", "tiff", "tgz", "btr", "cnf", "lck", "dvi", "tar", "h", "wp5", "class", "tbk", "ttf", "pcx", "ttf", "mp2", "bin", "rm", "aiff", "mid", "o", "lib", "lccd", "linux_ix86", "epsf", "o", "dat", "so", "fax", "fg4", "qt", "a", "sgi", "0", "2", "4", "solaris", "alt", "prof", "build", "old", "bak", "mcs", "rlm", "pix", "pkg", "asx", "pdx", "hwp", "dll", "scr", "wpd", "cab", "sysData", "inv", "swf", "mp4"

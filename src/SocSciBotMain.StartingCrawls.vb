@@ -342,7 +342,7 @@ Partial Friend Class SocSciBotMain
 						Call AddToDownloadListWithoutChecking(s_ShortenLink(sURLList(0)), igCrawls) 'try to add it to the download list
 						
 						'Work out file name for results:
-						igDomainVersions(igCrawls) = Val(sURLList.GetUpperBound(0))
+						igDomainVersions(igCrawls) = sURLList.GetUpperBound(0)
 						
 						For j = 1 To igDomainVersions(igCrawls)
 							SEnteredURL = sURLList(j)
@@ -441,7 +441,7 @@ Partial Friend Class SocSciBotMain
 					i = i + 1
 					astrStartListURLs(i) = sNextLine
 					aiStartListLineOrder(i) = i
-					arnStartListLineOrderRandomSequence(i) = CDbl(Rnd)
+					arnStartListLineOrderRandomSequence(i) = Rnd
 				End If
 				sNextLine = sr.ReadLine
 			Loop 

@@ -484,7 +484,7 @@ Partial Class SocSciBotMain
         ' I've cut and pasted the same section of code many, many time within this project, and not refactored it.
         ' Shame - but let's learn from this, and make sure we plan things better in future!
 
-        Dim sURLsplit() As String, sKeywordsFromPage() As String, sLine As String, sTemp As String, sHTML As String, _
+        Dim sURLsplit() As String, sKeywordsFromPage() As String, sLine As String, sHTML As String, _
                     sTitle As String, sKeywords As String, sDescription As String, sText As String
 
         Dim i As Integer, iTemp As Integer, _
@@ -498,8 +498,7 @@ Partial Class SocSciBotMain
         Dim iKeywordCountsFromPage(iKeywordsListCount) As Integer
 
         ' the URL may hold several alternative addresses separated by |
-        sTemp = sURL
-        sURLsplit = sTemp.Split(New Char() {"|"c})
+        sURLsplit = sURL.Split(New Char() {"|"c})
 
         ' At most two passes run. The second pass comes only after a 500 ms pause, and only if the
         ' last address tried in the first pass gave no page, since PageSize holds the latest
@@ -510,8 +509,7 @@ Partial Class SocSciBotMain
             For Each sLine In sURLsplit
                 ' go back round the loop if the web page failed to download in the first time
                 ' does it work to try it again?
-                sTemp = sLine.Trim
-                WebDownload.Download(sTemp)
+                WebDownload.Download(sLine.Trim)
 
                 ' BGS600+ because a 303 means the URL is REALLY somewhere else
                 If httpClass.igHttpResponseType = httpClass.HttpChangedURL Then WebDownload.Download(httpClass.sgChangedURL)

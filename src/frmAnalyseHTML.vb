@@ -17,7 +17,6 @@ Friend Class frmAnalyseHTML
         Dim i As Integer
         Dim iAcUkLinks, m As Integer
         Dim iNextDuplicateNumber As Integer
-        Dim sRC As String
 
         ofdOpen.Title = "Select the index file index.txt of the folder to process!"
 
@@ -52,8 +51,7 @@ Friend Class frmAnalyseHTML
 
             FileOpen(2, sPath & "duplicates.txt", OpenMode.Input)
             If EOF(2) = False Then
-                sRC = LineInput(2)
-                iNextDuplicateNumber = Val(sRC)
+                iNextDuplicateNumber = Val(LineInput(2))
             End If
             ' An empty duplicates file or a non-numeric first line gives 0, which becomes -1 so
             ' that no page number matches.
@@ -72,8 +70,7 @@ Friend Class frmAnalyseHTML
                 ' one is read only when the loop reaches the current one.
                 If i = iNextDuplicateNumber Then
                     If EOF(2) = False Then
-                        sRC = LineInput(2)
-                        iNextDuplicateNumber = Val(sRC)
+                        iNextDuplicateNumber = Val(LineInput(2))
                     End If
                 Else
                     i_LoadPage(i, 0)
