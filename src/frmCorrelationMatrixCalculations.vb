@@ -48,16 +48,16 @@ Friend Class frmCorrelationMatrixCalculations
     End Sub
 	
 	Private Sub cmdCalculateGroupInterIntraClusterSimilarityStatistics_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCalculateGroupInterIntraClusterSimilarityStatistics.Click
-        Dim sFirstHrefFileName, sFirstDomainListFileName, sFirstGroupMemberListFileName As String
+        Dim sCorrelationsFileName, sFirstDomainListFileName, sFirstGroupMemberListFileName As String
         Dim sLine1 As String
-        Dim dLineBegan, dLineEnded As Date
+        Dim dtStartTime, dtEndTime As Date
         Dim fMultipleInputCorrelations(,) As Single
-        Dim sDomainNetworksFileName, sDomainGroupsListDirecory As String
+        Dim sDomainNetworksFileName, sGroupCorrelationsFileName As String
 
         ofdOpen.Title = "Enter the correlations file name"
         ofdOpen.InitialDirectory = sgProjectDirectory
         If ofdOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
-            sFirstHrefFileName = ofdOpen.FileName()
+            sCorrelationsFileName = ofdOpen.FileName()
             ofdOpen.FileName = ""
             ofdOpen.Title = "Enter the domain list file name"
             If ofdOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -67,13 +67,13 @@ Friend Class frmCorrelationMatrixCalculations
                     sFirstGroupMemberListFileName = ofdOpen.FileName()
 
                     Me.Cursor = Windows.Forms.Cursors.WaitCursor
-                    dLineBegan = Now
-                    Me.Text = "Started " & Format(dLineBegan) & ". Making word vector model..."
+                    dtStartTime = Now
+                    Me.Text = "Started " & Format(dtStartTime) & ". Making word vector model..."
                     Me.cmdCalculateGroupInterIntraClusterSimilarityStatistics.Enabled = False
 
                     ' Drops the last three characters of the matrix name, so "a.txt" becomes
                     ' "a.log.txt".
-                    sgDomainCorrelationsLogFileName = Mid(sFirstHrefFileName, 1, Len(sFirstHrefFileName) - 3) & "log.txt"
+                    sgDomainCorrelationsLogFileName = Mid(sCorrelationsFileName, 1, Len(sCorrelationsFileName) - 3) & "log.txt"
                     sDomainNetworksFileName = Mid(sFirstDomainListFileName, 1, InStrRev(Replace(sFirstDomainListFileName, "/", "\"), "\"))
 
                     ' The domains must load before the matrix, because the matrix is sized from
@@ -86,12 +86,12 @@ Friend Class frmCorrelationMatrixCalculations
                         Exit Sub
                     End If
 
-                    LoadCorrelationMatrix(fMultipleInputCorrelations, sFirstHrefFileName)
+                    LoadCorrelationMatrix(fMultipleInputCorrelations, sCorrelationsFileName)
                     ' For example, "a.txt" becomes "a.mgroup corr.txt".
-                    sDomainGroupsListDirecory = Mid(sFirstHrefFileName, 1, Len(sFirstHrefFileName) - 3) & "mgroup corr.txt"
-                    CalculateAndPrintClusterCohesionStatistics(fMultipleInputCorrelations, sDomainGroupsListDirecory)
-                    dLineEnded = Now
-                    sLine1 = "Correlations from " & sFirstHrefFileName & ". Started " & Format(dLineBegan) & "recalculated for new domain names table , ended " & Format(dLineEnded)
+                    sGroupCorrelationsFileName = Mid(sCorrelationsFileName, 1, Len(sCorrelationsFileName) - 3) & "mgroup corr.txt"
+                    CalculateAndPrintClusterCohesionStatistics(fMultipleInputCorrelations, sGroupCorrelationsFileName)
+                    dtEndTime = Now
+                    sLine1 = "Correlations from " & sCorrelationsFileName & ". Started " & Format(dtStartTime) & "recalculated for new domain names table , ended " & Format(dtEndTime)
                     Me.Text = sLine1
 
                     ' File number 1 is also used by LoadCorrelationMatrix, which closes it before
@@ -117,7 +117,7 @@ Friend Class frmCorrelationMatrixCalculations
 
         Dim iRowNum As Integer
         Dim iTabPos, iColNum As Integer
-        Dim iNullPos As Integer
+        Dim iNextTabPos As Integer
         Dim sLine As String
 
         If igAdjTotalNumberOfDomains = 0 Then : MsgBox("Programming error! Must load domain names first!") : End If
@@ -133,11 +133,11 @@ Friend Class frmCorrelationMatrixCalculations
             If iTabPos > 0 Then fMatrix(iRowNum, iColNum) = CSng(Val(Mid(sLine, 1, iTabPos - 1)))
             While iTabPos > 0
                 iColNum = iColNum + 1
-                iNullPos = InStr(iTabPos + 1, sLine, vbTab)
+                iNextTabPos = InStr(iTabPos + 1, sLine, vbTab)
                 ' A value is stored only when a tab follows it, so each row's last value needs a
                 ' trailing tab.
-                If iNullPos > 0 Then fMatrix(iRowNum, iColNum) = CSng(Val(Mid(sLine, iTabPos + 1, iNullPos - iTabPos - 1)))
-                iTabPos = iNullPos
+                If iNextTabPos > 0 Then fMatrix(iRowNum, iColNum) = CSng(Val(Mid(sLine, iTabPos + 1, iNextTabPos - iTabPos - 1)))
+                iTabPos = iNextTabPos
             End While
         End While : FileClose(1)
 

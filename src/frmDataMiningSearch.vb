@@ -121,7 +121,7 @@ Friend Class frmDataMiningSearch
     End Sub
 
     Private Sub ExtractMatchingData(ByRef sInputFileName As String, ByRef bHeaderLine As Boolean, ByRef iColID() As Integer, ByRef sColText() As String, ByRef iTotalFieldsChecked As Integer, ByRef bFirstColIsMinValueForField As Boolean, ByRef sResultsFileName As String)
-        Dim iHeaderLine As String
+        Dim sHeaderLine As String
         Dim CheckCol(iTotalFieldsChecked) As Integer
         Dim bNotFlag(iTotalFieldsChecked) As Integer
         Dim c As Integer
@@ -164,8 +164,8 @@ Friend Class frmDataMiningSearch
         ' The header is copied unchanged and is not counted in lLinesFound. The EOF test stops
         ' LineInput failing on an empty file.
         If bHeaderLine And Not EOF(1) Then
-            iHeaderLine = LineInput(1)
-            PrintLine(2, iHeaderLine)
+            sHeaderLine = LineInput(1)
+            PrintLine(2, sHeaderLine)
         End If
         Do While Not EOF(1)
 
@@ -211,18 +211,18 @@ Friend Class frmDataMiningSearch
     End Sub
 
     Private Sub cmdMakeWordFrequencyList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdMakeWordFrequencyList.Click
-        Dim i_MinSegmentID As Integer
+        Dim iStartID As Integer
         Dim bFindSpecifiedWordsInGivenSegmentOnly As Integer
         Dim sReportName As String
         Dim sSegmentStartText As String
         Dim sSegmentEndText As String
-        Dim i_MaxSegmentID As Integer
+        Dim iEndID As Integer
         Dim lSiteSelectionCriteria As Integer
         Dim iWordCount As Integer
-        Dim sWordsToFindArray() As Integer
+        Dim iWordIDList() As Integer
         Dim sSplitWordsToFind() As String
-        Dim iForcedReindex As Integer
-        Dim iSmartPageReIndex As Integer
+        Dim iUseExistingIndex As Integer
+        Dim iBasicStemming As Integer
         Dim iStemWords As Integer
         Dim sFileName As String
         Dim sSearchTerm As String
@@ -250,12 +250,12 @@ Friend Class frmDataMiningSearch
 
         End If
         If optCheckIDRange.Checked Then
-            i_MinSegmentID = CInt(Val(txtMinID.Text))
-            i_MaxSegmentID = CInt(Val(txtMaxID.Text))
+            iStartID = CInt(Val(txtMinID.Text))
+            iEndID = CInt(Val(txtMaxID.Text))
 
             ' The range is inclusive and counted from 0. For example, 0 to 1 covers two IDs, and a
             ' minimum greater than the maximum is refused.
-            If i_MinSegmentID < 0 Or i_MinSegmentID > i_MaxSegmentID Then
+            If iStartID < 0 Or iStartID > iEndID Then
                 MsgBox("Start ID must be >=0, and <= end ID")
                 Exit Sub
             End If
@@ -274,14 +274,14 @@ Friend Class frmDataMiningSearch
         iWordCount = UBound(sSplitWordsToFind)
         ' Word IDs are stored 1-based: "cat dog" gives UBound 1, slots 1 and 2 filled, slot 0
         ' unused.
-        ReDim sWordsToFindArray(iWordCount + 1)
+        ReDim iWordIDList(iWordCount + 1)
         For i = 0 To iWordCount
             If chkPorterWordStemming.Checked Then
                 PorterAlgorithm(sSplitWordsToFind(i))
             End If
 
 
-            sWordsToFindArray(i + 1) = i_FindWordIDInVocabulary(sSplitWordsToFind(i))
+            iWordIDList(i + 1) = i_FindWordIDInVocabulary(sSplitWordsToFind(i))
         Next
         ' After this, iWordCount is the number of words rather than the last index.
         iWordCount = iWordCount + 1
@@ -297,7 +297,7 @@ Friend Class frmDataMiningSearch
         sReportName = ofdOpenFile.FileName
 
         If chkReIndexPages.Checked = False Then
-            iForcedReindex = True
+            iUseExistingIndex = True
 
         End If
 
@@ -307,11 +307,11 @@ Friend Class frmDataMiningSearch
         End If
 
         If chkBasicStemmingNoPlurals.Checked = True Then
-            iSmartPageReIndex = True
+            iBasicStemming = True
         End If
         Me.Cursor = Windows.Forms.Cursors.WaitCursor
         Me.Text = "Working..."
-        MakeWordFrequencyList(bFindSpecifiedWordsInGivenSegmentOnly, sSegmentStartText, sSegmentEndText, lSiteSelectionCriteria, i_MinSegmentID, i_MaxSegmentID, sWordsToFindArray, iWordCount, sFileName, iForcedReindex, iStemWords, iSmartPageReIndex, sReportName)
+        MakeWordFrequencyList(bFindSpecifiedWordsInGivenSegmentOnly, sSegmentStartText, sSegmentEndText, lSiteSelectionCriteria, iStartID, iEndID, iWordIDList, iWordCount, sFileName, iUseExistingIndex, iStemWords, iBasicStemming, sReportName)
 
         Me.Text = "Finished"
         ' DoEvents lets the "Finished" title repaint before the modal message box blocks the form.
@@ -362,7 +362,7 @@ Friend Class frmDataMiningSearch
     End Sub
     Private Sub MergeTwoFiles(ByRef sFile1Name As String, ByRef sFile2Name As String, ByRef iFile2HasHeadingRow As Integer, ByRef sResultsFileName As String)
 
-        Dim Header2Line As String
+        Dim sLine As String
 
 
         ' The results file starts as a full copy of file 1, header included, and any existing file
@@ -375,15 +375,15 @@ Friend Class frmDataMiningSearch
         ' File 2's header is skipped only when flagged. For example, a 3-line file 1 plus a file 2
         ' of header and 2 rows gives 5 lines.
         If iFile2HasHeadingRow And Not EOF(1) Then
-            Header2Line = LineInput(1)
+            sLine = LineInput(1)
         End If
 
         ' Opening in Append mode keeps the copied file 1 lines ahead of file 2's rows.
         FileOpen(2, sResultsFileName, OpenMode.Append, OpenAccess.Default, OpenShare.Default, -1)
         Do While Not EOF(1)
 
-            Header2Line = LineInput(1)
-            PrintLine(2, Header2Line)
+            sLine = LineInput(1)
+            PrintLine(2, sLine)
         Loop
         FileClose(1, 2)
 

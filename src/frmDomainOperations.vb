@@ -182,13 +182,13 @@ Partial Friend Class frmDomainOperations
 		
 		Dim bDoAllStoplists As Boolean
 		Dim bMakeMatrix As Boolean
-		Dim bIncludeFlawedDomains As Boolean
+		Dim bJustUseDomainsInFile As Boolean
 		Dim dtStartTime As Date
 		Dim dtEndTime As Date
 		Dim dtEndTimeCorrelation As Date
 		Dim sMessage As String
-        Dim iTopPercentToAdd As Integer
-        Dim iBottomPercentToAdd As Integer
+        Dim iTopPercentToIgnore As Integer
+        Dim iBottomPercentToIgnore As Integer
 
 
         ' An empty path skips the check. A non-empty path must name an existing file.
@@ -222,14 +222,14 @@ Partial Friend Class frmDomainOperations
 				
                 ' Val returns 0 for non-numeric text. Unchecked boxes leave the percentage at 0 on
                 ' the first pass.
-                iTopPercentToAdd = CInt(Val(txtTopPercentOfWordsToIgnore.Text))
+                iTopPercentToIgnore = CInt(Val(txtTopPercentOfWordsToIgnore.Text))
 			End If
 			If chkIgnoreBottomWords.Checked Then
 				
-				iBottomPercentToAdd = CInt(Val(txtBottomPercentOfWordsToIgnore.Text))
+				iBottomPercentToIgnore = CInt(Val(txtBottomPercentOfWordsToIgnore.Text))
 			End If
 			
-			bIncludeFlawedDomains = chkJustProcessDomainsInAboveFile.Checked
+			bJustUseDomainsInFile = chkJustProcessDomainsInAboveFile.Checked
 			
 			' Keeps all but the last three characters and appends "log.txt", so
 			' "c:\correlations0a.txt" becomes "c:\correlations0a.log.txt". The name must have at
@@ -238,7 +238,7 @@ Partial Friend Class frmDomainOperations
 			
 			EnableAllButtons(0)
 			
-			MakeNormalisedDomainWordVectorModel(sgProjectDirectory, bMakeMatrix, chkIgnoreWordsInStopList.Checked, CInt(Val(Me.txtMinimumDomainSize.Text)), CInt(Val(Me.txtMinimumDomainsToUseWord.Text)), CInt(Val(Me.txtMinimumDomainsOutToUseWord.Text)), Me.txtDomainID.Text, Me.txtCorrelationID.Text, iTopPercentToAdd, iBottomPercentToAdd, Me.txtDomainNameGroupsList.Text, bIncludeFlawedDomains)
+			MakeNormalisedDomainWordVectorModel(sgProjectDirectory, bMakeMatrix, chkIgnoreWordsInStopList.Checked, CInt(Val(Me.txtMinimumDomainSize.Text)), CInt(Val(Me.txtMinimumDomainsToUseWord.Text)), CInt(Val(Me.txtMinimumDomainsOutToUseWord.Text)), Me.txtDomainID.Text, Me.txtCorrelationID.Text, iTopPercentToIgnore, iBottomPercentToIgnore, Me.txtDomainNameGroupsList.Text, bJustUseDomainsInFile)
 			Text = "Started " & Format(dtStartTime) & ". Made word vector model. Calculating correlations..."
 			
 			MakeCorrelationMatrix(DefInstance, Me.txtCorrelationFileName.Text, sgProjectDirectory & "\System Files\domain" & Me.txtDomainID.Text & Me.txtCorrelationID.Text, Me.txtDomainNameGroupsList.Text)

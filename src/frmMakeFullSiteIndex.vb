@@ -401,13 +401,13 @@ Friend Class frmMakeFullSiteIndex
         Dim iSpecifiedSite As Integer
 
         Dim iLastWordID As Integer
-        Dim iReadPageID As Integer
+        Dim iReadWordID As Integer
 
         Dim FileName As String
 
         Dim slstSystemDirectories() As String
         Const MakeIndex_MAX_SUBFOLDERS As Short = 200
-        Dim sStopWordFile(MakeIndex_MAX_SUBFOLDERS) As String
+        Dim sSiteFolderName(MakeIndex_MAX_SUBFOLDERS) As String
 
         ' clear left list
         lstProgress.Items.Clear()
@@ -428,7 +428,7 @@ Friend Class frmMakeFullSiteIndex
                     Exit Sub
                 End If
                 ' add the subfolder to the list to use
-                sStopWordFile(iSubfolderCount) = sIn
+                sSiteFolderName(iSubfolderCount) = sIn
             End If
         Next
         lstProgress.Items.Add(Format(iSubfolderCount) & " main subfolders found")
@@ -438,7 +438,7 @@ Friend Class frmMakeFullSiteIndex
         SafeMakeFolder((sFolder & "System Files"))
 
         For i = 1 To iSubfolderCount
-            MakeIndex1FromIndex(sFolder & sStopWordFile(i) & "\", sStopWordFile(i))
+            MakeIndex1FromIndex(sFolder & sSiteFolderName(i) & "\", sSiteFolderName(i))
         Next
 
 
@@ -519,9 +519,9 @@ Friend Class frmMakeFullSiteIndex
             InitialiseAlphabeticDictionaryArraysAZ()
             ' add each web sites words to the vocabulary
             For i = 1 To iSubfolderCount
-                Text = "Extracting words from site: " & sStopWordFile(i)
+                Text = "Extracting words from site: " & sSiteFolderName(i)
                 System.Windows.Forms.Application.DoEvents()
-                AddWebSiteWordsToVocabularyAZ(sFolder & sStopWordFile(i) & "\")
+                AddWebSiteWordsToVocabularyAZ(sFolder & sSiteFolderName(i) & "\")
             Next
             ' full sort
             FullSortVocabularyByTextFast()
@@ -544,7 +544,7 @@ Friend Class frmMakeFullSiteIndex
         End If
 
         ' write the site pagecounts
-        If Directory.Exists(sFolder & sStopWordFile(iSubfolderCount) & "\index") Then
+        If Directory.Exists(sFolder & sSiteFolderName(iSubfolderCount) & "\index") Then
             iNumber = MsgBox("Previous index detected - do you wish to OVERWRITE THE individual site forward index FILES?" & vbNewLine & "Click Yes if the index is only partially complete," & vbNewLine & "No if it is complete but you wish to use the forward indexes already there, and Cancel to abort the whole process.", MsgBoxStyle.YesNoCancel)
             If iNumber = 2 Then
                 If bgReportWordFrequencyStatisticsForPages = True Then
@@ -559,9 +559,9 @@ Friend Class frmMakeFullSiteIndex
             Text = "Indexing pages"
             System.Windows.Forms.Application.DoEvents()
             For i = 1 To iSubfolderCount
-                Text = "Indexing: " & sStopWordFile(i)
+                Text = "Indexing: " & sSiteFolderName(i)
                 System.Windows.Forms.Application.DoEvents()
-                IndexWebSiteAgainstVocabulary_Std(sFolder & sStopWordFile(i) & "\")
+                IndexWebSiteAgainstVocabulary_Std(sFolder & sSiteFolderName(i) & "\")
             Next
             lstProgress.Items.Add("Indexed all sites")
             System.Windows.Forms.Application.DoEvents()
@@ -576,7 +576,7 @@ Friend Class frmMakeFullSiteIndex
 
         ' invertedindex0.bin is always created by InvertPageIndex, so its presence in the last
         ' site marks reverse indexing as complete.
-        If File.Exists(sFolder & sStopWordFile(iSubfolderCount) & "\index\invertedindex0.bin") = True Then
+        If File.Exists(sFolder & sSiteFolderName(iSubfolderCount) & "\index\invertedindex0.bin") = True Then
             iNumber = MsgBox("All sites appear to have been individually reverse indexed - do you wish to OVERWRITE THE individual site REVERSE index files?" & vbNewLine & "Click Yes if the reverse index is only partially complete," & vbNewLine & "No if it is complete and you wish to use the reverse indexes already there, and Cancel to abort the whole process.", MsgBoxStyle.YesNoCancel)
             If iNumber = 2 Then
                 Exit Sub
@@ -587,9 +587,9 @@ Friend Class frmMakeFullSiteIndex
 
         If iNumber = 6 Then
             For i = 1 To iSubfolderCount
-                Text = "Reverse indexing site " & sStopWordFile(i)
+                Text = "Reverse indexing site " & sSiteFolderName(i)
                 System.Windows.Forms.Application.DoEvents()
-                InvertPageIndex(sFolder & sStopWordFile(i) & "\", 0)
+                InvertPageIndex(sFolder & sSiteFolderName(i) & "\", 0)
             Next
             InvertPageIndex("", 1)
             lstProgress.Items.Add("Reverse indexed all sites")
@@ -603,7 +603,7 @@ Friend Class frmMakeFullSiteIndex
             ' meta inverted index adds this offset to every local page ID so that pages from
             ' different sites never share an ID. For example, site 3, page 17 becomes 6,000,017.
             ' Each site must therefore stay below 2,000,000 pages.
-            PrintLine(1, sStopWordFile(i) & vbTab & Format(i * 2000000))
+            PrintLine(1, sSiteFolderName(i) & vbTab & Format(i * 2000000))
         Next
         FileClose(1)
 
@@ -630,18 +630,16 @@ Friend Class frmMakeFullSiteIndex
                 ' This is the same per-site offset as written to site list.txt. The two must stay
                 ' in step, or the global page IDs will not map back to the right site.
                 iWordCounter = i * 2000000
-                FileName = sFolder & sStopWordFile(i) & "\index\invertedindex" & Format(iBatch) & ".bin"
+                FileName = sFolder & sSiteFolderName(i) & "\index\invertedindex" & Format(iBatch) & ".bin"
                 If File.Exists(FileName) = True Then
-                    FileOpen(1, sFolder & sStopWordFile(i) & "\index\invertedindex" & Format(iBatch) & ".bin", OpenMode.Binary, OpenAccess.Read)
+                    FileOpen(1, sFolder & sSiteFolderName(i) & "\index\invertedindex" & Format(iBatch) & ".bin", OpenMode.Binary, OpenAccess.Read)
                     Do While EOF(1) = False
-                        ' The first value of each record is the word ID, even though it is read
-                        ' into iReadPageID. It is followed by a page count and then that many page
-                        ' IDs.
-                        FileGet(1, iReadPageID, -1)
+                        ' Each record is a word ID, a page count and then that many page IDs.
+                        FileGet(1, iReadWordID, -1)
 
-                        If iReadPageID = 0 Then
+                        If iReadWordID = 0 Then
                             If EOF(1) = False Then
-                                MsgBox("Word ID 0 Error not at end of file in " & sStopWordFile(i) & "\index\invertedindex" & Format(iBatch) & ".bin")
+                                MsgBox("Word ID 0 Error not at end of file in " & sSiteFolderName(i) & "\index\invertedindex" & Format(iBatch) & ".bin")
                             End If
                         End If
                         FileGet(1, iTotalPageIDInBatch, -1)
@@ -653,7 +651,7 @@ Friend Class frmMakeFullSiteIndex
                             ' write a partial batch.
                             If iCounter <= 4000000 Then ' otherwise ignore as don't have the space in the array
                                 iPageIDWordID(iCounter) = iPageID + iWordCounter
-                                iPageWordID(iCounter) = iReadPageID
+                                iPageWordID(iCounter) = iReadWordID
                             End If
                         Next
 
@@ -725,11 +723,11 @@ Friend Class frmMakeFullSiteIndex
 
         ' have list, generate index per directory, with split up indexes
         For iSpecifiedSite = 1 To iSubfolderCount
-            SafeMakeFolder(sFolder & sStopWordFile(iSpecifiedSite) & "\urls")
-            FileOpen(1, sFolder & sStopWordFile(iSpecifiedSite) & "\index1.txt", OpenMode.Input)
+            SafeMakeFolder(sFolder & sSiteFolderName(iSpecifiedSite) & "\urls")
+            FileOpen(1, sFolder & sSiteFolderName(iSpecifiedSite) & "\index1.txt", OpenMode.Input)
             Dim iPageIDindex, iInputPageID As Integer
             iPageIDindex = 0
-            FileOpen(2, sFolder & sStopWordFile(iSpecifiedSite) & "\urls\index0.txt", OpenMode.Output)
+            FileOpen(2, sFolder & sSiteFolderName(iSpecifiedSite) & "\urls\index0.txt", OpenMode.Output)
             iInputPageID = 0
             Do While EOF(1) = False
                 sIn = LineInput(1)
@@ -740,7 +738,7 @@ Friend Class frmMakeFullSiteIndex
                 If iPageIDindex <> iInputPageID \ 100 Then
                     FileClose(2)
                     iPageIDindex = iInputPageID \ 100
-                    FileOpen(2, sFolder & sStopWordFile(iSpecifiedSite) & "\urls\index" & Format(iPageIDindex, "") & ".txt", OpenMode.Output)
+                    FileOpen(2, sFolder & sSiteFolderName(iSpecifiedSite) & "\urls\index" & Format(iPageIDindex, "") & ".txt", OpenMode.Output)
                 End If
                 PrintLine(2, sIn)
             Loop
@@ -1114,7 +1112,7 @@ Friend Class frmMakeFullSiteIndex
 
     Private Sub MakeIndex1FromIndex(ByRef sFolder As String, ByRef sSiteName As String)
         Static iStoreInitialBanList As Integer
-        Dim sPrevious, sCurrent As String
+        Dim sLine, sLastLine As String
 
         Dim iPageID As Integer
         Dim iPreviousPageID As Integer
@@ -1146,34 +1144,34 @@ Friend Class frmMakeFullSiteIndex
         FileOpen(2, sFolder & "index1.txt", OpenMode.Output)
         FileOpen(3, sFolder & "index1banned.txt", OpenMode.Output)
         Do While EOF(1) = False
-            sPrevious = LineInput(1)
-            iPosition = InStr(sPrevious, vbTab)
-            iPageID = Val(Mid(sPrevious, 1, iPosition - 1))
-            sInputString = Mid(sCurrent, InStr(sCurrent, vbTab) + 8)
-            ' Index.txt can have several lines per page ID. When the ID changes, sCurrent still
+            sLine = LineInput(1)
+            iPosition = InStr(sLine, vbTab)
+            iPageID = Val(Mid(sLine, 1, iPosition - 1))
+            sInputString = Mid(sLastLine, InStr(sLastLine, vbTab) + 8)
+            ' Index.txt can have several lines per page ID. When the ID changes, sLastLine still
             ' holds the last line of the previous page, so each page is written once, using its
             ' last line.
             If iPageID <> iPreviousPageID Then
                 ' next entry detected
                 ' if banned in BanArray (banned or not), if in banned file, then don't print
-                If sCurrent IsNot Nothing Then
+                If sLastLine IsNot Nothing Then
                     If i_FindIfAnyArrayStringsAreSubstringOfGivenString(sInputString, sgBannedArray, 1, igBannedArrayCount) Then
-                        PrintLine(3, sCurrent)
+                        PrintLine(3, sLastLine)
                     Else
-                        PrintLine(2, sCurrent)
+                        PrintLine(2, sLastLine)
                     End If
                 End If
                 iPreviousPageID = iPageID
             End If
-            sCurrent = sPrevious
+            sLastLine = sLine
         Loop
         ' The final page has no following ID change, so it is written after the loop.
-        iPosition = InStr(sPrevious, vbTab)
-        sInputString = Mid(sPrevious, iPosition + 8)
+        iPosition = InStr(sLine, vbTab)
+        sInputString = Mid(sLine, iPosition + 8)
         If i_FindIfAnyArrayStringsAreSubstringOfGivenString(sInputString, sgBannedArray, 1, igBannedArrayCount) Then
-            PrintLine(3, sCurrent)
+            PrintLine(3, sLastLine)
         Else
-            PrintLine(2, sCurrent)
+            PrintLine(2, sLastLine)
         End If
 
         FileClose(3)

@@ -484,7 +484,7 @@ Friend Class frmMySpaceProfileParsing
         ' tested and works 12/2/09 al valid escaped characters are stripped out with this code
         Dim i As Integer
         Dim iEscapeCharPos As Integer
-        Dim sEscapedCharacters As String
+        Dim sUnescapedText As String
 
         ' -1 means outside an escape sequence. Otherwise this is the index of the & that opened
         ' the current one.
@@ -493,7 +493,7 @@ Friend Class frmMySpaceProfileParsing
             Select Case sText.Substring(i, 1)
                 Case "&"
                     ' start of escape chars found
-                    If iEscapeCharPos >= 0 Then sEscapedCharacters = sEscapedCharacters & sText.Substring(iEscapeCharPos, i - iEscapeCharPos)
+                    If iEscapeCharPos >= 0 Then sUnescapedText = sUnescapedText & sText.Substring(iEscapeCharPos, i - iEscapeCharPos)
                     iEscapeCharPos = i
                 Case ";"
                     If iEscapeCharPos >= 0 Then
@@ -501,14 +501,14 @@ Friend Class frmMySpaceProfileParsing
                         iEscapeCharPos = -1
                     Else
                         ' add char that seems to have no escape char
-                        sEscapedCharacters = sEscapedCharacters & sText.Substring(i, 1)
+                        sUnescapedText = sUnescapedText & sText.Substring(i, 1)
                     End If
                 ' Letters and digits inside an open sequence (the "lt" of "&lt;") are held back.
                 ' If a ; closes the sequence they are lost. If it ends another way they are
                 ' restored from iEscapeCharPos.
                 Case "a" To "z", "A" To "Z", "0" To "9"
                     ' add valid chars so long as we are not inside an escape sequence
-                    If iEscapeCharPos = -1 Then sEscapedCharacters = sEscapedCharacters & (sText.Substring(i, 1))
+                    If iEscapeCharPos = -1 Then sUnescapedText = sUnescapedText & (sText.Substring(i, 1))
                 ' A character other than a letter, digit, & or ; ends an open sequence. The text
                 ' kept runs from the & up to, but not including, this character, so "a &lt; b"
                 ' gives "a  b" and "AT&T rocks" gives "AT&Trocks". A sequence still open at the
@@ -516,19 +516,19 @@ Friend Class frmMySpaceProfileParsing
                 Case Else
                     ' any other char ends an escape sequence
                     If iEscapeCharPos >= 0 Then
-                        sEscapedCharacters = sEscapedCharacters & (sText.Substring(iEscapeCharPos, i - iEscapeCharPos))
+                        sUnescapedText = sUnescapedText & (sText.Substring(iEscapeCharPos, i - iEscapeCharPos))
                         iEscapeCharPos = -1
                     Else
-                        sEscapedCharacters = sEscapedCharacters & (sText.Substring(i, 1))
+                        sUnescapedText = sUnescapedText & (sText.Substring(i, 1))
                     End If
             End Select
         Next i
         ' When no character was kept the accumulator was never assigned and is Nothing. Returning
         ' "" lets callers use .Trim and .Length on the result.
-        If sEscapedCharacters Is Nothing Then
+        If sUnescapedText Is Nothing Then
             s_RemoveEscapedCharactersFrom = ""
         Else
-            s_RemoveEscapedCharactersFrom = sEscapedCharacters
+            s_RemoveEscapedCharactersFrom = sUnescapedText
         End If
     End Function
 
@@ -1066,7 +1066,7 @@ Friend Class frmMySpaceProfileParsing
         Dim iSentiment As Integer
         Dim bFound As Boolean
         Dim sNewLine As String
-        Dim sSentiment As String
+        Dim sLine As String
 
         ' back up the source file
         If Not b_MoveFileToBackup(sSourceTabSeparatedFile, sSourceTabSeparatedFile & ".bak") Then
@@ -1089,17 +1089,17 @@ Friend Class frmMySpaceProfileParsing
         ' With this option off, the first line is processed as data.
         If bIgnoreFirstLine Then
             ' drop the first line but output with "Sentiment" column heading
-            sSentiment = objSrcFile.ReadLine
-            If sSentiment IsNot Nothing Then
+            sLine = objSrcFile.ReadLine
+            If sLine IsNot Nothing Then
                 ' if there is a first line
-                sCommentDataElements = Split(sSentiment, vbTab)
+                sCommentDataElements = Split(sLine, vbTab)
                 ' if the sentiment column is beyond the last column add a "Sentiment" entry, otherwise print unchanged
                 If UBound(sCommentDataElements) < iSentimentCol Then
                     ' The heading gains a column only when the sentiment column does not yet
                     ' exist, matching the value appended on data lines.
-                    objTargFile.WriteLine(sSentiment & vbTab & "Sentiment")
+                    objTargFile.WriteLine(sLine & vbTab & "Sentiment")
                 Else
-                    objTargFile.WriteLine(sSentiment)
+                    objTargFile.WriteLine(sLine)
                 End If
             End If
         End If
@@ -1119,9 +1119,9 @@ Friend Class frmMySpaceProfileParsing
         Next
         If (iNegTotal = 0) AndAlso (sNegativeText(0) = "") Then iNegTotal = -1
 
-        sSentiment = objSrcFile.ReadLine
-        Do Until sSentiment Is Nothing
-            sCommentDataElements = Split(sSentiment, vbTab)
+        sLine = objSrcFile.ReadLine
+        Do Until sLine Is Nothing
+            sCommentDataElements = Split(sLine, vbTab)
             iTotal = iTotal + 1
             ' Val turns a non-numeric value into 0, which counts as not yet annotated.
             If UBound(sCommentDataElements) >= iSentimentCol Then
@@ -1174,7 +1174,7 @@ Friend Class frmMySpaceProfileParsing
                 ' new final column. Otherwise the line is rebuilt with the value replacing that
                 ' column in place.
                 If UBound(sCommentDataElements) < iSentimentCol Then
-                    objTargFile.WriteLine(sSentiment & vbTab & iSentiment.ToString)
+                    objTargFile.WriteLine(sLine & vbTab & iSentiment.ToString)
                 Else
                     sNewLine = ""
                     For i = 0 To UBound(sCommentDataElements)
@@ -1189,7 +1189,7 @@ Friend Class frmMySpaceProfileParsing
                 End If
             End If
 
-            sSentiment = objSrcFile.ReadLine
+            sLine = objSrcFile.ReadLine
         Loop
 
         objSrcFile.Close()

@@ -111,13 +111,13 @@ Friend Class frmVectorAnalysis
         End If
 
         EnableAllButtons(0)
-        Dim lCMis As Integer = 0
+        Dim iDoCMI As Integer = 0
         ' -1 is the VB True value; 0 leaves the cluster scores off.
-        If chkCMI.Checked Then lCMis = -1
+        If chkCMI.Checked Then iDoCMI = -1
         LoadAdjustedVocabulary(sVectorSpaceDataFN)
 
         ' ==========================   CALL CORRELATIONS ANALYSIS
-        WordSpectralAnalysis(sVectorSpaceDataFN, sResultsFN, lCMis)
+        WordSpectralAnalysis(sVectorSpaceDataFN, sResultsFN, iDoCMI)
 
         dteEnd = Now
         sResult = "ReportWordWeightsForSet " & sVectorSpaceDataFN & " to " & sResultsFN & ". Started " & Format(dteStart, "") & ", ended " & Format(dteEnd, "")

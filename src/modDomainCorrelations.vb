@@ -315,15 +315,15 @@ Module modDomainCorrelations
         Dim iTempWordID As Integer
         Dim iWordLoop As Integer
         Dim iBannedWordsOnExtendedList As Integer
-        Dim i_tstop_in_extended_list As Integer
+        Dim iWordsInExtendedStopList As Integer
         Dim iBannedDomainsTooOften As Integer
         Dim iTooFewDomains As Integer
         Dim iTooManyDomains As Integer
         Dim iNumberOfStopWords As Integer
         Dim iStopWordLoop As Integer
         Dim sSummaryLine As String
-        Dim i_data As Integer
-        Dim s_data As String
+        Dim iTabPos As Integer
+        Dim sStopWord As String
 
         ' Forcing at least 1 means a word found in every kept domain is always dropped, and such a
         ' word would have an idf of ln(1) = 0 anyway.
@@ -356,23 +356,23 @@ Module modDomainCorrelations
                 iTempWordID = 0
                 iStopWordLoop = iStopWordLoop + 1
                 sTempWord = LineInput(1)
-                i_data = InStr(sTempWord, vbTab)
-                If i_data > 0 Then
-                    s_data = Left(sTempWord, i_data - 1)
+                iTabPos = InStr(sTempWord, vbTab)
+                If iTabPos > 0 Then
+                    sStopWord = Left(sTempWord, iTabPos - 1)
                 Else
-                    s_data = sTempWord
+                    sStopWord = sTempWord
                 End If
                 ' Only the text before the first tab is used. The lookup is a search of a sorted
                 ' array, so sgVocabulary must be sorted.
-                iTempWordID = i_FindStringPositionInSortedArray(s_data, sgVocabulary, 1, igVocabularyTotal)
+                iTempWordID = i_FindStringPositionInSortedArray(sStopWord, sgVocabulary, 1, igVocabularyTotal)
                 If iTempWordID > 0 Then
                     ' Words already stopped are not counted again in the total, but every match is
-                    ' counted in i_tstop_in_extended_list.
+                    ' counted in iWordsInExtendedStopList.
                     If iUseWord(iTempWordID) Then
                         iUseWord(iTempWordID) = False
                         iBannedWordsOnExtendedList = iBannedWordsOnExtendedList + 1
                     End If
-                    i_tstop_in_extended_list = i_tstop_in_extended_list + 1
+                    iWordsInExtendedStopList = iWordsInExtendedStopList + 1
                 End If
             Loop
             FileClose(1)
@@ -381,7 +381,7 @@ Module modDomainCorrelations
         If iTopPercentageToIgnore > 0 Then MsgBox("CheckWordsInVocabularyToSeeWhichOnesToIndex\IgnoreTopWords not coded yet")
         If iBottomPercentageToIgnore > 0 Then MsgBox("CheckWordsInVocabularyToSeeWhichOnesToIndex\IgnoreBottomWords not coded yet")
 
-        sSummaryLine = Format(iBannedWordsOnExtendedList, "###,##0") & " words stopped from vocabulary out of " & Format(igVocabularyTotal, "###,##0") & vbCrLf & Format(iTooFewDomains, "###,##0") & " words were in too few (<" & Format(iMinimumDomainsToUseWord, "") & ") domains " & vbCrLf & Format(iBannedDomainsTooOften, "###,##0") & " words were in too many (>" & Format(iTooManyDomains, "") & ", i.e. out of <" & Str(iMinimumDomainsOutToUseWord) & " from" & Str(iTotalDomainsUsed) & ") domains " & vbCrLf & Format(i_tstop_in_extended_list, "###,##0") & " words were in the extended stoplist (double counting with above categories) out of" & Str(iStopWordLoop) & " stopwords."
+        sSummaryLine = Format(iBannedWordsOnExtendedList, "###,##0") & " words stopped from vocabulary out of " & Format(igVocabularyTotal, "###,##0") & vbCrLf & Format(iTooFewDomains, "###,##0") & " words were in too few (<" & Format(iMinimumDomainsToUseWord, "") & ") domains " & vbCrLf & Format(iBannedDomainsTooOften, "###,##0") & " words were in too many (>" & Format(iTooManyDomains, "") & ", i.e. out of <" & Str(iMinimumDomainsOutToUseWord) & " from" & Str(iTotalDomainsUsed) & ") domains " & vbCrLf & Format(iWordsInExtendedStopList, "###,##0") & " words were in the extended stoplist (double counting with above categories) out of" & Str(iStopWordLoop) & " stopwords."
         LogDomainCorrelations(sSummaryLine)
 
     End Sub
@@ -511,21 +511,21 @@ Module modDomainCorrelations
         Dim iDomainSize As Integer
         Dim iTempDomainSize As Integer
         Dim igWebLogWordFrequency(igVocabularyTotal) As Integer
-        Dim iTempD As Integer
+        Dim iAlreadyLoaded As Integer
 
         For iDomLoop = 1 To igTotalNumberOfDomains
-            ' iTempD records whether the word counts were already loaded, so an excluded domain's
-            ' file is not read twice.
-            iTempD = False
+            ' iAlreadyLoaded records whether the word counts were already loaded, so an excluded
+            ' domain's file is not read twice.
+            iAlreadyLoaded = False
             If iUseDomain(iDomLoop) Then
-                iTempD = True
+                iAlreadyLoaded = True
                 iTempDomainSize = i_LoadDomainWordFrequency(sDataRoot & "\" & sgDomainSiteName(iDomLoop) & "\domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
                 ' Domains smaller than the minimum are dropped here and then handled like any
                 ' other excluded domain below.
                 If iTempDomainSize < iMinimumDomainSize Then iUseDomain(iDomLoop) = False
             End If
             If Not iUseDomain(iDomLoop) Then
-                If Not iTempD Then iTempDomainSize = i_LoadDomainWordFrequency(sDataRoot & "\" & sgDomainSiteName(iDomLoop) & "\domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
+                If Not iAlreadyLoaded Then iTempDomainSize = i_LoadDomainWordFrequency(sDataRoot & "\" & sgDomainSiteName(iDomLoop) & "\domains" & sDomainID & "\domainindex" & Format(igDomainIDInSite(iDomLoop), "") & ".bin", igWebLogWordFrequency)
                 For iWordLoop = 1 To igVocabularyTotal
                     If igWebLogWordFrequency(iWordLoop) > 0 Then
                         ' The domain's contribution is removed so that the adjusted totals
@@ -817,11 +817,11 @@ Module modDomainCorrelations
         Dim iD As Integer
         Dim iD2 As Integer
         Dim iDomLoop As Integer
-        Dim fLoop As Double
+        Dim fOtherGroupsSum As Double
         Dim ifreq() As Double
         Dim fD(,) As Double
         Dim iDomainsInDataset() As Integer
-        Dim i_data As Integer
+        Dim iGroupLoop As Integer
 
         ReDim fD(igAdjDomainNameSublistIDCount, igAdjVocabularyTotal)
         'array to get current domain word frequencies into
@@ -845,24 +845,24 @@ Module modDomainCorrelations
             Next iD2
 
         Next iDomLoop
-        For i_data = 0 To igAdjDomainNameSublistIDCount
-            If iDomainsInDataset(i_data) > 0 Then
+        For iGroupLoop = 0 To igAdjDomainNameSublistIDCount
+            If iDomainsInDataset(iGroupLoop) > 0 Then
                 For iD2 = 1 To igAdjVocabularyTotal
-                    If fD(i_data, iD2) > 0 Then
+                    If fD(iGroupLoop, iD2) > 0 Then
                         ' Dividing by the group size turns the sums into the group centroid of
                         ' unit vectors.
-                        fD(i_data, iD2) = fD(i_data, iD2) / iDomainsInDataset(i_data)
+                        fD(iGroupLoop, iD2) = fD(iGroupLoop, iD2) / iDomainsInDataset(iGroupLoop)
                     End If
                 Next iD2
             End If
-        Next i_data
+        Next iGroupLoop
 
 
         FileOpen(1, sResultsFileName, OpenMode.Output)
         Print(1, "Word" & vbTab & "Freq" & vbTab & "Domains")
-        For i_data = 0 To igAdjDomainNameSublistIDCount
-            Print(1, vbTab & "Gp" & Format(i_data, "") & "(" & Format(iDomainsInDataset(i_data), "") & ")")
-        Next i_data
+        For iGroupLoop = 0 To igAdjDomainNameSublistIDCount
+            Print(1, vbTab & "Gp" & Format(iGroupLoop, "") & "(" & Format(iDomainsInDataset(iGroupLoop), "") & ")")
+        Next iGroupLoop
         PrintLine(1)
         For iD2 = 1 To igAdjVocabularyTotal
             Print(1, sgAdjVocabulary(iD2) & vbTab & Format(igAdjVocabularyCount(iD2), "") & vbTab & Format(igAdjVocabularyDomainFrequency(iD2), ""))
@@ -885,32 +885,32 @@ Module modDomainCorrelations
             FileOpen(2, sResultsFileName & ".CDI.txt", OpenMode.Output)
             Print(1, "Word" & vbTab & "Freq" & vbTab & "Domains")
             Print(2, "Word" & vbTab & "Freq" & vbTab & "Domains")
-            For i_data = 0 To igAdjDomainNameSublistIDCount
-                Print(1, vbTab & "Gp" & Format(i_data, "") & "(" & Format(iDomainsInDataset(i_data), "") & ")")
-                Print(2, vbTab & "Gp" & Format(i_data, "") & "(" & Format(iDomainsInDataset(i_data), "") & ")")
-            Next i_data
+            For iGroupLoop = 0 To igAdjDomainNameSublistIDCount
+                Print(1, vbTab & "Gp" & Format(iGroupLoop, "") & "(" & Format(iDomainsInDataset(iGroupLoop), "") & ")")
+                Print(2, vbTab & "Gp" & Format(iGroupLoop, "") & "(" & Format(iDomainsInDataset(iGroupLoop), "") & ")")
+            Next iGroupLoop
             PrintLine(1)
             PrintLine(2)
             For iD2 = 1 To igAdjVocabularyTotal
                 Print(1, sgAdjVocabulary(iD2) & vbTab & Format(igAdjVocabularyCount(iD2), "") & vbTab & Format(igAdjVocabularyDomainFrequency(iD2), ""))
                 Print(2, sgAdjVocabulary(iD2) & vbTab & Format(igAdjVocabularyCount(iD2), "") & vbTab & Format(igAdjVocabularyDomainFrequency(iD2), ""))
-                For i_data = 0 To igAdjDomainNameSublistIDCount
-                    fLoop = 0
+                For iGroupLoop = 0 To igAdjDomainNameSublistIDCount
+                    fOtherGroupsSum = 0
                     For iD = 0 To igAdjDomainNameSublistIDCount
-                        If iD <> i_data Then fLoop = fLoop + fD(iD, iD2)
+                        If iD <> iGroupLoop Then fOtherGroupsSum = fOtherGroupsSum + fD(iD, iD2)
                     Next iD
                     ' The in-group centroid value is divided by the group size again. From that is
                     ' subtracted the sum of the other groups' centroid values divided by the
                     ' number of domains outside the group.
-                    If iDomainsInDataset(i_data) > 0 Then fCMI(i_data) = fD(i_data, iD2) / iDomainsInDataset(i_data) - fLoop / (igAdjTotalNumberOfDomains - iDomainsInDataset(i_data))
-                    Print(1, vbTab & Format(fCMI(i_data), "0.000000000"))
+                    If iDomainsInDataset(iGroupLoop) > 0 Then fCMI(iGroupLoop) = fD(iGroupLoop, iD2) / iDomainsInDataset(iGroupLoop) - fOtherGroupsSum / (igAdjTotalNumberOfDomains - iDomainsInDataset(iGroupLoop))
+                    Print(1, vbTab & Format(fCMI(iGroupLoop), "0.000000000"))
                     ' Scaling by (domains with the word - 1) makes words found in a single domain
                     ' contribute 0.
-                    fCDI(i_data) = fCMI(i_data) * (igAdjVocabularyDomainFrequency(iD2) - 1)
-                    Print(2, vbTab & Format(fCDI(i_data), "0.000000000"))
+                    fCDI(iGroupLoop) = fCMI(iGroupLoop) * (igAdjVocabularyDomainFrequency(iD2) - 1)
+                    Print(2, vbTab & Format(fCDI(iGroupLoop), "0.000000000"))
                     ' Per group, this adds up the absolute CDI over all words.
-                    fCDF(i_data) = fCDF(i_data) + Math.Abs(fCDI(i_data))
-                Next i_data
+                    fCDF(iGroupLoop) = fCDF(iGroupLoop) + Math.Abs(fCDI(iGroupLoop))
+                Next iGroupLoop
                 PrintLine(1)
                 PrintLine(2)
             Next iD2
@@ -918,13 +918,13 @@ Module modDomainCorrelations
             FileClose(1)
 
             FileOpen(1, sResultsFileName & ".CDF.txt", OpenMode.Output)
-            For i_data = 0 To igAdjDomainNameSublistIDCount
-                Print(1, vbTab & "Gp" & Format(i_data, "") & "(" & Format(iDomainsInDataset(i_data), "") & ")")
-            Next i_data
+            For iGroupLoop = 0 To igAdjDomainNameSublistIDCount
+                Print(1, vbTab & "Gp" & Format(iGroupLoop, "") & "(" & Format(iDomainsInDataset(iGroupLoop), "") & ")")
+            Next iGroupLoop
             PrintLine(1)
-            For i_data = 0 To igAdjDomainNameSublistIDCount
-                Print(1, vbTab & Format(fCDF(i_data), "0.000000000"))
-            Next i_data
+            For iGroupLoop = 0 To igAdjDomainNameSublistIDCount
+                Print(1, vbTab & Format(fCDF(iGroupLoop), "0.000000000"))
+            Next iGroupLoop
             PrintLine(1)
             FileClose(1)
         End If
@@ -934,7 +934,7 @@ Module modDomainCorrelations
 
     Public Function i_LoadDomainSublists(ByRef sDomainSublistFileName As String) As Integer
 
-        Dim i_tempvar As Integer
+        Dim iDomLoop As Integer
         Dim iTab As Integer
         Dim iTempID As Integer
         Dim sDomain As String
@@ -956,19 +956,19 @@ Module modDomainCorrelations
                     ' A line without a tab puts the domain in group 1.
                     iTempID = 1
                 End If
-                For i_tempvar = 1 To igAdjTotalNumberOfDomains
-                    If sDomain = sgAdjDomainNameList(i_tempvar) Then
-                        igAdjDomainNameSublistID(i_tempvar) = iTempID
+                For iDomLoop = 1 To igAdjTotalNumberOfDomains
+                    If sDomain = sgAdjDomainNameList(iDomLoop) Then
+                        igAdjDomainNameSublistID(iDomLoop) = iTempID
                         ' The count is the highest group ID seen, not the number of distinct
                         ' groups; arrays are sized 0 to this value.
                         If iTempID > igAdjDomainNameSublistIDCount Then igAdjDomainNameSublistIDCount = iTempID
                         ' Exit For leaves the marker at -1, which the check below uses to mean the
                         ' name was found.
-                        i_tempvar = -1
+                        iDomLoop = -1
                         Exit For
                     End If
-                Next i_tempvar
-                If i_tempvar <> -1 Then
+                Next iDomLoop
+                If iDomLoop <> -1 Then
                     If iNotInListFormnamecount = 0 Then
                         iResponse = MsgBox(" Subset domain not found:" & sDomain & " from " & sDomainSublistFileName & ". It may be an excluded domain. Do you wish to quit??", MsgBoxStyle.YesNoCancel)
                         ' Yes returns 0, the default value, so the caller aborts; the normal path

@@ -83,7 +83,7 @@ Module modFriendCrawling
     Dim sTempLine As String 'For making friends data file
     Dim sTempString As String 'General utility string
     Dim sGender, sError As String
-    Dim bPublicProfile As String
+    Dim sPrivacy As String
     Dim iStartpos, iEndPos As Integer
 
     ' -1 marks a value not found and is written to the data file as is.
@@ -118,9 +118,9 @@ Module modFriendCrawling
     'first because this text appears on several other pages by MySpace 
     'standards, including TOM-space (music on MySpace) pages.
     If InStr(sHTML, "This profile is set to private") > 0 Then
-      bPublicProfile = "Private"
+      sPrivacy = "Private"
     Else
-      bPublicProfile = "Public"
+      sPrivacy = "Public"
     End If
 
 
@@ -215,13 +215,13 @@ Module modFriendCrawling
     'sType: music or MySpace social network
     'sPrivact: whether profile faces public or private
     sTempLine = Format(iFriends) & vbTab & Format(iAge) & vbTab & sSiteType & vbTab & sGender & vbTab & _
-     bPublicProfile & vbTab & sEthnicity & vbTab & sCountry & vbTab & sHometown & vbTab & sMaritalStatus & vbTab & _
+     sPrivacy & vbTab & sEthnicity & vbTab & sCountry & vbTab & sHometown & vbTab & sMaritalStatus & vbTab & _
      sReligion & vbTab & sChildren & vbTab & sOrientation & vbTab & sHereFor & vbTab & sBodyType & vbTab & sOccupation & vbTab & sLastLogin & vbTab & Format(iNumberOfComments) & vbTab & sError & vbTab & sURL
     swFriendFile.WriteLine(sTempLine)
 
   End Sub
 
-  Public Function i_ExtractCommentsFromMySpaceProfilePage(ByRef sMySpaceProfileHTML As String, ByRef sURL As String, ByRef srCommentList As System.IO.StreamWriter) As Integer
+  Public Function i_ExtractCommentsFromMySpaceProfilePage(ByRef sMySpaceProfileHTML As String, ByRef sURL As String, ByRef swCommentList As System.IO.StreamWriter) As Integer
     Dim iCharPos As Integer
     Dim sComment As String
     Dim sCommenterName As String
@@ -263,7 +263,7 @@ Module modFriendCrawling
        sComment <> sLastComment Then
         'Got a comment
         'Print User file
-        srCommentList.WriteLine(sURL & vbTab & sCommenterURL & vbTab & sCommenterName & vbTab & sCommentDate & vbTab & sComment)
+        swCommentList.WriteLine(sURL & vbTab & sCommenterURL & vbTab & sCommenterName & vbTab & sCommentDate & vbTab & sComment)
       End If
 
       sLastComment = sComment

@@ -111,7 +111,7 @@ Public Sub CountWordsAZorStd(ByRef sHTML As String, ByRef iType As Integer)
     Dim bWithinScript As Boolean
     Dim iPosEndTag As Integer
     Dim bTag As Boolean
-    Dim bFirstCharIsSpace As Boolean
+    Dim bClosingTag As Boolean
     Dim sWord As String
     Dim iPosStartWord As Integer
     
@@ -136,7 +136,7 @@ Public Sub CountWordsAZorStd(ByRef sHTML As String, ByRef iType As Integer)
         Case ">" 'i've found a new closing tag
             If iPosEndTag > 0 And bTag = True And bWithinAnchor = False Then
                 ' True for closing tags such as "</title>".
-                bFirstCharIsSpace = Mid(sHTML, iPosEndTag, 1) = "/" 'true if tag is </something>
+                bClosingTag = Mid(sHTML, iPosEndTag, 1) = "/" 'true if tag is </something>
 
                 'get tag name
                 sLCaseTag = LCase(Mid(sHTML, iPosEndTag, i - iPosEndTag))
@@ -144,7 +144,7 @@ Public Sub CountWordsAZorStd(ByRef sHTML As String, ByRef iType As Integer)
                 
                 Select Case sTag
                 Case "title"
-                    If bFirstCharIsSpace = True Then
+                    If bClosingTag = True Then
                         bWithinTitle = False
                     Else
                         bWithinTitle = True
@@ -154,13 +154,13 @@ Public Sub CountWordsAZorStd(ByRef sHTML As String, ByRef iType As Integer)
                 Case "body"
                     bWithinBody = True
                 Case "style"
-                    If bFirstCharIsSpace = True Then
+                    If bClosingTag = True Then
                         bWithinStyle = False
                     Else
                         bWithinStyle = True
                     End If
                 Case "script"
-                    If bFirstCharIsSpace = True Then
+                    If bClosingTag = True Then
                         bWithinScript = False
                     Else
                         bWithinScript = True
