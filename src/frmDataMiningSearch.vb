@@ -235,7 +235,7 @@ Friend Class frmDataMiningSearch
         ' Selection codes passed to MakeWordFrequencyList: 0 = all pages, 1 = ID range, 2 = pages
         ' listed in a file.
         If optAll.Checked = True Then
-            lSiteSelectionCriteria = 0
+            lSiteSelectionCriteria = CHECK_ALL_PAGES
         End If
         If optCheckPagesInFile.Checked = True Then
             ofdOpenFile.Title = "Select a file listing URLs or IDs, one per line"
@@ -245,7 +245,7 @@ Friend Class frmDataMiningSearch
                 Exit Sub
             Else
                 sFileName = ofdOpenFile.FileName
-                lSiteSelectionCriteria = 2
+                lSiteSelectionCriteria = CHECK_PAGE_URL_LIST
             End If
 
         End If
@@ -259,7 +259,7 @@ Friend Class frmDataMiningSearch
                 MsgBox("Start ID must be >=0, and <= end ID")
                 Exit Sub
             End If
-            lSiteSelectionCriteria = 1
+            lSiteSelectionCriteria = CHECK_PAGE_ID_RANGE
         End If
         sSearchTerm = Join(txtWordsToFind.Lines, " ")
         StripLeadingAndTrailingWhitespace(sSearchTerm)

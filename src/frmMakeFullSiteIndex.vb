@@ -603,7 +603,7 @@ Friend Class frmMakeFullSiteIndex
             ' meta inverted index adds this offset to every local page ID so that pages from
             ' different sites never share an ID. For example, site 3, page 17 becomes 6,000,017.
             ' Each site must therefore stay below 2,000,000 pages.
-            PrintLine(1, sSiteFolderName(i) & vbTab & Format(i * 2000000))
+            PrintLine(1, sSiteFolderName(i) & vbTab & Format(i * SITE_PAGE_ID_OFFSET))
         Next
         FileClose(1)
 
@@ -629,7 +629,7 @@ Friend Class frmMakeFullSiteIndex
             For i = 1 To iSubfolderCount
                 ' This is the same per-site offset as written to site list.txt. The two must stay
                 ' in step, or the global page IDs will not map back to the right site.
-                iWordCounter = i * 2000000
+                iWordCounter = i * SITE_PAGE_ID_OFFSET
                 FileName = sFolder & sSiteFolderName(i) & "\index\invertedindex" & Format(iBatch) & ".bin"
                 If File.Exists(FileName) = True Then
                     FileOpen(1, sFolder & sSiteFolderName(i) & "\index\invertedindex" & Format(iBatch) & ".bin", OpenMode.Binary, OpenAccess.Read)
@@ -763,10 +763,10 @@ Friend Class frmMakeFullSiteIndex
 
             sIn = LineInput(1)
             iPageID = Val(sIn)
-            If i_LoadPage(iPageID, 1) = -1 Then sgTempWebPage = ""
+            If i_LoadPage(iPageID, SAVE_FILE) = -1 Then sgTempWebPage = ""
             igWordIDListTotal = 0
             If sgTempWebPage <> "" Then
-                CountWordsAZorStd(sgTempWebPage, 1)
+                CountWordsAZorStd(sgTempWebPage, CREATE_DICTIONARY_AZ)
             End If
         Loop
         FileClose(1)
@@ -817,11 +817,11 @@ Friend Class frmMakeFullSiteIndex
 
 
             ' load the next page
-            If i_LoadPage(iPageID, 1) = -1 Then sgTempWebPage = ""
+            If i_LoadPage(iPageID, SAVE_FILE) = -1 Then sgTempWebPage = ""
             igWordIDListTotal = 0
             If sgTempWebPage <> "" Then
                 ' index - this now can include keywords as well!
-                CountWordsAZorStd(sgTempWebPage, 3)
+                CountWordsAZorStd(sgTempWebPage, INDEX_PAGE_Std)
             End If
             ' save the word index with the page id that it was made for
             PrintIndexedPage(iPageID, 10)

@@ -436,7 +436,7 @@ Partial Friend Class frmSearchEngine
 				' This moves the start back by one page so that Next (+10) resumes just after the
 				' last tested match. For example, starting at 1 and testing 25 matches to show 10
 				' gives 16, and Next then starts at 26.
-				igCurrentResultsStartPage = iStartPage + iCount - 10
+				igCurrentResultsStartPage = iStartPage + iCount - RESULTS_PER_PAGE
 				Me.Text = Str(iPagCount) & " matched URLs out of" & Str(iCount) & " tested [total:" & Str(igMatchingPageListEnd) & "]."
 				If igLastDomainShown > 0 Then
 					Me.Text = Me.Text & Str(igLastDomainShown) & " domains matched"

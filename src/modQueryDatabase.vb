@@ -285,8 +285,7 @@ Module modQueryDatabase
         sSiteName = sgSiteName(iSiteID)
         iPageID = iPageID - igSiteOffset(iSiteID)
 
-        ' The literal 100 must equal SAVE_PAGE_SIZE, or the wrong word index file is opened.
-        FileOpen(iFileNumber, sgRootSitesPath & sSiteName & "\index\wordindex" & Format(iPageID \ 100, "") & ".bin", OpenMode.Binary, OpenAccess.Read)
+        FileOpen(iFileNumber, sgRootSitesPath & sSiteName & "\index\wordindex" & Format(iPageID \ SAVE_PAGE_SIZE, "") & ".bin", OpenMode.Binary, OpenAccess.Read)
         Do Until EOF(iFileNumber)
 
             'Read in page and check is current page to test for
