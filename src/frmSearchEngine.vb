@@ -104,8 +104,7 @@ Partial Friend Class frmSearchEngine
 			FileClose(1)
 			
 			For iCount = 1 To igMatchingPageListEnd
-				Dim sIndexedWordPhrase As String = s_GetPhraseFromPageContainingWord(igMatchingPageList(iCount), iWordId)
-				If InStr(sIndexedWordPhrase, "INDEXING ERROR") > 0 Then
+				If InStr(s_GetPhraseFromPageContainingWord(igMatchingPageList(iCount), iWordId), "INDEXING ERROR") > 0 Then
 					MsgBox("INDEXING ERROR AT WORD <" & sPhrase & ">" & vbNewLine & s_GetURLOfPage(igMatchingPageList(iCount)) & vbNewLine & s_GetFilePathOfPage(igMatchingPageList(iCount)) & vbNewLine & "At page" & Str(iCount))
 					Me.Cursor = System.Windows.Forms.Cursors.Default
 					Me.Text = "INDEXING ERROR AT WORD" & Str(iWordId) & " <" & sPhrase & ">"

@@ -102,8 +102,7 @@ Friend Class frmVectorAnalysis
         sVectorSpaceDataFN = sgProjectDirectory & "System Files\domain" & frmDomainOperations.DefInstance.txtDomainID.Text & frmDomainOperations.DefInstance.txtCorrelationID.Text
         sFileList = txtSubsetOfDomains.Text
 
-        Dim sDNFN As String = sVectorSpaceDataFN & "\Domain list.txt"
-        LoadAdjustedDomainData(sDNFN)
+        LoadAdjustedDomainData(sVectorSpaceDataFN & "\Domain list.txt")
 
         If i_LoadDomainSublists(sFileList) = 0 Then
             Me.Cursor = System.Windows.Forms.Cursors.Default

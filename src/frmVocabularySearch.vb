@@ -51,7 +51,6 @@ Friend Class frmVocabularySearch
         ' Searches whole vocabulary for some specified text
         Dim sInputLine As String
         Dim sSearchText As String
-        Dim iFileHandles() As Integer
 
 
         If txtSearchText.Text = "" Then
@@ -101,12 +100,8 @@ Friend Class frmVocabularySearch
             Loop
 
 
-            ReDim iFileHandles(0)
-            iFileHandles(0) = 2
-            FileClose((iFileHandles))
-            ReDim iFileHandles(0)
-            iFileHandles(0) = 1
-            FileClose((iFileHandles))
+            FileClose(2)
+            FileClose(1)
             Beep()
 
             Me.Cursor = Windows.Forms.Cursors.Default

@@ -442,7 +442,6 @@ Public Sub SaveVocabulary(ByRef sFileName As String, Optional ByRef iMinimum As 
     Dim iWordNum As Integer = 0
     Dim iWordLenNum As Integer
     Dim objWriter As New System.IO.StreamWriter(sFileName, False)
-    Dim igTotal As Integer
 
 
     ' With iMinimum 3, a word counted twice is left out. Zero or less writes every word.
@@ -463,8 +462,7 @@ Public Sub SaveVocabulary(ByRef sFileName As String, Optional ByRef iMinimum As 
         For iWordLenNum = 0 To 25
             
             'for each word
-            igTotal = igDicWordTotalAZ(iWordLenNum)
-            For iWordNum = 1 To igTotal
+            For iWordNum = 1 To igDicWordTotalAZ(iWordLenNum)
                 objWriter.WriteLine(sgVocabularyAZ(iWordLenNum, iWordNum) & vbTab & Format(igDicWordCountAZ(iWordLenNum, iWordNum)))
             Next
         Next
