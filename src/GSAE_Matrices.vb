@@ -412,12 +412,12 @@ Module GSAE_Matrices
 
         ' d is half the difference of the last two diagonal entries. It feeds the shift formula mu
         ' = t_nn - b^2 / (d + sign(d) sqrt(d^2 + b^2)), where b = T(n, n-1).
-        Dim dsqrt As Double = (T(n - 1, n - 1) - T(n, n)) / 2
-        Dim gshift As Double
+        Dim fHalfDiagonalDifference As Double = (T(n - 1, n - 1) - T(n, n)) / 2
+        Dim fWilkinsonShift As Double
         Dim rSinTheta As Double
         Dim rCosTheta As Double
-        Dim cShift As Double
-        Dim stemp As Double
+        Dim fGivensA As Double
+        Dim fGivensB As Double
         Dim rTemp1 As Double
         Dim rTemp2 As Double
         Dim rTemp3 As Double
@@ -426,20 +426,20 @@ Module GSAE_Matrices
 
         ' The square root is added with the sign of d, so the denominator is a sum of like-signed
         ' terms and does not suffer cancellation.
-        If dsqrt >= 0 Then
-            gshift = T(n, n) - (T(n, n - 1) ^ 2) / (dsqrt + Math.Sqrt((dsqrt ^ 2) + T(n, n - 1) ^ 2))
+        If fHalfDiagonalDifference >= 0 Then
+            fWilkinsonShift = T(n, n) - (T(n, n - 1) ^ 2) / (fHalfDiagonalDifference + Math.Sqrt((fHalfDiagonalDifference ^ 2) + T(n, n - 1) ^ 2))
         Else
-            gshift = T(n, n) - (T(n, n - 1) ^ 2) / (dsqrt - Math.Sqrt((dsqrt ^ 2) + T(n, n - 1) ^ 2))
+            fWilkinsonShift = T(n, n) - (T(n, n - 1) ^ 2) / (fHalfDiagonalDifference - Math.Sqrt((fHalfDiagonalDifference ^ 2) + T(n, n - 1) ^ 2))
         End If
 
         ' The first rotation is chosen from the shifted first column (T(1,1) - mu, T(2,1)). Every
         ' later rotation only chases the resulting off-band entry down the matrix.
-        cShift = T(1, 1) - gshift
-        stemp = T(2, 1)
+        fGivensA = T(1, 1) - fWilkinsonShift
+        fGivensB = T(2, 1)
 
         For k = 1 To n - 1
 
-            Givens(cShift, stemp, rCosTheta, rSinTheta)
+            Givens(fGivensA, fGivensB, rCosTheta, rSinTheta)
 
             ' Q <- Q G_k
             For c = 1 To n
@@ -470,8 +470,8 @@ Module GSAE_Matrices
             ' the pair (T(k+1,k), T(k+2,k)). The last rotation has no successor, and k + 2 would
             ' exceed n.
             If k < n - 1 Then
-                cShift = T(k + 1, k)
-                stemp = T(k + 2, k)
+                fGivensA = T(k + 1, k)
+                fGivensB = T(k + 2, k)
             End If
 
         Next k
@@ -480,32 +480,32 @@ Module GSAE_Matrices
 
     Private Sub ImplicitSymmetricQRStepWithWilkinsonShift_old(ByRef T(,) As Double, ByRef Q(,) As Double, ByVal n As Integer)
 
-        Dim dsqrt As Double = (T(n - 1, n - 1) - T(n, n)) / 2
-        Dim gshift As Double
+        Dim fHalfDiagonalDifference As Double = (T(n - 1, n - 1) - T(n, n)) / 2
+        Dim fWilkinsonShift As Double
         Dim rSinTheta As Double
         Dim rCosTheta As Double
         Dim k As Integer
         Dim r As Integer, c As Integer
-        Dim cShift As Double
-        Dim stemp As Double
+        Dim fGivensA As Double
+        Dim fGivensB As Double
         Dim rTemp1 As Double
         Dim rTemp2 As Double
         Dim rTemp3 As Double
         Dim Temp2(,) As Double
         Dim G(,) As Double
 
-        If dsqrt >= 0 Then
-            gshift = T(n, n) - (T(n, n - 1) ^ 2) / (dsqrt + Math.Sqrt((dsqrt ^ 2) + T(n, n - 1) ^ 2))
+        If fHalfDiagonalDifference >= 0 Then
+            fWilkinsonShift = T(n, n) - (T(n, n - 1) ^ 2) / (fHalfDiagonalDifference + Math.Sqrt((fHalfDiagonalDifference ^ 2) + T(n, n - 1) ^ 2))
         Else
-            gshift = T(n, n) - (T(n, n - 1) ^ 2) / (dsqrt - Math.Sqrt((dsqrt ^ 2) + T(n, n - 1) ^ 2))
+            fWilkinsonShift = T(n, n) - (T(n, n - 1) ^ 2) / (fHalfDiagonalDifference - Math.Sqrt((fHalfDiagonalDifference ^ 2) + T(n, n - 1) ^ 2))
         End If
 
-        cShift = T(1, 1) - gshift
-        stemp = T(2, 1)
+        fGivensA = T(1, 1) - fWilkinsonShift
+        fGivensB = T(2, 1)
 
         For k = 1 To n - 1
 
-            Givens(cShift, stemp, rCosTheta, rSinTheta)
+            Givens(fGivensA, fGivensB, rCosTheta, rSinTheta)
 
             If False Then
 
@@ -556,8 +556,8 @@ Module GSAE_Matrices
             End If
 
             If k < n - 1 Then
-                cShift = T(k + 1, k)
-                stemp = T(k + 2, k)
+                fGivensA = T(k + 1, k)
+                fGivensB = T(k + 2, k)
             End If
 
         Next k
@@ -1287,14 +1287,14 @@ Module GSAE_Matrices
 
     Public Sub ExtractMostPositiveEigenvector(ByRef fMatrix(,) As Double, ByVal iDim As Integer, ByVal fTollerance As Double, ByVal iMaxIterations As Integer, ByRef fEigenvector() As Double, ByRef fEigenvalue As Double)
 
-        Dim fNewMatrix(,) As Double = New Double(iDim, iDim) {}
+        Dim fEigenvectorMatrix(,) As Double = New Double(iDim, iDim) {}
         Dim fEigenvalues() As Double = New Double(iDim) {}
         Dim r As Integer
         Dim iMostPositive As Integer
 
         ' The full QR decomposition is used here instead of the power method. This picks the
         ' largest signed eigenvalue, not the largest in magnitude.
-        QREigenvaluesAlgorithm(fMatrix, iDim, fTollerance, fEigenvalues, fNewMatrix)
+        QREigenvaluesAlgorithm(fMatrix, iDim, fTollerance, fEigenvalues, fEigenvectorMatrix)
 
         ' find largest (most positive) eigenvalue
         iMostPositive = 1
@@ -1307,7 +1307,7 @@ Module GSAE_Matrices
         For r = 1 To iDim
             ' fEigenvector must already hold iDim + 1 entries; it is not reallocated here. Its
             ' sign is whatever the rotations produced.
-            fEigenvector(r) = fNewMatrix(r, iMostPositive)
+            fEigenvector(r) = fEigenvectorMatrix(r, iMostPositive)
         Next r
 
         ' return value

@@ -863,9 +863,9 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
     Public Sub SaveMatrixAsPajekFile(ByRef sFileName As String, ByRef iMatrix(,) As Integer, ByRef sNodeLabels() As String, ByVal iNodeCount As Integer, ByRef bCondense As Boolean)
         Dim iNodeI As Integer
         Dim iNodeJ As Integer
-        ' bConnected first flags nodes on a non-zero cell, then holds each kept node's new number.
+        ' iNewNodeNumber first flags nodes on a non-zero cell, then holds each kept node's new number.
         ' Example: nodes 1 to 4 with only node 2 isolated map to 1, 0, 2, 3.
-        Dim bConnected(iNodeCount) As Integer
+        Dim iNewNodeNumber(iNodeCount) As Integer
         Dim iConnectedNodes As Integer
         Dim iDotCount As Integer
         Dim swOutfile As System.IO.StreamWriter
@@ -875,24 +875,24 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
             For iNodeI = 1 To iNodeCount
                 For iNodeJ = 1 To iNodeCount
                     If iMatrix(iNodeI, iNodeJ) <> 0 Then
-                        bConnected(iNodeI) = 1
-                        bConnected(iNodeJ) = 1
+                        iNewNodeNumber(iNodeI) = 1
+                        iNewNodeNumber(iNodeJ) = 1
                     End If
                 Next iNodeJ
             Next iNodeI
 
             iConnectedNodes = 0
             For iNodeI = 1 To iNodeCount
-                If bConnected(iNodeI) <> 0 Then
+                If iNewNodeNumber(iNodeI) <> 0 Then
                     iConnectedNodes = iConnectedNodes + 1
-                    bConnected(iNodeI) = iConnectedNodes
+                    iNewNodeNumber(iNodeI) = iConnectedNodes
                     iDotCount = iDotCount + 1
                 End If
             Next iNodeI
 
         Else
             For iNodeI = 1 To iNodeCount
-                bConnected(iNodeI) = iNodeI
+                iNewNodeNumber(iNodeI) = iNodeI
             Next iNodeI
 
             iDotCount = iNodeCount
@@ -913,19 +913,19 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
         End If
         swOutfile.WriteLine("*Vertices" & Str(iDotCount))
         For iNodeI = 1 To iNodeCount
-            If bConnected(iNodeI) > 0 Then swOutfile.WriteLine(Str(bConnected(iNodeI)) & " """ & sNodeLabels(iNodeI) & """")
+            If iNewNodeNumber(iNodeI) > 0 Then swOutfile.WriteLine(Str(iNewNodeNumber(iNodeI)) & " """ & sNodeLabels(iNodeI) & """")
         Next iNodeI
 
         If bCondense = True Then
             swOutfile.WriteLine("*Arcs")
             For iNodeI = 1 To iNodeCount
-                If bConnected(iNodeI) > 0 Then
+                If iNewNodeNumber(iNodeI) > 0 Then
                     For iNodeJ = 1 To iNodeCount
-                        If bConnected(iNodeJ) > 0 Then
+                        If iNewNodeNumber(iNodeJ) > 0 Then
                             ' Str gives each number a leading space, so the line reads " 1 2 5".
                             ' LoadPajekFile parses this with its empty-first-field branch. Only
                             ' positive values are written.
-                            If iMatrix(iNodeI, iNodeJ) > 0 Then swOutfile.WriteLine(Str(bConnected(iNodeI)) & Str(bConnected(iNodeJ)) & Str(iMatrix(iNodeI, iNodeJ)))
+                            If iMatrix(iNodeI, iNodeJ) > 0 Then swOutfile.WriteLine(Str(iNewNodeNumber(iNodeI)) & Str(iNewNodeNumber(iNodeJ)) & Str(iMatrix(iNodeI, iNodeJ)))
                         End If
                     Next iNodeJ
                 End If
@@ -933,10 +933,10 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
         Else
             swOutfile.WriteLine("*Matrix")
             For iNodeI = 1 To iNodeCount
-                If bConnected(iNodeI) > 0 Then
+                If iNewNodeNumber(iNodeI) > 0 Then
                     bFirst = False
                     For iNodeJ = 1 To iNodeCount
-                        If bConnected(iNodeJ) > 0 Then
+                        If iNewNodeNumber(iNodeJ) > 0 Then
                             ' bFirst becomes True after the first value of a row, so values are
                             ' separated by tabs with no tab in front.
                             If bFirst Then
@@ -1035,7 +1035,7 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
     ByRef iLinkListCount As Integer, ByRef sNodeLabels() As String, ByRef iNodeCount As Integer, ByRef sNetworkName As String)
         Dim sBufferString As String
         Dim swPajekFile As System.IO.StreamReader
-        Dim iColonPositionNow As Integer
+        Dim iFirstSpacePosition As Integer
         Dim iSpacePosition As Integer
         Dim sThisLabel As String
         Dim iFirstValueIndex As Integer
@@ -1067,10 +1067,10 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
                     ' The search starts at character 2 so a leading space, as written by Str, is
                     ' passed over. Example: ' 12 "abc"' has its space at 4 and loses its closing
                     ' quote below. That gives node Val(" 12") = 12 and label Mid from 6 = abc.
-                    iColonPositionNow = InStr(2, sBufferString, " ")
-                    If iColonPositionNow > 0 Then
+                    iFirstSpacePosition = InStr(2, sBufferString, " ")
+                    If iFirstSpacePosition > 0 Then
                         sBufferString = Left(sBufferString, Len(sBufferString) - 1)
-                        sNodeLabels(Val(Left(sBufferString, iColonPositionNow - 1))) = Mid(sBufferString, iColonPositionNow + 2)
+                        sNodeLabels(Val(Left(sBufferString, iFirstSpacePosition - 1))) = Mid(sBufferString, iFirstSpacePosition + 2)
                     End If
                 End If
                 sBufferString = swPajekFile.ReadLine()
@@ -1272,7 +1272,7 @@ EndOfFile:
     ByVal iK As Integer, ByRef sOutputFile As String)
         Dim iCommunitySize As Integer
         Dim iNodeIndex As Integer
-        Dim iBFSQueueCount As Integer
+        Dim iMemberIndex As Integer
         Dim iCommunityList() As Integer
         Dim iCommunityCount As Integer
         Dim swOutfile As System.IO.StreamWriter
@@ -1284,9 +1284,9 @@ EndOfFile:
         For iNodeIndex = 1 To iNodeCount
             Call IdentifyCommunityFromSeed(iNodeIndex, iArrowSource, iArrowTarget, iArrowCount, iNodeLinksStart, iNodeLinksEnd, iNodeCount, iK, iCommunityList, iCommunitySize)
             If iCommunitySize > 1 Then
-                For iBFSQueueCount = 1 To iCommunitySize
-                    swOutfile.Write(Str(iCommunityList(iBFSQueueCount)))
-                Next iBFSQueueCount
+                For iMemberIndex = 1 To iCommunitySize
+                    swOutfile.Write(Str(iCommunityList(iMemberIndex)))
+                Next iMemberIndex
                 swOutfile.WriteLine()
             End If
             iCommunityCount += 1
@@ -1549,10 +1549,10 @@ EndOfFile:
         Dim iFrom As Integer
         Dim iInstanceCounter As Integer
         Dim iNodeIDCounter As Integer
-        Dim iToNodeID As Integer
+        Dim iTargetLine As Integer
         Dim sFromNodeBuffer As String
         Dim sToNodeBuffer As String
-        Dim iTestValue As Integer
+        Dim iTo As Integer
 
         ReDim sLinkLines(40000)
         ' Open link structure file
@@ -1591,28 +1591,28 @@ EndOfFile:
                             PrintLine(3, Format(iInstanceCounter, "") & vbTab & sFromNodeBuffer)
                         End If
                         'Process all the link entries associated with this from node; each target line contains one link entry
-                        For iToNodeID = 1 To iLinkLineCount - 1
-                            iTestValue = 0
+                        For iTargetLine = 1 To iLinkLineCount - 1
+                            iTo = 0
                             ' The leading tab is dropped from the target label.
-                            sToNodeBuffer = Mid(sLinkLines(iToNodeID), 2)
+                            sToNodeBuffer = Mid(sLinkLines(iTargetLine), 2)
                             'find if this is a new ID or already has a key
                             For iNodeIDCounter = 1 To iInstanceCounter
                                 'find the numerical equivalent of this to node
                                 If sToNodeBuffer = sFromNodeIDs(iNodeIDCounter) Then
-                                    iTestValue = iNodeIDCounter
+                                    iTo = iNodeIDCounter
                                     Exit For
                                 End If
                             Next iNodeIDCounter
-                            If iTestValue = 0 Then
+                            If iTo = 0 Then
                                 'create a new node key for this node
                                 iInstanceCounter = iInstanceCounter + 1
-                                iTestValue = iInstanceCounter
-                                sFromNodeIDs(iTestValue) = sToNodeBuffer
+                                iTo = iInstanceCounter
+                                sFromNodeIDs(iTo) = sToNodeBuffer
                                 PrintLine(3, Format(iInstanceCounter, "") & vbTab & sToNodeBuffer)
                             End If
                             'save a link in the numerical file
-                            PrintLine(2, Format(iFrom, "") & vbTab & Format(iTestValue, ""))
-                        Next iToNodeID
+                            PrintLine(2, Format(iFrom, "") & vbTab & Format(iTo, ""))
+                        Next iTargetLine
                     End If
                     iLinkLineCount = 0
                 End If
@@ -1636,11 +1636,11 @@ EndOfFile:
         Dim iNodeLabelMax As Integer = 20000
         Dim iExtendableNodeArraysSize As Integer
         Dim iLocalNodeLinks() As Integer
-        Dim iTrieArray1() As Integer
-        Dim iTrieArray2() As Integer
+        Dim iTrieLessPointer() As Integer
+        Dim iTrieMorePointer() As Integer
         Dim iLinkListIndex As Integer
         Dim sBufferString As String
-        Dim swNumKeyFile As System.IO.StreamReader
+        Dim srLinkStructureFile As System.IO.StreamReader
         Dim iNodeI As Integer
         Dim iNodeJ As Integer
 
@@ -1650,8 +1650,8 @@ EndOfFile:
         ReDim iLinkListI(iExtendableNodeArraysSize)
         ReDim iLinkListJ(iExtendableNodeArraysSize)
         ReDim iLinkListValue(iExtendableNodeArraysSize)
-        ReDim iTrieArray1(iNodeLabelMax)
-        ReDim iTrieArray2(iNodeLabelMax)
+        ReDim iTrieLessPointer(iNodeLabelMax)
+        ReDim iTrieMorePointer(iNodeLabelMax)
         ' iLocalNodeLinks is sized once from the initial 20,000, which limits how many target
         ' lines can come before one source line.
         ReDim iLocalNodeLinks(iNodeLabelMax)
@@ -1659,13 +1659,13 @@ EndOfFile:
         iLinkListCount = 0
         iNodeCount = 0
 
-        swNumKeyFile = New System.IO.StreamReader(sLinkStructureFile)
-        sBufferString = swNumKeyFile.ReadLine()
+        srLinkStructureFile = New System.IO.StreamReader(sLinkStructureFile)
+        sBufferString = srLinkStructureFile.ReadLine()
         Do While Not sBufferString Is Nothing
             If sBufferString <> "" Then
                 If sBufferString.Substring(0, 1) = vbTab Then
                     iLastNode += 1
-                    iLocalNodeLinks(iLastNode) = Trie.i_GetTriePositionForString(sBufferString.Substring(1), sNodeLabels, iTrieArray1, iTrieArray2, iNodeCount, True)
+                    iLocalNodeLinks(iLastNode) = Trie.i_GetTriePositionForString(sBufferString.Substring(1), sNodeLabels, iTrieLessPointer, iTrieMorePointer, iNodeCount, True)
                 Else
                     If iLastNode > 0 Then
                         If iNodeCount = iNodeLabelMax Then
@@ -1674,7 +1674,7 @@ EndOfFile:
                         End If
                         ' A source line must contain a tab; the label is everything before the
                         ' first one.
-                        iNodeI = Trie.i_GetTriePositionForString(sBufferString.Substring(0, sBufferString.IndexOf(vbTab)), sNodeLabels, iTrieArray1, iTrieArray2, iNodeCount, True)
+                        iNodeI = Trie.i_GetTriePositionForString(sBufferString.Substring(0, sBufferString.IndexOf(vbTab)), sNodeLabels, iTrieLessPointer, iTrieMorePointer, iNodeCount, True)
                         ' Makes room for the whole buffered block before the inner loop writes it.
                         If iExtendableNodeArraysSize <= iLinkListCount + iLastNode Then
                             iExtendableNodeArraysSize *= 2
@@ -1692,10 +1692,10 @@ EndOfFile:
                     iLastNode = 0
                 End If
             End If
-            sBufferString = swNumKeyFile.ReadLine()
+            sBufferString = srLinkStructureFile.ReadLine()
         Loop
 
-        swNumKeyFile.Close()
+        srLinkStructureFile.Close()
 
         sNetworkName = sLinkStructureFile
     End Sub
@@ -2173,13 +2173,13 @@ EndOfFile:
     End Sub
 
     Public Sub GsaeLoadFileAndMakeNewmanPartition(ByRef ofdOpen As System.Windows.Forms.OpenFileDialog, ByRef sFormCaption As String, ByRef prgProgress As System.Windows.Forms.ProgressBar)
-        Dim iNodeCount As Integer
+        Dim iCommunityCount As Integer
         Dim iCommunityIDList() As Integer
         Dim iMatrix(,) As Integer
         Dim iNodes As Integer
         Dim sNetworkName As String
         Dim sNodeLabels() As String
-        Dim iCommunityIndex As Integer
+        Dim iNodeIndex As Integer
         Dim sReport As String
 
         prgProgress.Maximum = 3 : prgProgress.Value = 0
@@ -2197,17 +2197,17 @@ EndOfFile:
         System.Windows.Forms.Application.DoEvents()
         If iNodes > 0 Then
             ReDim iCommunityIDList(iNodes)
-            ' iNodeCount serves as the running community counter and starts at 0. Allowing iNodes
+            ' iCommunityCount starts at 0 and is the running community counter. Allowing iNodes
             ' separations leaves the eigenvalue test and link-free sub-networks as the stopping
             ' points in practice.
-            Call MakeNewmanCommunities(iMatrix, iNodes, 0.0001, 1000, 0, iNodes, iCommunityIDList, iNodeCount)
+            Call MakeNewmanCommunities(iMatrix, iNodes, 0.0001, 1000, 0, iNodes, iCommunityIDList, iCommunityCount)
 
             prgProgress.Maximum = 3 : prgProgress.Value = 3
             System.Windows.Forms.Application.DoEvents()
 
-            For iCommunityIndex = 1 To iNodes
-                sReport &= sNodeLabels(iCommunityIndex) & " (" & iCommunityIndex.ToString & ") " & iCommunityIDList(iCommunityIndex).ToString & " "
-            Next iCommunityIndex
+            For iNodeIndex = 1 To iNodes
+                sReport &= sNodeLabels(iNodeIndex) & " (" & iNodeIndex.ToString & ") " & iCommunityIDList(iNodeIndex).ToString & " "
+            Next iNodeIndex
 
             MsgBox(sReport)
         End If

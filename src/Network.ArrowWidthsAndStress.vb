@@ -171,8 +171,8 @@ Partial Public class Network
 
     Public Sub MoveDisconnectedNodesToNetworkMiddle()
         ' finds the location of the first connected node, and uses this to put all disconnected nodes
-        Dim iFirstDisconnectedNodeX As Int32
-        Dim iFirstDisconnectedNodeY As Int32
+        Dim iFirstConnectedNodeX As Int32
+        Dim iFirstConnectedNodeY As Int32
         Dim iNode As Int32
         Dim bNodeDisconnected(igNodeCount + 1) As Boolean
 
@@ -182,24 +182,24 @@ Partial Public class Network
             ' Takes the position of the first node that is not in the disconnected set; all
             ' disconnected nodes are stacked at that point.
             If Not bNodeDisconnected(iNode) Then
-                iFirstDisconnectedNodeX = igNodeX(iNode)
-                iFirstDisconnectedNodeY = igNodeY(iNode)
+                iFirstConnectedNodeX = igNodeX(iNode)
+                iFirstConnectedNodeY = igNodeY(iNode)
                 Exit For
             End If
         Next iNode
 
         ' An X of 0, either with no such node or with that node at x=0, falls back to the centre
         ' of the drawn bounds, e.g. (400, 300) for bounds 0-800 by 0-600.
-        If iFirstDisconnectedNodeX = 0 Then
+        If iFirstConnectedNodeX = 0 Then
             ' no change, so put in middle
-            iFirstDisconnectedNodeX = CInt(Int((igMinDrawnX + igMaxDrawnX) / 2))
-            iFirstDisconnectedNodeY = CInt(Int((igMinDrawnY + igMaxDrawnY) / 2))
+            iFirstConnectedNodeX = CInt(Int((igMinDrawnX + igMaxDrawnX) / 2))
+            iFirstConnectedNodeY = CInt(Int((igMinDrawnY + igMaxDrawnY) / 2))
         End If
 
         For iNode = 1 To igNodeCount
             If bNodeDisconnected(iNode) Then
-                igNodeX(iNode) = iFirstDisconnectedNodeX
-                igNodeY(iNode) = iFirstDisconnectedNodeY
+                igNodeX(iNode) = iFirstConnectedNodeX
+                igNodeY(iNode) = iFirstConnectedNodeY
             End If
         Next
     End Sub
@@ -207,9 +207,9 @@ Partial Public class Network
     Private Sub PutUnconnectedNodesInCorners()
         Dim iNodesInCorner, iNodeNum As Int32
         Dim iNodesInCol, iColNum As Int32
-        Dim iCol, iRow As Int32
+        Dim iCorner, iCornerColumn As Int32
         Dim iNode As Int32
-        Dim iNodeInCol, iNodeInRow As Int32
+        Dim iCornerRow, iPlaceInCorner As Int32
         ' The loops below take bgNodeSelected as the set of nodes to move, so the selection is
         ' changed as a side effect.
         SelectAllDisconnectedNodes()
@@ -229,31 +229,31 @@ Partial Public class Network
                 iNodeNum += 1
                 ' iNodeNum starts at 1, so the first node goes to corner 1 and the corners are
                 ' filled in turn 1, 2, 3, 0.
-                iCol = iNodeNum Mod 4
+                iCorner = iNodeNum Mod 4
 
                 ' work out these node's position in the col
-                iNodeInRow = CInt(Int(iNodeNum / 4))
-                ' Despite the names, iRow steps along X and iNodeInCol steps along Y, 20 pixels
+                iPlaceInCorner = CInt(Int(iNodeNum / 4))
+                ' iCornerColumn steps along X and iCornerRow steps along Y, 20 pixels
                 ' apart and inset 5 from the drawn bounds. For example, with 2 per line, node 7
                 ' lands in corner 3 at (maxX - 25, maxY - 5).
-                iNodeInCol = CInt(Int(iNodeInRow / iNodesInCol))
+                iCornerRow = CInt(Int(iPlaceInCorner / iNodesInCol))
 
                 ' find node's position across the col
-                iRow = iNodeInRow - (iNodeInCol * iNodesInCol)
+                iCornerColumn = iPlaceInCorner - (iCornerRow * iNodesInCol)
 
-                Select Case iCol
+                Select Case iCorner
                     Case 0
-                        igNodeX(iNode) = igMinDrawnX + iRow * 20 + 5
-                        igNodeY(iNode) = igMinDrawnY + iNodeInCol * 20 + 5
+                        igNodeX(iNode) = igMinDrawnX + iCornerColumn * 20 + 5
+                        igNodeY(iNode) = igMinDrawnY + iCornerRow * 20 + 5
                     Case 1
-                        igNodeX(iNode) = igMaxDrawnX - iRow * 20 - 5
-                        igNodeY(iNode) = igMinDrawnY + iNodeInCol * 20 + 5
+                        igNodeX(iNode) = igMaxDrawnX - iCornerColumn * 20 - 5
+                        igNodeY(iNode) = igMinDrawnY + iCornerRow * 20 + 5
                     Case 2
-                        igNodeX(iNode) = igMinDrawnX + iRow * 20 + 5
-                        igNodeY(iNode) = igMaxDrawnY - iNodeInCol * 20 - 5
+                        igNodeX(iNode) = igMinDrawnX + iCornerColumn * 20 + 5
+                        igNodeY(iNode) = igMaxDrawnY - iCornerRow * 20 - 5
                     Case 3
-                        igNodeX(iNode) = igMaxDrawnX - iRow * 20 - 5
-                        igNodeY(iNode) = igMaxDrawnY - iNodeInCol * 20 - 5
+                        igNodeX(iNode) = igMaxDrawnX - iCornerColumn * 20 - 5
+                        igNodeY(iNode) = igMaxDrawnY - iCornerRow * 20 - 5
                 End Select
             End If
         Next iNode
@@ -399,17 +399,17 @@ Partial Public class Network
     End Sub
     Private Function i_OptimalFRArrowLength() As Int32
         Dim iMaxX, iMinX, iMaxY, iMinY As Int32
-        Dim iXDist, iYDist As Int32
+        Dim iArea, iYDist As Int32
         If igNodeCount > 1 Then
             ' work out average distance apart
             Call GetScreenDimensions(iMinX, iMinY, iMaxX, iMaxY, False)
 
-            iXDist = (iMaxX - iMinX) * (iMaxY - iMinY)
+            iArea = (iMaxX - iMinX) * (iMaxY - iMinY)
 
             ' Gives the side of the average area per node times the FR factor. For example, an 800
             ' by 600 area with 30 nodes gives Sqrt(16000)=126.5, and a factor of 0.5 gives 63.
             ' Non-numeric text reads as 0.
-            Return CInt(Sqrt(iXDist / igNodeCount) * Val(txtFRvalue.Text))
+            Return CInt(Sqrt(iArea / igNodeCount) * Val(txtFRvalue.Text))
         Else
             ' With fewer than 2 nodes there is no spacing to measure, so the base length is 0.
             Return 0
@@ -564,8 +564,8 @@ Partial Public class Network
         Dim iNode As Int32
         Dim iNodeRef() As Int32
         Dim iTrieNumber As Int32
-        Dim iColId() As Int32
-        Dim iSize() As Int32
+        Dim iNameLessPtr() As Int32
+        Dim iNameMorePtr() As Int32
         Dim iNextAvailableId As Int32
         Dim sName() As String
         Dim iLevelIn As Int32
@@ -585,8 +585,8 @@ Partial Public class Network
 
             ' set up tries
             ReDim sName(igNodeCount)
-            ReDim iColId(igNodeCount)
-            ReDim iSize(igNodeCount)
+            ReDim iNameLessPtr(igNodeCount)
+            ReDim iNameMorePtr(igNodeCount)
 
             If bgUseTitle Then
                 iCoords = igNodeCount + 2
@@ -601,13 +601,13 @@ Partial Public class Network
                 If sLink <> "" Then
                     Select Case iLevelIn - 1
                         Case 0
-                            iNodeRef(iNode) = Trie.i_GetTriePositionForString(s_GetDomainNameFromURL(sLink), sName, iColId, iSize, iNextAvailableId, True)
+                            iNodeRef(iNode) = Trie.i_GetTriePositionForString(s_GetDomainNameFromURL(sLink), sName, iNameLessPtr, iNameMorePtr, iNextAvailableId, True)
                         Case 1
-                            iNodeRef(iNode) = Trie.i_GetTriePositionForString(s_GetSiteFromURL(sLink), sName, iColId, iSize, iNextAvailableId, True)
+                            iNodeRef(iNode) = Trie.i_GetTriePositionForString(s_GetSiteFromURL(sLink), sName, iNameLessPtr, iNameMorePtr, iNextAvailableId, True)
                         Case 2
-                            iNodeRef(iNode) = Trie.i_GetTriePositionForString(s_GetSTLDFromURL(sLink), sName, iColId, iSize, iNextAvailableId, True)
+                            iNodeRef(iNode) = Trie.i_GetTriePositionForString(s_GetSTLDFromURL(sLink), sName, iNameLessPtr, iNameMorePtr, iNextAvailableId, True)
                         Case 3
-                            iNodeRef(iNode) = Trie.i_GetTriePositionForString(s_GetTLDFromURL(sLink), sName, iColId, iSize, iNextAvailableId, True)
+                            iNodeRef(iNode) = Trie.i_GetTriePositionForString(s_GetTLDFromURL(sLink), sName, iNameLessPtr, iNameMorePtr, iNextAvailableId, True)
                     End Select
                 End If
             Next

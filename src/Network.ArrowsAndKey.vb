@@ -268,7 +268,7 @@ Partial Public Class Network
     End Sub
 
     Private Sub mnuArrowChangeColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuArrowChangeColour.Click
-        Dim iArrowTwinNode As Integer
+        Dim iTwinArrow As Integer
 
         ' A value below 1 means no arrow is selected.
         If igSelectedArrow < 1 Then Exit Sub
@@ -278,9 +278,9 @@ Partial Public Class Network
             cgArrowColor(igSelectedArrow) = cdgColor.Color
             ' An arrow's twin is recoloured with it, so both directions of a link keep matching
             ' colours.
-            iArrowTwinNode = i_GetArrowTwin(igSelectedArrow)
-            If iArrowTwinNode > 0 Then
-                cgArrowColor(iArrowTwinNode) = cdgColor.Color
+            iTwinArrow = i_GetArrowTwin(igSelectedArrow)
+            If iTwinArrow > 0 Then
+                cgArrowColor(iTwinArrow) = cdgColor.Color
             End If
             Invalidate()            'redraw
         End If
@@ -511,10 +511,10 @@ Partial Public Class Network
     Private Sub mnuChangeKeyNodeWidths_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChangeKeyNodeWidths.Click
         'change the size of all key entries by this number
         Dim iStartKeyEntry, iEndKeyEntry As Integer
-        Dim iDiff As Single
+        Dim fRadiusChange As Single
 
         ' A negative value shrinks the radius of every key node.
-        iDiff = CSng(Val(InputBox("How many units to increase radius of all key nodes? (negative to shrink radius)", , "-10")))
+        fRadiusChange = CSng(Val(InputBox("How many units to increase radius of all key nodes? (negative to shrink radius)", , "-10")))
 
         If bgUseTitle Then
             iStartKeyEntry = igNodeCount + 2
@@ -523,10 +523,10 @@ Partial Public Class Network
         End If
         iEndKeyEntry = iStartKeyEntry + igInformationalNodes
         For iKeyEntry = iStartKeyEntry To iEndKeyEntry
-            fgNodeSize(iKeyEntry) += iDiff
+            fgNodeSize(iKeyEntry) += fRadiusChange
         Next iKeyEntry
 
-        If iDiff <> 0 Then
+        If fRadiusChange <> 0 Then
             Invalidate()
         End If
     End Sub
@@ -560,8 +560,8 @@ Partial Public Class Network
 
         ReDim iNodeInKey(igNodeCount)
         Dim sKey(igNodeCount) As String 'max possible size
-        Dim iKeyNum(igNodeCount) As Integer
-        Dim iKeyLoc(igNodeCount) As Integer
+        Dim iKeyLessPtr(igNodeCount) As Integer
+        Dim iKeyMorePtr(igNodeCount) As Integer
         Dim iKeyCount As Integer 'number of key entries
         Dim iStartKeyEntry, iEndKeyEntry As Integer
 
@@ -575,7 +575,7 @@ Partial Public Class Network
             If s_NodeURLOnly(i) <> "" Then
                 ' Each node with a URL gets the trie position of its top-level domain, so nodes
                 ' sharing a TLD share a number. Nodes without a URL keep 0.
-                iNodeInKey(i) = i_GetTriePositionForString(s_GetTLDFromURL(s_NodeURLOnly(i)), sKey, iKeyNum, iKeyLoc, iKeyCount, True)
+                iNodeInKey(i) = i_GetTriePositionForString(s_GetTLDFromURL(s_NodeURLOnly(i)), sKey, iKeyLessPtr, iKeyMorePtr, iKeyCount, True)
             End If
         Next i
 

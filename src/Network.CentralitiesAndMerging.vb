@@ -17,7 +17,7 @@ Partial Public Class Network
 
 
         ' --
-        Dim fDensity As Single, fDirectedDensity As Single, iNext As Integer
+        Dim fDensity As Single, fDirectedDensity As Single, iUndirectedTies As Integer
 
         ' --
         Dim fStrengthIn(iNodeCount + 2) As Single
@@ -35,8 +35,8 @@ Partial Public Class Network
         Dim iNode As Integer
 
         ' Put in size-median for multiple links between node pairs
-        Dim iTies(iArrowCount + 2) As Integer
-        Dim iLinks(iArrowCount + 2) As Integer
+        Dim iSmallerEnd(iArrowCount + 2) As Integer
+        Dim iEndSum(iArrowCount + 2) As Integer
         Dim iIndex() As Integer
 
         ' Sum node strengths
@@ -51,34 +51,33 @@ Partial Public Class Network
 
         ' Combine multiple ties after sorting
         For iArrow = 1 To iArrowCount
-            iLinks(iArrow) = iArrowSource(iArrow) + iArrowTarget(iArrow)
-            iTies(iArrow) = Math.Min(iArrowSource(iArrow), iArrowTarget(iArrow))
+            iEndSum(iArrow) = iArrowSource(iArrow) + iArrowTarget(iArrow)
+            iSmallerEnd(iArrow) = Math.Min(iArrowSource(iArrow), iArrowTarget(iArrow))
         Next iArrow
         ' The index orders arrows by the sum of their two ends, then by the smaller end. Sum and
         ' minimum together fix an unordered node pair, so both directions of a pair sit next to
         ' each other: 3->5 and 5->3 both give (8, 3).
-        Sort.MakeIndexFor2NumbersSorted(iLinks, iTies, iIndex, 1, iArrowCount)
+        Sort.MakeIndexFor2NumbersSorted(iEndSum, iSmallerEnd, iIndex, 1, iArrowCount)
         iArrow = 1
         Do While iArrow <= iArrowCount
             ' If next row has same source and target then combine links
             If iArrow < iArrowCount AndAlso iArrowSource(iIndex(iArrow)) = iArrowTarget(iIndex(iArrow + 1)) AndAlso iArrowTarget(iIndex(iArrow)) = iArrowSource(iIndex(iArrow + 1)) Then
-                Dim fBack As Single, fForw As Single, fTotal As Single
+                Dim fLargerWidth As Single, fSmallerWidth As Single, fTotal As Single
                 fTotal = fArrowWidth(iIndex(iArrow)) + fArrowWidth(iIndex(iArrow + 1))
-                ' fForw ends up as the smaller of the two widths and fBack as the larger, and
-                ' equal widths give both the same value. Widths 2 and 5 give fForw 2, fBack 5 and
-                ' fTotal 7.
+                ' Equal widths give both the same value. Widths 2 and 5 give fSmallerWidth 2,
+                ' fLargerWidth 5 and fTotal 7.
                 If fArrowWidth(iIndex(iArrow)) > fArrowWidth(iIndex(iArrow + 1)) Then
-                    fForw = fArrowWidth(iIndex(iArrow + 1))
-                    fBack = fArrowWidth(iIndex(iArrow))
+                    fSmallerWidth = fArrowWidth(iIndex(iArrow + 1))
+                    fLargerWidth = fArrowWidth(iIndex(iArrow))
                 Else
-                    fBack = fArrowWidth(iIndex(iArrow + 1))
-                    fForw = fArrowWidth(iIndex(iArrow))
+                    fLargerWidth = fArrowWidth(iIndex(iArrow + 1))
+                    fSmallerWidth = fArrowWidth(iIndex(iArrow))
                 End If
-                fDegreeMin(iArrowSource(iIndex(iArrow))) = fDegreeMin(iArrowSource(iIndex(iArrow))) + fForw
-                fDegreeMin(iArrowTarget(iIndex(iArrow))) = fDegreeMin(iArrowTarget(iIndex(iArrow))) + fForw
+                fDegreeMin(iArrowSource(iIndex(iArrow))) = fDegreeMin(iArrowSource(iIndex(iArrow))) + fSmallerWidth
+                fDegreeMin(iArrowTarget(iIndex(iArrow))) = fDegreeMin(iArrowTarget(iIndex(iArrow))) + fSmallerWidth
 
-                fDegreeMax(iArrowSource(iIndex(iArrow))) = fDegreeMax(iArrowSource(iIndex(iArrow))) + fBack
-                fDegreeMax(iArrowTarget(iIndex(iArrow))) = fDegreeMax(iArrowTarget(iIndex(iArrow))) + fBack
+                fDegreeMax(iArrowSource(iIndex(iArrow))) = fDegreeMax(iArrowSource(iIndex(iArrow))) + fLargerWidth
+                fDegreeMax(iArrowTarget(iIndex(iArrow))) = fDegreeMax(iArrowTarget(iIndex(iArrow))) + fLargerWidth
 
                 fDegreeTotal(iArrowSource(iIndex(iArrow))) = fDegreeTotal(iArrowSource(iIndex(iArrow))) + fTotal
                 fDegreeTotal(iArrowTarget(iIndex(iArrow))) = fDegreeTotal(iArrowTarget(iIndex(iArrow))) + fTotal
@@ -104,13 +103,12 @@ Partial Public Class Network
 
                 iArrow = iArrow + 1
             End If
-            ' iNext counts undirected ties, one per pass, whether the pass used one arrow or a
-            ' reversed pair.
-            iNext = iNext + 1
+            ' One tie per pass, whether the pass used one arrow or a reversed pair.
+            iUndirectedTies = iUndirectedTies + 1
         Loop
 
         ' Density statistics
-        fDensity = ((2 * iNext) / ((iNodeCount * iNodeCount) - iNodeCount))
+        fDensity = ((2 * iUndirectedTies) / ((iNodeCount * iNodeCount) - iNodeCount))
         fDirectedDensity = (iArrowCount / ((iNodeCount * iNodeCount) - iNodeCount))
 
         ' Output information
@@ -282,54 +280,54 @@ Partial Public Class Network
     ''' </summary>
     Private Sub MergeNodesWithSameColour()
         ' Identify nodes with identical colours
-        Dim igColour() As Integer
-        Dim cgNodeFillColours() As Color
-        Dim cgNodeBoundaryColours() As Color
-        Dim iColours As Integer
-        Dim iColourIndex As Integer, igColoursAvailable As Integer
+        Dim iNodeColourId() As Integer
+        Dim cColourFill() As Color
+        Dim cColourBoundary() As Color
+        Dim iNode As Integer
+        Dim iColourIndex As Integer, iColourCount As Integer
 
         ' Error checking
         If igNodeCount < 2 Then Exit Sub
 
         ' Code
-        ReDim igColour(igNodeCount)
-        ReDim cgNodeFillColours(igNodeCount)
-        ReDim cgNodeBoundaryColours(igNodeCount)
+        ReDim iNodeColourId(igNodeCount)
+        ReDim cColourFill(igNodeCount)
+        ReDim cColourBoundary(igNodeCount)
         ' Colour ids are handed out from 1 in order of first appearance, so fills red, blue, red
         ' give ids 1, 2, 1.
-        igColoursAvailable = 1
-        cgNodeFillColours(1) = cgNodeFill(1)
-        cgNodeBoundaryColours(1) = cgNodeBoundary(1)
-        igColour(1) = igColoursAvailable
-        For iColours = 2 To igNodeCount
-            For iColourIndex = 1 To igColoursAvailable
+        iColourCount = 1
+        cColourFill(1) = cgNodeFill(1)
+        cColourBoundary(1) = cgNodeBoundary(1)
+        iNodeColourId(1) = iColourCount
+        For iNode = 2 To igNodeCount
+            For iColourIndex = 1 To iColourCount
                 ' Color equality compares more than ARGB. A named colour and an unnamed colour
                 ' with the same ARGB count as different here.
-                If cgNodeFill(iColours) = cgNodeFillColours(iColourIndex) AndAlso cgNodeBoundary(iColours) = cgNodeBoundaryColours(iColourIndex) Then
-                    igColour(iColours) = iColourIndex
+                If cgNodeFill(iNode) = cColourFill(iColourIndex) AndAlso cgNodeBoundary(iNode) = cColourBoundary(iColourIndex) Then
+                    iNodeColourId(iNode) = iColourIndex
                     Exit For
                 End If
             Next iColourIndex
             ' A For loop that runs to its end leaves the counter at limit + 1, so this is true
             ' only when no existing colour matched.
-            If iColourIndex = igColoursAvailable + 1 Then
-                igColoursAvailable = igColoursAvailable + 1
-                cgNodeFillColours(igColoursAvailable) = cgNodeFill(iColours)
-                cgNodeBoundaryColours(igColoursAvailable) = cgNodeBoundary(iColours)
-                igColour(iColours) = igColoursAvailable
+            If iColourIndex = iColourCount + 1 Then
+                iColourCount = iColourCount + 1
+                cColourFill(iColourCount) = cgNodeFill(iNode)
+                cColourBoundary(iColourCount) = cgNodeBoundary(iNode)
+                iNodeColourId(iNode) = iColourCount
             End If
-        Next iColours
+        Next iNode
 
         ' Iteratively select nodes having same colour and merge
         Dim iNodeA As Integer
 
         ' Each pass sets the selection for every node, so only one colour group is selected for
         ' each merge.
-        For iColourIndex = 1 To igColoursAvailable
+        For iColourIndex = 1 To iColourCount
 
             ' Select nodes of same colour
             For iNodeA = 1 To igNodeCount
-                If igColour(iNodeA) = iColourIndex Then
+                If iNodeColourId(iNodeA) = iColourIndex Then
                     bgNodeSelected(iNodeA) = True
                 Else
                     bgNodeSelected(iNodeA) = False
@@ -341,15 +339,15 @@ Partial Public Class Network
 
         ' Remove duplicate nodes, keeping the first of each colour
         Dim bDone() As Boolean
-        ' igColour is indexed by node position, so this relies on the merges above leaving node
+        ' iNodeColourId is indexed by node position, so this relies on the merges above leaving node
         ' positions unchanged. Removal happens only here, after every merge.
-        ReDim bDone(igColoursAvailable + 1)
+        ReDim bDone(iColourCount + 1)
         For iNodeA = 1 To igNodeCount
-            If bDone(igColour(iNodeA)) Then
+            If bDone(iNodeColourId(iNodeA)) Then
                 bgNodeSelected(iNodeA) = True
             Else
                 bgNodeSelected(iNodeA) = False
-                bDone(igColour(iNodeA)) = True
+                bDone(iNodeColourId(iNodeA)) = True
             End If
         Next iNodeA
         RemoveSelectedOrphanNodes()

@@ -39,14 +39,14 @@ Partial Public Class Network
             arrowArray(i) = New Drawing2D.AdjustableArrowCap(i, i, False)
         Next
 
-        Dim navyPen = New Pen(cgDefaultArrowColour)
+        Dim arrowPen = New Pen(cgDefaultArrowColour)
 
         ' The slider is in tenths of a pixel, so 15 gives a 1.5 px pen.
-        navyPen.Width = (CSng(hsbArrowWidth.Value / 10))
+        arrowPen.Width = (CSng(hsbArrowWidth.Value / 10))
 
         If mnuDrawArrowsOnLines.Checked Then
-            navyPen.EndCap = Drawing2D.LineCap.Custom
-            navyPen.CustomEndCap = arrowArray(i_ArrowHeadChoice(navyPen.Width))
+            arrowPen.EndCap = Drawing2D.LineCap.Custom
+            arrowPen.CustomEndCap = arrowArray(i_ArrowHeadChoice(arrowPen.Width))
         End If
 
         Dim iArrowSourceX As Integer
@@ -59,10 +59,10 @@ Partial Public Class Network
             ' A missing per-arrow colour raises an exception here and falls back to the default
             ' colour.
             Try
-                If mnuArrowsCanHaveDifferentColors.Checked = True Then navyPen.Color = cgArrowColor(iArrow)
+                If mnuArrowsCanHaveDifferentColors.Checked = True Then arrowPen.Color = cgArrowColor(iArrow)
             Catch ex As Exception
                 ' This catches possible errors in loading a Pajek file and reading the arrow colour
-                navyPen.Color = cgDefaultArrowColour
+                arrowPen.Color = cgDefaultArrowColour
             End Try
 
             iArrowSourceX = igNodeX(igArrowSource(iArrow)) + igArrowDisplaceX(iArrow)
@@ -90,16 +90,16 @@ Partial Public Class Network
             If mnuArrowsHaveDifferentWidths.Checked = True Then
                 ' The per-arrow width scales the slider width, so a slider of 20 and a weight of 3
                 ' give 6 px. The head is chosen again because its size depends on the width.
-                navyPen.Width = (CSng(hsbArrowWidth.Value * fgArrowWidth(iArrow) / 10))
+                arrowPen.Width = (CSng(hsbArrowWidth.Value * fgArrowWidth(iArrow) / 10))
                 If mnuDrawArrowsOnLines.Checked = True Then
-                    navyPen.CustomEndCap = arrowArray(i_ArrowHeadChoice(navyPen.Width))
+                    arrowPen.CustomEndCap = arrowArray(i_ArrowHeadChoice(arrowPen.Width))
 
                 End If
             End If
-            g.DrawLine(navyPen, ptArrowStart, ptArrowEnd)
+            g.DrawLine(arrowPen, ptArrowStart, ptArrowEnd)
         Next
 
-        navyPen.Dispose()
+        arrowPen.Dispose()
         For i As Integer = 1 To 6
             arrowArray(i).Dispose()
         Next
@@ -203,8 +203,8 @@ Partial Public Class Network
 
         Dim rectFront As RectangleF
         Dim rectShapeBack As Rectangle
-        Dim bkBrush As Brush
-        Dim nodeBrush As Brush
+        Dim urlBrush As Brush
+        Dim nameBrush As Brush
         Dim fillBrush As Brush
         Dim nodeFont As Font
         Dim fNodeHalfWidth As Single
@@ -213,8 +213,8 @@ Partial Public Class Network
 
         'Draw the nodes
         Dim szFrontSize As SizeF
-        Dim sDrawNodeName As String
-        Dim sDrawNodeURL As String
+        Dim sDrawURL As String
+        Dim sDrawLabel As String
 
         'initialise informational node boundaries
         KeyDimensionsInitialise()
@@ -229,8 +229,8 @@ Partial Public Class Network
         End If
 
         nodePen = New Pen(Color.Black)
-        nodeBrush = New SolidBrush(cgDefaultNodeNameColour)
-        bkBrush = New SolidBrush(cgDefaultNodeURLColour)
+        nameBrush = New SolidBrush(cgDefaultNodeNameColour)
+        urlBrush = New SolidBrush(cgDefaultNodeURLColour)
         ' Informational nodes are stored after the regular nodes, at igNodeCount + 1 onward, so
         ' every per-node array must be large enough for both.
         For iNode As Integer = 1 To igNodeCount + igInformationalNodes
@@ -291,11 +291,11 @@ Partial Public Class Network
                 ' two text boxes.
                 If sgNodeName(iNode).IndexOf(vbTab) >= 0 Then
                     sArray = sgNodeName(iNode).Split(ControlChars.Tab)
-                    sDrawNodeURL = sArray(1)
-                    sDrawNodeName = sArray(0)
+                    sDrawLabel = sArray(1)
+                    sDrawURL = sArray(0)
                 Else
-                    sDrawNodeURL = ""
-                    sDrawNodeName = sgNodeName(iNode)
+                    sDrawLabel = ""
+                    sDrawURL = sgNodeName(iNode)
                 End If
 
                 If Not fngNodeFont(iNode) Is Nothing Then
@@ -305,9 +305,9 @@ Partial Public Class Network
                 End If
 
                 If (mnuDrawNodeURLs.Checked OrElse iNode > igNodeCount OrElse (mnuLabelSelectedNodesOnly.Checked = True AndAlso bgNodeSelected(iNode))) _
-                    AndAlso sDrawNodeName <> "" Then
+                    AndAlso sDrawURL <> "" Then
 
-                    szFrontSize = g.MeasureString(sDrawNodeName, nodeFont)
+                    szFrontSize = g.MeasureString(sDrawURL, nodeFont)
 
                     If igMaxDrawnX < igNodeX(iNode) + szFrontSize.Width Then igMaxDrawnX = CInt(igNodeX(iNode) + szFrontSize.Width)
 
@@ -323,9 +323,9 @@ Partial Public Class Network
                         rectFront.Height = szFrontSize.Height
 
                         If mnuUseWhiteTextBackround.Checked = True Then
-                            Dim bobb As New SolidBrush(Color.White)
-                            g.FillRectangle(bobb, rectFront)
-                            bobb.Dispose()
+                            Dim whiteBrush As New SolidBrush(Color.White)
+                            g.FillRectangle(whiteBrush, rectFront)
+                            whiteBrush.Dispose()
                         End If
 
                         ' Only informational nodes widen the key box, and the title is excluded.
@@ -337,13 +337,13 @@ Partial Public Class Network
 
                     End If
 
-                    g.DrawString(sDrawNodeName, nodeFont, bkBrush, CSng(igNodeX(iNode) + iOffsetX), CSng(igNodeY(iNode) + ioffsetY))
+                    g.DrawString(sDrawURL, nodeFont, urlBrush, CSng(igNodeX(iNode) + iOffsetX), CSng(igNodeY(iNode) + ioffsetY))
 
                 End If
-                If sDrawNodeURL <> "" AndAlso (mnuDrawNodeNames.Checked OrElse iNode > igNodeCount _
+                If sDrawLabel <> "" AndAlso (mnuDrawNodeNames.Checked OrElse iNode > igNodeCount _
                     OrElse (mnuLabelSelectedNodesOnly.Checked = True AndAlso bgNodeSelected(iNode))) Then
 
-                    szFrontSize = g.MeasureString(sDrawNodeURL, nodeFont)
+                    szFrontSize = g.MeasureString(sDrawLabel, nodeFont)
 
                     If igMaxDrawnX < igNodeX(iNode) + szFrontSize.Width Then igMaxDrawnX = CInt(igNodeX(iNode) + szFrontSize.Width)
 
@@ -357,9 +357,9 @@ Partial Public Class Network
                         rectFront.Height = szFrontSize.Height
 
                         If mnuUseWhiteTextBackround.Checked = True Then
-                            Dim bobb As New SolidBrush(Color.White)
-                            g.FillRectangle(bobb, rectFront)
-                            bobb.Dispose()
+                            Dim whiteBrush As New SolidBrush(Color.White)
+                            g.FillRectangle(whiteBrush, rectFront)
+                            whiteBrush.Dispose()
                         End If
 
                         If Not (iNode <= igNodeCount OrElse (iNode = igNodeCount + 1 And bgUseTitle = True)) Then
@@ -371,13 +371,13 @@ Partial Public Class Network
                     ' The upper extent is raised because this text sits one font height plus 2 px
                     ' above the node centre.
                     If igMinDrawnY > igNodeY(iNode) - nodeFont.Height - 2 Then igMinDrawnY = CInt(igNodeY(iNode) - nodeFont.Height - 2)
-                    g.DrawString(sDrawNodeURL, nodeFont, nodeBrush, CSng(igNodeX(iNode) + iOffsetX), CSng(igNodeY(iNode) + ioffsetY - nodeFont.Height - 2))
+                    g.DrawString(sDrawLabel, nodeFont, nameBrush, CSng(igNodeX(iNode) + iOffsetX), CSng(igNodeY(iNode) + ioffsetY - nodeFont.Height - 2))
                 End If
             End If
         Next
         nodePen.Dispose()
-        nodeBrush.Dispose()
-        bkBrush.Dispose()
+        nameBrush.Dispose()
+        urlBrush.Dispose()
 
         DrawKeyBox(g)
 
@@ -461,7 +461,7 @@ Partial Public Class Network
         Dim sFont As String
         Dim sShape As String
         Dim sName As String
-        Dim sNamePrev As String()
+        Dim sNameParts As String()
 
         ' This uses the mouse-down point rather than the mouse-up point, so pressing on a node and
         ' releasing elsewhere moves that node to the release point.
@@ -520,9 +520,9 @@ Partial Public Class Network
                 txtNodeName.Text = ""
                 txtNodeURL.Text = sgNodeName(iNearestMouseDownNode)
             Else
-                sNamePrev = sgNodeName(iNearestMouseDownNode).Split(ControlChars.Tab)
-                txtNodeName.Text = sNamePrev(1)
-                txtNodeURL.Text = sNamePrev(0)
+                sNameParts = sgNodeName(iNearestMouseDownNode).Split(ControlChars.Tab)
+                txtNodeName.Text = sNameParts(1)
+                txtNodeURL.Text = sNameParts(0)
             End If
 
         Else    'Mouse up not on a node: If not right click select all the nodes in the area
@@ -600,18 +600,18 @@ Partial Public Class Network
     ''' </summary>
     Private Function i_GetNearestNode(ByVal x As Integer, ByVal y As Integer) As Integer
 
-        Dim xdist As Double
+        Dim dSquaredDistance As Double
         Dim dDistance As Double = 10 ^ 8
         Try
             For iNode As Integer = 1 To igNodeCount + igInformationalNodes
                 ' Squared differences are computed in Integer, so coordinates roughly 46,341 or
                 ' more apart overflow. The Catch then reports the error, and the best node found
                 ' before the overflow can still be returned.
-                xdist = (x - igNodeX(iNode)) * (x - igNodeX(iNode)) + (y - igNodeY(iNode)) * (y - igNodeY(iNode))
+                dSquaredDistance = (x - igNodeX(iNode)) * (x - igNodeX(iNode)) + (y - igNodeY(iNode)) * (y - igNodeY(iNode))
 
                 ' The comparison is strict, so when distances tie the lowest-numbered node wins.
-                If xdist < dDistance Then
-                    dDistance = xdist
+                If dSquaredDistance < dDistance Then
+                    dDistance = dSquaredDistance
                     i_GetNearestNode = iNode
                 End If
             Next
@@ -680,8 +680,8 @@ Partial Public Class Network
 
     Private Sub SelectNode(ByVal iNode As Integer)
         'makes one node the only one which is selected
-        For iNodeCount As Integer = 1 To igNodeCount + igInformationalNodes
-            bgNodeSelected(iNodeCount) = False
+        For i As Integer = 1 To igNodeCount + igInformationalNodes
+            bgNodeSelected(i) = False
         Next
         bgNodeSelected(iNode) = True
     End Sub

@@ -40,8 +40,8 @@ Partial Public Class Network
             igArrowDisplaceY(iArrow) = 0
         Next iArrow
 
-        Dim fArrowDeltaX As Integer
-        Dim fArrowDeltaY As Integer
+        Dim iArrowDeltaX As Integer
+        Dim iArrowDeltaY As Integer
         Dim fArrowLength As Single
         Dim fIdealDisplacement As Single
 
@@ -49,18 +49,18 @@ Partial Public Class Network
             ' Each pair is handled once, from its lower-numbered arrow, and the twin gets the
             ' mirrored offset.
             If igArrowTwin(iArrow) > 0 AndAlso iArrow < igArrowTwin(iArrow) Then
-                fArrowDeltaX = igNodeX(igArrowSource(iArrow)) - igNodeX(igArrowSource(igArrowTwin(iArrow)))
-                fArrowDeltaY = igNodeY(igArrowSource(iArrow)) - igNodeY(igArrowSource(igArrowTwin(iArrow)))
+                iArrowDeltaX = igNodeX(igArrowSource(iArrow)) - igNodeX(igArrowSource(igArrowTwin(iArrow)))
+                iArrowDeltaY = igNodeY(igArrowSource(iArrow)) - igNodeY(igArrowSource(igArrowTwin(iArrow)))
                 ' Sources at the same point give no direction to offset along and would divide by
                 ' zero, so such pairs keep zero offset.
-                If fArrowDeltaX <> 0 OrElse fArrowDeltaY <> 0 Then
+                If iArrowDeltaX <> 0 OrElse iArrowDeltaY <> 0 Then
                     fIdealDisplacement = ((fgArrowWidth(igArrowTwin(iArrow)) + fgArrowWidth(iArrow)) / 4) + 1
-                    fArrowLength = Math.Sqrt(fArrowDeltaX * fArrowDeltaX + fArrowDeltaY * fArrowDeltaY)
+                    fArrowLength = Math.Sqrt(iArrowDeltaX * iArrowDeltaX + iArrowDeltaY * iArrowDeltaY)
                     ' The offset runs at right angles to the line joining the two ends. Example:
                     ' widths 3 and 5 give 8/4+1 = 3. A line of (30,40), length 50, gives X =
                     ' 40*3/50 = 2.4 -> 2 and Y = -30*3/50 = -1.8 -> -2, so the twin gets (-2,2).
-                    igArrowDisplaceX(iArrow) = CInt(fArrowDeltaY * fIdealDisplacement / fArrowLength)
-                    igArrowDisplaceY(iArrow) = CInt(-fArrowDeltaX * fIdealDisplacement / fArrowLength)
+                    igArrowDisplaceX(iArrow) = CInt(iArrowDeltaY * fIdealDisplacement / fArrowLength)
+                    igArrowDisplaceY(iArrow) = CInt(-iArrowDeltaX * fIdealDisplacement / fArrowLength)
                     igArrowDisplaceX(igArrowTwin(iArrow)) = -igArrowDisplaceX(iArrow)
                     igArrowDisplaceY(igArrowTwin(iArrow)) = -igArrowDisplaceY(iArrow)
                 End If
@@ -79,8 +79,8 @@ Partial Public Class Network
         Dim fSquareDistance As Single
         Dim iArrow As Integer
         Dim iClosestArrow As Integer
-        Dim fDeltaX As Integer
-        Dim fDeltaY As Integer
+        Dim iDeltaX As Integer
+        Dim iDeltaY As Integer
         Dim fProportionOfArrowLengthFromNode1 As Single
         Dim iTestX As Integer
         Dim iTestY As Integer
@@ -102,17 +102,17 @@ Partial Public Class Network
             ' exactly horizontal or vertical, the point must share its y or x.
             If (iX >= iArrowSourceX And iX <= iArrowTargetX) OrElse (iX <= iArrowSourceX And iX >= iArrowTargetX) Then
                 If (iY >= iArrowSourceY And iY <= iArrowTargetY) OrElse (iY <= iArrowSourceY And iY >= iArrowTargetY) Then
-                    fDeltaX = iArrowTargetX - iArrowSourceX
-                    fDeltaY = iArrowTargetY - iArrowSourceY
+                    iDeltaX = iArrowTargetX - iArrowSourceX
+                    iDeltaY = iArrowTargetY - iArrowSourceY
                     ' A zero-length arrow has no direction, and the projection would divide by
                     ' zero.
-                    If fDeltaX <> 0 OrElse fDeltaY <> 0 Then
+                    If iDeltaX <> 0 OrElse iDeltaY <> 0 Then
                         ' Proportion along the arrow of the foot of the perpendicular from the
                         ' point. Example: for arrow (0,0)-(10,10) and point (6,4), (60+40)/200 =
                         ' 0.5, so the foot is (5,5) and the squared distance is 2.
-                        fProportionOfArrowLengthFromNode1 = ((fDeltaX * (iX - iArrowSourceX)) + (fDeltaY * (iY - iArrowSourceY))) / (fDeltaX * fDeltaX + fDeltaY * fDeltaY)
-                        iTestX = iArrowSourceX + (fProportionOfArrowLengthFromNode1 * fDeltaX)
-                        iTestY = iArrowSourceY + (fProportionOfArrowLengthFromNode1 * fDeltaY)
+                        fProportionOfArrowLengthFromNode1 = ((iDeltaX * (iX - iArrowSourceX)) + (iDeltaY * (iY - iArrowSourceY))) / (iDeltaX * iDeltaX + iDeltaY * iDeltaY)
+                        iTestX = iArrowSourceX + (fProportionOfArrowLengthFromNode1 * iDeltaX)
+                        iTestY = iArrowSourceY + (fProportionOfArrowLengthFromNode1 * iDeltaY)
                         fSquareDistance = (iTestX - iX) ^ 2 + (iTestY - iY) ^ 2
                         If fSquareDistance < fMinSquareDistance Then
                             'Narrower to within this minimum
@@ -240,7 +240,7 @@ Partial Public Class Network
         Dim fDistance As Single
         Dim fArrowLength As Single
         Dim fDisplacementLength As Single
-        Dim fMinDistance As Integer
+        Dim iAreaSide As Integer
         Dim iMaxMovement As Integer
         Dim i As Integer
         Dim iArrow As Integer
@@ -258,7 +258,7 @@ Partial Public Class Network
         Dim fC As Single
         Dim iArea As Integer
         Dim fSourceWidth As Single
-        Dim iMaxArrowWidth As Single
+        Dim fMaxArrowWidth As Single
 
         ReDim fDisplaceX(iNodeCount)
         ReDim fDisplaceY(iNodeCount)
@@ -278,22 +278,22 @@ Partial Public Class Network
 
         ' Find maximum arrow width
         For iArrow = 1 To iArrowCount
-            If iMaxArrowWidth < fArrowWidth(iArrow) Then
-                iMaxArrowWidth = fArrowWidth(iArrow)
+            If fMaxArrowWidth < fArrowWidth(iArrow) Then
+                fMaxArrowWidth = fArrowWidth(iArrow)
             End If
         Next iArrow
         ' Guards the width division below when every width is 0 or less.
-        If iMaxArrowWidth <= 0 Then
-            iMaxArrowWidth = 1
+        If fMaxArrowWidth <= 0 Then
+            fMaxArrowWidth = 1
         End If
 
         'Start iterating
-        fMinDistance = CInt(Math.Sqrt(iArea))
+        iAreaSide = CInt(Math.Sqrt(iArea))
         iIteration = 1
         'Iterate 50 times
         Do
             'Limit how far a node may move, shrinking as the iterations proceed
-            iMaxMovement = CInt(1 + fMinDistance / iIteration)
+            iMaxMovement = CInt(1 + iAreaSide / iIteration)
 
             'Calculate the repulsive force.  The repulsive fource is
             'only adjusted at the end of the complete iteration.
@@ -342,7 +342,7 @@ Partial Public Class Network
                 If chkUseArrowWidthsInFR.Checked Then
                     ' Example: widths 2 and 8 with a maximum of 8 give factors 0.25 and 1, so
                     ' heavier links pull harder.
-                    fSourceWidth = fArrowWidth(iArrow) / iMaxArrowWidth
+                    fSourceWidth = fArrowWidth(iArrow) / fMaxArrowWidth
                 Else
                     fSourceWidth = 1
                 End If

@@ -20,12 +20,10 @@ Partial Public Class Network
     ' gets a net or web net from file
     Private Sub LoadPajekOrWebNetworkFromFile(ByVal sFileName As String)
         Dim lbDrawArrows As Boolean
-        Dim lbLoadWebNetwork As Boolean, iScreenWidth As Integer, iScreenHeight As Integer, iScreenMinX As Integer, iScreenMinY As Integer
+        Dim lbLoadWebNetwork As Boolean, iScreenMaxX As Integer, iScreenMaxY As Integer, iScreenMinX As Integer, iScreenMinY As Integer
 
 
-        ' The last two values are the right and bottom limits of the drawing area, not a width and
-        ' height, whatever the variable names say.
-        GetScreenDimensions(iScreenMinX, iScreenMinY, iScreenWidth, iScreenHeight)
+        GetScreenDimensions(iScreenMinX, iScreenMinY, iScreenMaxX, iScreenMaxY)
 
         ' show the hour glass, as this can take a long time
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
@@ -48,7 +46,7 @@ Partial Public Class Network
         ' The loader only writes an x coordinate when the file gives one, so if node 1 still has 0
         ' here the file held no layout and a random one is made.
         If igNodeX(1) = 0 Then
-            MakeRandomLayout(igNodeX, igNodeY, bgPinNode, igNodeCount, iScreenMinX, iScreenMinY, iScreenWidth, iScreenHeight)
+            MakeRandomLayout(igNodeX, igNodeY, bgPinNode, igNodeCount, iScreenMinX, iScreenMinY, iScreenMaxX, iScreenMaxY)
         End If
 
         ' disable large network menu options
@@ -94,7 +92,7 @@ Partial Public Class Network
 
         Dim i As Integer, iNodeLineNo As Integer
 
-        Dim t As Single, iCharPos As Integer, localScreenMinX As Integer, localScreenMinY As Integer, localScreenMaxX As Integer, localScreenMaxY As Integer, screenWidth As Integer, screenHeight As Integer
+        Dim fWidth As Single, iCharPos As Integer, localScreenMinX As Integer, localScreenMinY As Integer, localScreenMaxX As Integer, localScreenMaxY As Integer, screenWidth As Integer, screenHeight As Integer
 
         On Error GoTo error_Renamed
 
@@ -126,7 +124,7 @@ Partial Public Class Network
         End If
         iArrowCount = 0
 
-        Dim sTwoArrowsInOPL() As String = Nothing, iSourceNode As Integer, iTargetNode As Integer, sNodeNum As String, sEntity As String
+        Dim sLineParts() As String = Nothing, iSourceNode As Integer, iTargetNode As Integer, sNodeNum As String, sEntity As String
 
         If InStr(sLine, "*Vertices") > 0 Then
             ' Mid from position 11 skips the ten characters of "*Vertices " and Val reads the
@@ -291,29 +289,29 @@ Partial Public Class Network
                 ' read *Arcs or *edge network line
                 Do While sLine IsNot Nothing
 
-                    sTwoArrowsInOPL = Split(sLine, " ")
+                    sLineParts = Split(sLine, " ")
 
                     ' Only lines that split into at least two pieces are read, so "1 2 1" and "1 2"
                     ' are taken. Repeated spaces add empty pieces, which the loop below skips.
-                    If UBound(sTwoArrowsInOPL) > 0 Then
+                    If UBound(sLineParts) > 0 Then
 
 
                         iCharPos = 0
                         iSourceNode = 0
                         iTargetNode = 0
-                        t = 0
+                        fWidth = 0
 
                         ' The first non-empty piece is the source, the second the target, the
                         ' third the width, and the loop stops once a non-zero width is found. A
                         ' piece reading 0 leaves its slot unset, so the next piece fills it.
-                        Do While iCharPos <= UBound(sTwoArrowsInOPL) AndAlso t = 0
-                            If sTwoArrowsInOPL(iCharPos) <> "" Then
+                        Do While iCharPos <= UBound(sLineParts) AndAlso fWidth = 0
+                            If sLineParts(iCharPos) <> "" Then
                                 If iSourceNode = 0 Then
-                                    iSourceNode = CInt(Val(sTwoArrowsInOPL(iCharPos)))
+                                    iSourceNode = CInt(Val(sLineParts(iCharPos)))
                                 ElseIf iTargetNode = 0 Then
-                                    iTargetNode = CInt(Val(sTwoArrowsInOPL(iCharPos)))
-                                ElseIf t = 0 Then
-                                    t = CSng(Val(sTwoArrowsInOPL(iCharPos)))
+                                    iTargetNode = CInt(Val(sLineParts(iCharPos)))
+                                ElseIf fWidth = 0 Then
+                                    fWidth = CSng(Val(sLineParts(iCharPos)))
                                 End If
                             End If
                             iCharPos = iCharPos + 1
@@ -330,8 +328,8 @@ Partial Public Class Network
 
                         ' A missing or zero width becomes 1, so every stored arrow has a visible
                         ' width.
-                        If t = 0 Then
-                            t = 1
+                        If fWidth = 0 Then
+                            fWidth = 1
                         End If
                         ' This only warns; the arrow is still stored with the zero node number.
                         If iSourceNode = 0 Or iTargetNode = 0 Then
@@ -340,7 +338,7 @@ Partial Public Class Network
 
                         iArrowSource(iArrowCount) = iSourceNode
                         iArrowTarget(iArrowCount) = iTargetNode
-                        fArrowWidth(iArrowCount) = t
+                        fArrowWidth(iArrowCount) = fWidth
 
                         If bLoadDrawingInfo = True Then cArrowColor(iArrowCount) = cgDefaultArrowColour
                     End If
@@ -360,25 +358,25 @@ Partial Public Class Network
                     If InStr(sLine, vbTab) > 0 Then
                         ' If a line holds any tab, only tabs separate its cells; otherwise single
                         ' spaces do.
-                        sTwoArrowsInOPL = Split(sLine, vbTab)
+                        sLineParts = Split(sLine, vbTab)
                     Else
-                        sTwoArrowsInOPL = Split(sLine, " ")
+                        sLineParts = Split(sLine, " ")
                     End If
 
                     ' any line with arrow(s)
-                    If UBound(sTwoArrowsInOPL) > 0 Then
+                    If UBound(sLineParts) > 0 Then
 
                         ' iSourceNode is still 0 from its declaration, because the node section
                         ' never sets it, so the first matrix row becomes node 1.
                         iSourceNode = iSourceNode + 1
                         ' loop through line containing all arrows and convert to string
                         ' order of arrows is target: 1 then 1st column, source: 1 2nd then 2nd. col
-                        For iTargetNode = 0 To UBound(sTwoArrowsInOPL)
-                            t = CSng(Val(sTwoArrowsInOPL(iTargetNode)))
+                        For iTargetNode = 0 To UBound(sLineParts)
+                            fWidth = CSng(Val(sLineParts(iTargetNode)))
 
                             ' Zero cells make no arrow. The target is the column number, so a
                             ' second row of "3 0 0" stores an arrow from 2 to 1 with width 3.
-                            If t <> 0 Then
+                            If fWidth <> 0 Then
                                 iArrowCount = iArrowCount + 1
 
                                 If iArrowCount > MAX_ARROWS Then
@@ -389,7 +387,7 @@ Partial Public Class Network
 
                                 iArrowSource(iArrowCount) = iSourceNode
                                 iArrowTarget(iArrowCount) = iTargetNode + 1
-                                fArrowWidth(iArrowCount) = t
+                                fArrowWidth(iArrowCount) = fWidth
 
                                 If bLoadDrawingInfo = True Then cArrowColor(iArrowCount) = cgDefaultArrowColour
                             End If
@@ -586,7 +584,7 @@ error_Renamed:
 
         ' only do FR layout on connected nodes
         Dim lb_nodes_to_layout(igNodeCount + 1) As Boolean
-        Dim i As Integer, iMinY As Integer, iMaxY As Integer, iMinX As Integer, iMaxX As Integer
+        Dim i As Integer, iMinX As Integer, iMinY As Integer, iMaxX As Integer, iMaxY As Integer
         ' True = a node to be laid out, False = a node to be ignored
 
         If bIgnoreDisconnectedNodes Then
@@ -612,11 +610,9 @@ error_Renamed:
 
 
         ' funnily enough the rest is straight forward, so I've left it all in the function call
-        GetScreenDimensions(iMinY, iMaxY, iMinX, iMaxX)
-        ' The four values arrive in GetScreenDimensions' order (min X, min Y, max X, max Y)
-        ' whatever the local names say, and are passed on in that same order. Text in txtFRvalue
-        ' that does not start with a number reads as 0.
-        MakeFruchtermanReingoldLayout(igNodeX, igNodeY, bgPinNode, lb_nodes_to_layout, igNodeCount, igArrowSource, igArrowTarget, fgArrowWidth, igArrowCount, iMinY, iMaxY, iMinX, iMaxX, CSng(Val(txtFRvalue.Text)), bPutNetworkInCircle)
+        GetScreenDimensions(iMinX, iMinY, iMaxX, iMaxY)
+        ' Text in txtFRvalue that does not start with a number reads as 0.
+        MakeFruchtermanReingoldLayout(igNodeX, igNodeY, bgPinNode, lb_nodes_to_layout, igNodeCount, igArrowSource, igArrowTarget, fgArrowWidth, igArrowCount, iMinX, iMinY, iMaxX, iMaxY, CSng(Val(txtFRvalue.Text)), bPutNetworkInCircle)
 
 
         sbpInfo.Text = "Fruchterman-Reingold finished"
@@ -721,7 +717,7 @@ error_Renamed:
     ' Save as Pajek file
     Private Sub mnuSaveAsPajek_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSaveAsPajek.Click
 
-        Dim lsTitle_Key As Boolean
+        Dim bSaveTitleAndKey As Boolean
 
         sfdSave.Title = "Enter Pajek file name to save"
         sfdSave.Filter = "Pajek Files (*.net)|*.net"
@@ -729,14 +725,14 @@ error_Renamed:
         If sfdSave.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso sfdSave.FileName <> "" Then
 
             ' CHECK IF TITLE NODES WANTED
-            lsTitle_Key = False
+            bSaveTitleAndKey = False
             ' The user is asked only when the loaded file had title or key nodes.
             If igInformationalNodes > 0 AndAlso MsgBox("Save key and/or title with network?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                lsTitle_Key = True
+                bSaveTitleAndKey = True
             End If
 
 
-            SaveMatrixAsPajekFileF(sfdSave.FileName, sgNodeName, igNodeX, igNodeY, fgNodeSize, cgNodeFill, cgNodeBoundary, sgNodeShape, igNodeCount, igArrowSource, igArrowTarget, fgArrowWidth, igArrowCount, mnuDrawArrowsOnLines.Checked, False, lsTitle_Key)
+            SaveMatrixAsPajekFileF(sfdSave.FileName, sgNodeName, igNodeX, igNodeY, fgNodeSize, cgNodeFill, cgNodeBoundary, sgNodeShape, igNodeCount, igArrowSource, igArrowTarget, fgArrowWidth, igArrowCount, mnuDrawArrowsOnLines.Checked, False, bSaveTitleAndKey)
 
         End If
 

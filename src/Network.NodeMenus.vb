@@ -431,16 +431,16 @@ Partial Public Class Network
     Private Sub mnuStretchSelectedNodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStretchSelectedNodes.Click
         Dim sStretchHorizontal, sStretchVertical As String
         Dim iNode, iXMin, iYMin, iXMax, iYMax As Integer
-        Dim iStretchHorizontal, iStretchVertical As Double
+        Dim fStretchHorizontal, fStretchVertical As Double
         sStretchHorizontal = InputBox("Enter factor to stretch in the x direction, 1 for no stretch, or -1 to cancel", , "-1")
         sStretchVertical = InputBox("Enter factor to stretch in the y direction, 1 for no stretch, or -1 to cancel", , "-1")
-        iStretchHorizontal = Val(sStretchHorizontal)
-        iStretchVertical = Val(sStretchVertical)
+        fStretchHorizontal = Val(sStretchHorizontal)
+        fStretchVertical = Val(sStretchVertical)
         ' An iXMin still at 1000 after the loop is read as no selected node.
         iXMin = 1000 : iYMin = 1000
         ' A horizontal factor must be above 0. A vertical factor of 0 is allowed and flattens the
         ' selection onto the row y = iYMin.
-        If iStretchHorizontal > 0 And iStretchVertical >= 0 Then
+        If fStretchHorizontal > 0 And fStretchVertical >= 0 Then
             For iNode = 1 To igNodeCount + igInformationalNodes
                 If bgNodeSelected(iNode) Then
                     If iXMin > igNodeX(iNode) Then iXMin = igNodeX(iNode)
@@ -455,14 +455,14 @@ Partial Public Class Network
             End If
             ' The stretch is anchored at the selection's top-left corner, so the new right edge is
             ' iXMin + factor*(iXMax-iXMin), checked against the form width less a 50-pixel margin.
-            If iXMin + iStretchHorizontal * (iXMax - iXMin) > Me.Width - 50 Then
-                If MsgBox("The x coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iXMin + iStretchHorizontal * (iXMax - iXMin)).ToString & "=new height: Screen height=" & CInt(Me.Width - 50).ToString) <> MsgBoxResult.Yes Then
+            If iXMin + fStretchHorizontal * (iXMax - iXMin) > Me.Width - 50 Then
+                If MsgBox("The x coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iXMin + fStretchHorizontal * (iXMax - iXMin)).ToString & "=new height: Screen height=" & CInt(Me.Width - 50).ToString) <> MsgBoxResult.Yes Then
                     ' don't want to stretch!
                     Exit Sub
                 End If
             End If
-            If iYMin + iStretchVertical * (iYMax - iYMin) > Me.Height - 50 Then
-                If MsgBox("The Y coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iYMin + iStretchVertical * (iYMax - iYMin)).ToString & "=new height: Screen height=" & CInt(Me.Height - 50).ToString) <> MsgBoxResult.Yes Then
+            If iYMin + fStretchVertical * (iYMax - iYMin) > Me.Height - 50 Then
+                If MsgBox("The Y coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iYMin + fStretchVertical * (iYMax - iYMin)).ToString & "=new height: Screen height=" & CInt(Me.Height - 50).ToString) <> MsgBoxResult.Yes Then
                     ' don't want to stretch!
                     Exit Sub
                 End If
@@ -471,8 +471,8 @@ Partial Public Class Network
                 If bgNodeSelected(iNode) Then
                     ' For example, iXMin 100, node x 150 and factor 2 give 100 + 2*50 = 200. The
                     ' Double result is rounded when stored in the Integer array.
-                    igNodeX(iNode) = iXMin + iStretchHorizontal * (igNodeX(iNode) - iXMin)
-                    igNodeY(iNode) = iYMin + iStretchVertical * (igNodeY(iNode) - iYMin)
+                    igNodeX(iNode) = iXMin + fStretchHorizontal * (igNodeX(iNode) - iXMin)
+                    igNodeY(iNode) = iYMin + fStretchVertical * (igNodeY(iNode) - iYMin)
                 End If
             Next
             Me.Invalidate()
@@ -592,10 +592,10 @@ SaveNodeDegreeFinished:
     End Sub
 
     Private Sub CountArrowsByNodeColour(ByVal sOutput As String)
-        Dim iNewNumberOfColours As Integer
-        Dim sSourceNode, sTargetNode As String
-        Dim iSourceNode, iTargetNode As Integer
-        Dim bNewNode As Boolean
+        Dim iColour As Integer
+        Dim sSourceColour, sTargetColour As String
+        Dim iSourceColour, iTargetColour As Integer
+        Dim bColourListed As Boolean
         Dim iDifColourNumbers As Integer
         Dim iNumOfNodesOfCol() As Integer
         Dim sDifColours(40) As String
@@ -610,52 +610,51 @@ SaveNodeDegreeFinished:
         ' fit.
         For iArrow = 1 To igArrowCount
             ' work out colour of source
-            sSourceNode = cgNodeFill(igArrowSource(iArrow)).Name
-            bNewNode = False
+            sSourceColour = cgNodeFill(igArrowSource(iArrow)).Name
+            bColourListed = False
             For iCounter = 1 To iDifColourNumbers
-                ' Despite its name, bNewNode becomes True when the colour is already listed, and
-                ' iSourceNode then takes that colour's number.
-                If (sSourceNode = sDifColours(iCounter)) Then
-                    iSourceNode = iCounter
-                    bNewNode = True
+                ' When the colour is already listed, iSourceColour takes that colour's number.
+                If (sSourceColour = sDifColours(iCounter)) Then
+                    iSourceColour = iCounter
+                    bColourListed = True
                 End If
             Next
-            If Not bNewNode Then
+            If Not bColourListed Then
                 ' add a new colour to count
                 iDifColourNumbers += 1
-                sDifColours(iDifColourNumbers) = sSourceNode
-                iSourceNode = iDifColourNumbers
+                sDifColours(iDifColourNumbers) = sSourceColour
+                iSourceColour = iDifColourNumbers
             End If
-            sTargetNode = cgNodeFill(igArrowTarget(iArrow)).Name
-            bNewNode = False
+            sTargetColour = cgNodeFill(igArrowTarget(iArrow)).Name
+            bColourListed = False
             For iCounter = 1 To iDifColourNumbers
-                If (sTargetNode = sDifColours(iCounter)) Then
-                    iTargetNode = iCounter
-                    bNewNode = True
+                If (sTargetColour = sDifColours(iCounter)) Then
+                    iTargetColour = iCounter
+                    bColourListed = True
                 End If
             Next
-            If Not bNewNode Then
+            If Not bColourListed Then
                 ' add a new colour to count
                 iDifColourNumbers += 1
-                sDifColours(iDifColourNumbers) = sTargetNode
-                iTargetNode = iDifColourNumbers
+                sDifColours(iDifColourNumbers) = sTargetColour
+                iTargetColour = iDifColourNumbers
             End If
-            iArrowTypeCount(iSourceNode, iTargetNode) += 1
+            iArrowTypeCount(iSourceColour, iTargetColour) += 1
         Next
         ' number of nodes of colour
         For iCounter = 1 To igNodeCount
-            sTargetNode = cgNodeFill(iCounter).Name
-            bNewNode = False
-            For iNewNumberOfColours = 1 To iDifColourNumbers
-                If (sTargetNode = sDifColours(iNewNumberOfColours)) Then
-                    iNumOfNodesOfCol(iNewNumberOfColours) += 1
-                    bNewNode = True
+            sTargetColour = cgNodeFill(iCounter).Name
+            bColourListed = False
+            For iColour = 1 To iDifColourNumbers
+                If (sTargetColour = sDifColours(iColour)) Then
+                    iNumOfNodesOfCol(iColour) += 1
+                    bColourListed = True
                 End If
             Next
-            If Not bNewNode Then
+            If Not bColourListed Then
                 ' add a new colour to count
                 iDifColourNumbers += 1
-                sDifColours(iDifColourNumbers) = sTargetNode
+                sDifColours(iDifColourNumbers) = sTargetColour
                 iNumOfNodesOfCol(iDifColourNumbers) += 1
             End If
         Next
@@ -681,16 +680,16 @@ SaveNodeDegreeFinished:
 
         ' write header
         srWriteStats.Write("From\To")
-        For iNewNumberOfColours = 1 To iDifColourNumbers
-            srWriteStats.Write(vbTab & sDifColours(iNewNumberOfColours))
+        For iColour = 1 To iDifColourNumbers
+            srWriteStats.Write(vbTab & sDifColours(iColour))
         Next
         srWriteStats.WriteLine()
 
         ' outer loop
-        For iSourceNode = 1 To iDifColourNumbers
-            srWriteStats.Write(sDifColours(iSourceNode))
-            For iTargetNode = 1 To iDifColourNumbers
-                srWriteStats.Write(vbTab & iArrowTypeCount(iSourceNode, iTargetNode))
+        For iSourceColour = 1 To iDifColourNumbers
+            srWriteStats.Write(sDifColours(iSourceColour))
+            For iTargetColour = 1 To iDifColourNumbers
+                srWriteStats.Write(vbTab & iArrowTypeCount(iSourceColour, iTargetColour))
             Next
             srWriteStats.WriteLine()
         Next
@@ -698,26 +697,26 @@ SaveNodeDegreeFinished:
 
         ' write header
         srWriteStats.Write("From\To")
-        For iNewNumberOfColours = 1 To iDifColourNumbers
-            srWriteStats.Write(vbTab & sDifColours(iNewNumberOfColours))
+        For iColour = 1 To iDifColourNumbers
+            srWriteStats.Write(vbTab & sDifColours(iColour))
         Next
         srWriteStats.WriteLine()
 
         ' outer loop
-        For iSourceNode = 1 To iDifColourNumbers
-            srWriteStats.Write(sDifColours(iSourceNode))
-            For iTargetNode = 1 To iDifColourNumbers
-                If iSourceNode <> iTargetNode Then
+        For iSourceColour = 1 To iDifColourNumbers
+            srWriteStats.Write(sDifColours(iSourceColour))
+            For iTargetColour = 1 To iDifColourNumbers
+                If iSourceColour <> iTargetColour Then
                     ' Off the diagonal, density is arrows from one colour to another divided by
                     ' every possible ordered pair between them, e.g. 6 arrows, 3 red and 4 blue
                     ' nodes gives 6/(3*4) = 0.5000.
-                    srWriteStats.Write(vbTab & Format(iArrowTypeCount(iSourceNode, iTargetNode) / iNumOfNodesOfCol(iSourceNode) / iNumOfNodesOfCol(iTargetNode), "0.0000"))
+                    srWriteStats.Write(vbTab & Format(iArrowTypeCount(iSourceColour, iTargetColour) / iNumOfNodesOfCol(iSourceColour) / iNumOfNodesOfCol(iTargetColour), "0.0000"))
                 Else
                     ' On the diagonal, the divisor n^2-n counts ordered pairs of distinct nodes
                     ' within one colour, e.g. 4 arrows among 3 red nodes gives 4/6 = 0.6667. A
                     ' colour with a single node divides 0 by 0 in Double arithmetic, so no
                     ' exception is raised.
-                    srWriteStats.Write(vbTab & Format(iArrowTypeCount(iTargetNode, iTargetNode) / ((iNumOfNodesOfCol(iTargetNode) ^ 2) - iNumOfNodesOfCol(iTargetNode)), "0.0000"))
+                    srWriteStats.Write(vbTab & Format(iArrowTypeCount(iTargetColour, iTargetColour) / ((iNumOfNodesOfCol(iTargetColour) ^ 2) - iNumOfNodesOfCol(iTargetColour)), "0.0000"))
                 End If
             Next
             srWriteStats.WriteLine()

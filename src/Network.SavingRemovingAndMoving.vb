@@ -62,14 +62,14 @@ Partial Public Class Network
         Dim I As Integer
 
         '''' creates a new text file, whether the file path exists or not:
-        Dim testWriter As New StreamWriter(sFileName, False)
+        Dim swPajekFile As New StreamWriter(sFileName, False)
 
 
         '''''''''''''''''''''''''''''''''''''''''''''''''''
         ' sort out nodes
         '''''''''''''''''''''''''''''''''''''''''''''''''''
         '''' Vertices section - includes node details
-        testWriter.WriteLine("*Vertices" & Str(iNodeCount + iKeyInformationalNodes))
+        swPajekFile.WriteLine("*Vertices" & Str(iNodeCount + iKeyInformationalNodes))
 
         Dim sNodeText, sNodeShapeText As String
 
@@ -120,7 +120,7 @@ Partial Public Class Network
             ' and y are the node's share of the screen extent, so with a screen from 100 to 900 a
             ' node at x 500 is written as 0.5000. The screen width and height must be non-zero for
             ' the ratio to be finite.
-            testWriter.WriteLine(Str(I) & " """ & sNodeText & sNodeShapeText _
+            swPajekFile.WriteLine(Str(I) & " """ & sNodeText & sNodeShapeText _
                 & cNodeFill(I).Name & " bc " & cNodeBoundary(I).Name _
                 & " x_fact " & s_ConvertNumberToString(fNodeSize(I), 4) _
                 & " y_fact " & s_ConvertNumberToString(fNodeSize(I), 4) _
@@ -133,20 +133,20 @@ Partial Public Class Network
         ' *Arcs marks directed links and *Edges undirected ones. The link lines below are the same
         ' either way.
         If bArrows = True Then
-            testWriter.WriteLine("*Arcs")
+            swPajekFile.WriteLine("*Arcs")
         Else
-            testWriter.WriteLine("*Edges")
+            swPajekFile.WriteLine("*Edges")
         End If
 
         For I = 1 To iArrowCount
             ' Str puts a leading space before a non-negative number, so this yields " 3 7" with
             ' the two node numbers already apart. Arrow ends must be node positions as numbered in
             ' the vertices section above.
-            testWriter.WriteLine(Str(iArrowSource(I)) & Str(iArrowTarget(I)) _
+            swPajekFile.WriteLine(Str(iArrowSource(I)) & Str(iArrowTarget(I)) _
               & " " & s_ConvertNumberToString(fArrowWidth(I), 2) & " c black")
         Next I
 
-        testWriter.Close()
+        swPajekFile.Close()
 
     End Sub
 

@@ -31,31 +31,31 @@ Partial Public Class Network
         Dim iMaxScreenX As Integer
         Dim iMaxScreenY As Integer
 
-        Dim iPinnedX As Integer
+        Dim iTextOffset As Integer
 
         GetScreenDimensions(iMinScreenX, iMinScreenY, iMaxScreenX, iMaxScreenY, False)
-        Call GetNetworkDimensionsRelativeToScreen(iMinX, iMinY, iMaxX, iMaxY, iPinnedX)
+        Call GetNetworkDimensionsRelativeToScreen(iMinX, iMinY, iMaxX, iMaxY, iTextOffset)
 
         ' Puts the leftmost and topmost node at (2, 2), so the scaling below starts from a fixed
         ' corner.
         Call MoveAllNodes(2 - iMinX, 2 - iMinY) 'so network fits perfectly in screen
 
-        Call GetNetworkDimensionsRelativeToScreen(iMinX, iMinY, iMaxX, iMaxY, iPinnedX)
+        Call GetNetworkDimensionsRelativeToScreen(iMinX, iMinY, iMaxX, iMaxY, iTextOffset)
         sbpInfo.Text = "(" & iMinX & ", " & iMinY & ") to (" & iMaxX & ", " & iMaxY & ") "
 
-        ' The width taken up by pinned nodes is removed from both the screen and the network, so
-        ' only the unpinned part is stretched.
-        fX = (iMaxScreenX - iPinnedX - iMinScreenX - iExtraX) 'screen dimensions
+        ' iTextOffset, how far label text reaches past the right-hand limit, is removed from both
+        ' the screen and the network, so the labels still fit after stretching.
+        fX = (iMaxScreenX - iTextOffset - iMinScreenX - iExtraX) 'screen dimensions
 
         ' When there is no horizontal spread, a factor of 1 avoids dividing by zero or a negative
-        ' span. Example: screen 0 to 1000, pinned 100, network 2 to 202, gives fX = (1000 - 100 -
-        ' 10) / (202 - 100 - 2) = 8.9.
-        If (iMaxX - iPinnedX) <= iMinX Then
+        ' span. Example: screen 0 to 1000, text offset 100, network 2 to 202, gives
+        ' fX = (1000 - 100 - 10) / (202 - 100 - 2) = 8.9.
+        If (iMaxX - iTextOffset) <= iMinX Then
             fX = 1
         Else
             ' The 10 pixels taken off leave a right margin. The vertical factor below has no such
             ' margin.
-            fX = (fX - 10) / (iMaxX - iPinnedX - iMinX)
+            fX = (fX - 10) / (iMaxX - iTextOffset - iMinX)
         End If
 
         fY = (iMaxScreenY - iMinScreenY - iExtraY) 'screen dimensions
@@ -68,7 +68,7 @@ Partial Public Class Network
 
         Call StretchAllNodesAbsolute(fX, fY)
 
-        Call GetNetworkDimensionsRelativeToScreen(iMinX, iMinY, iMaxX, iMaxY, iPinnedX)
+        Call GetNetworkDimensionsRelativeToScreen(iMinX, iMinY, iMaxX, iMaxY, iTextOffset)
         sbpInfo.Text &= "stretched (" & Format(fX, "0.00") & "," & Format(fY, "0.00") & ") ->(" & iMinX & ", " & iMinY & ") to (" & iMaxX & ", " & iMaxY & ") "
         sbpInfo.Text &= " screen= (" & iMinScreenX & ", " & iMinScreenY & ") to (" & iMaxScreenX & ", " & iMaxScreenY & ") "
 
@@ -581,9 +581,9 @@ Partial Public Class Network
     ''' </summary>
     Sub NewmanPartition(ByRef iMaxSeparations As Integer, _
         ByVal fMinEigenvalue As Double)
-        Dim iCounter As Integer, iModularity As Integer, iArrowSource2(,) As Integer
+        Dim iCounter As Integer, iCommunityCount As Integer, iSymmetricMatrix(,) As Integer
         Dim iConnectionNumber() As Integer
-        Dim iXCounter As Integer, iCommunityNumber() As Integer
+        Dim iMatrixRow As Integer, iCommunityNumber() As Integer
         Dim bIncludeNode() As Boolean
         Dim iNodes As Integer
         Dim iColour() As Integer
@@ -606,7 +606,7 @@ Partial Public Class Network
 
         Call GSAE.ConvertLinkListToMatrixIgnoringIsolatedNodes(igArrowSource, _
             igArrowTarget, iConnectionNumber, igArrowCount, igNodeCount, _
-            bIncludeNode, iArrowSource2, iNodes)
+            bIncludeNode, iSymmetricMatrix, iNodes)
 
         ' Sized only after conversion, because iNodes, the count of nodes that are not isolated,
         ' is known only then.
@@ -616,7 +616,7 @@ Partial Public Class Network
         prgProgress.Value = 1
         Call Application.DoEvents() 'show progress bar is visible
 
-        Call GSAE.MakeSymmetricMatrix(iArrowSource2, iNodes)
+        Call GSAE.MakeSymmetricMatrix(iSymmetricMatrix, iNodes)
 
         prgProgress.Maximum = 3 'very few stages apart  from matrix
         prgProgress.Value = 2
@@ -625,8 +625,8 @@ Partial Public Class Network
         'made matrix symmetric (not the hierarchy)
         If igNodeCount > 0 Then
             ' Skipped for an empty network. In that case no node is recoloured.
-            Call GSAE.MakeNewmanCommunities(iArrowSource2, iNodes, 0.0001, 1000, _
-                fMinEigenvalue, iMaxSeparations, iCommunityNumber, iModularity)
+            Call GSAE.MakeNewmanCommunities(iSymmetricMatrix, iNodes, 0.0001, 1000, _
+                fMinEigenvalue, iMaxSeparations, iCommunityNumber, iCommunityCount)
             'community number returns a number for each node containing the
             'community id that node is assigned to
 
@@ -640,19 +640,19 @@ Partial Public Class Network
                 If bIncludeNode(iCounter) Then
                     ' Included nodes are numbered 1 to iNodes in the same ascending order as the
                     ' matrix rows. This counter turns a node number into its row.
-                    iXCounter += 1
+                    iMatrixRow += 1
                     ' Each included node takes its community ID as its colour number. Excluded
                     ' (isolated) nodes get 0, which is drawn black.
-                    iColour(iCounter) = iCommunityNumber(iXCounter)
+                    iColour(iCounter) = iCommunityNumber(iMatrixRow)
                 Else
                 'add one to an existing community -- easier
                     iColour(iCounter) = 0
                 End If
             Next iCounter
 
-            ' iModularity is passed as the colour count, so it only decides whether the
+            ' iCommunityCount is passed as the colour count, so it only decides whether the
             ' too-many-colours warning appears.
-            Call ColourNodes(iColour, iModularity)
+            Call ColourNodes(iColour, iCommunityCount)
         End If
 
         ' Resets the bar, including when the network was empty.

@@ -128,9 +128,9 @@ Module Sort
     ''' </summary>
     Public Function b_ListIsSortedAscending(ByRef iArray() As Integer, ByRef l As Integer, ByRef r As Integer) As Boolean
         ' checks if an array is sorted in ascending order
-        Dim f As Integer
-        For f = l To r - 1
-            If iArray(f) > iArray(f + 1) Then Return False
+        Dim i As Integer
+        For i = l To r - 1
+            If iArray(i) > iArray(i + 1) Then Return False
         Next
         Return True
     End Function
@@ -279,8 +279,8 @@ Module Sort
         ' a second array of numbers (which is sorted along wth the first, but as a pointer "datum")
         ' e.g. so QuickSortNumbersWithNumbers(fFrequencyList, iSecondData, 1, r)
         ' would sort the frequencies in the first array and the other would "march with" the ordering
-        Dim i, j As Integer, int As Integer
-        Dim middle, less As Double
+        Dim i, j As Integer, iTempSecond As Integer
+        Dim middle, fTempMain As Double
         i = l
         j = r
         middle = fMainArray(CType((((r + l) / 2)), Integer))
@@ -292,12 +292,12 @@ Module Sort
                 j = j - 1
             End While
             If i <= j Then
-                int = iSecondArray(i)
-                less = fMainArray(i)
+                iTempSecond = iSecondArray(i)
+                fTempMain = fMainArray(i)
                 iSecondArray(i) = iSecondArray(j)
                 fMainArray(i) = fMainArray(j)
-                iSecondArray(j) = int
-                fMainArray(j) = less
+                iSecondArray(j) = iTempSecond
+                fMainArray(j) = fTempMain
                 i = i + 1
                 j = j - 1
             End If
@@ -468,9 +468,9 @@ Module Sort
         ' a second (and third) array of numbers (which is sorted along with the first, but as a pointer "datum")
         ' here we sort iMainArray and iSecondData among them arrays ascending by iMainArray
         ' e.g. QuickSortNumbersWith2NumbersAscending(iMainArray, iSecondArray, fThirdArray, 1, r)
-        Dim i, j, iTempSecond, iInt As Integer
+        Dim i, j, iTempSecond, iTempMain As Integer
         Dim middle As Integer
-        Dim less As Single
+        Dim fTempThird As Single
         i = l
         j = r
         middle = iMainArray(((r + l) / 2))
@@ -483,14 +483,14 @@ Module Sort
             End While
             If i <= j Then
                 iTempSecond = iSecondArray(i)
-                less = fThirdArray(i)
-                iInt = iMainArray(i)
+                fTempThird = fThirdArray(i)
+                iTempMain = iMainArray(i)
                 iSecondArray(i) = iSecondArray(j)
                 fThirdArray(i) = fThirdArray(j)
                 iMainArray(i) = iMainArray(j)
                 iSecondArray(j) = iTempSecond
-                fThirdArray(j) = less
-                iMainArray(j) = iInt
+                fThirdArray(j) = fTempThird
+                iMainArray(j) = iTempMain
                 i = i + 1
                 j = j - 1
             End If
