@@ -621,13 +621,11 @@ Partial Public Class Network
     Private Sub CalculateCentralitiesForSavedPajekNetwork(ByRef sPajekFile As String, ByRef sCentralityResultsFile As String)
         Dim iNodeCount As Integer
         ' The loaded network is capped at 10000 nodes and 50000 links by these fixed array sizes.
-        Const igMAX_NODES As Integer = 10000
-        Const iMAX_LINKS As Integer = igMAX_NODES * 5
-        Dim sNodeName(igMAX_NODES) As String
-        Dim fNodeSize(igMAX_NODES) As Single
+        Dim sNodeName(MAX_NODES) As String
+        Dim fNodeSize(MAX_NODES) As Single
         Dim iArrowCount As Integer
-        Dim iArrowSource(iMAX_LINKS), iArrowTarget(iMAX_LINKS) As Integer
-        Dim fArrowWeight(iMAX_LINKS) As Single
+        Dim iArrowSource(MAX_ARROWS), iArrowTarget(MAX_ARROWS) As Integer
+        Dim fArrowWeight(MAX_ARROWS) As Single
         'load pajek network from file into local arrays
         LoadPajekNetworkNodesAndArrowsFromFile(sPajekFile, sNodeName, fNodeSize, iNodeCount, iArrowSource, iArrowTarget, fArrowWeight, iArrowCount)
 

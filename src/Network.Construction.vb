@@ -53,37 +53,37 @@ Partial Public Class Network
     Dim igMouseDraggedFromY As Integer ' Mouse dragging from Y co-ordinates
 
     ' Node details
-    Dim igNodeX(10000) As Integer ' X position of nodes
+    Dim igNodeX(MAX_NODES) As Integer ' X position of nodes
     ''' <summary>
     ''' Every node array is indexed by the same node number, so entry i in each array describes one
     ''' node. An upper bound of 10000 gives 10001 slots, indices 0 to 10000.
     ''' </summary>
-    Dim igNodeY(10000) As Integer ' Y position of nodes
+    Dim igNodeY(MAX_NODES) As Integer ' Y position of nodes
 
-    Dim bgNodeSelected(10000) As Boolean ' True if the node is selected
-    Dim fgNodeSize(10000) As Single ' size of the node, will make this variable later
-    Dim igNodeBorderWidth(10000) As Integer ' width of node's border
+    Dim bgNodeSelected(MAX_NODES) As Boolean ' True if the node is selected
+    Dim fgNodeSize(MAX_NODES) As Single ' size of the node, will make this variable later
+    Dim igNodeBorderWidth(MAX_NODES) As Integer ' width of node's border
     ''' <summary>
     ''' Color is a structure, so unset fill and boundary entries hold Color.Empty rather than a
     ''' drawable colour.
     ''' </summary>
-    Dim cgNodeFill(10000) As Color ' Node fill colour
-    Dim cgNodeBoundary(10000) As Color ' boundary line  colour
+    Dim cgNodeFill(MAX_NODES) As Color ' Node fill colour
+    Dim cgNodeBoundary(MAX_NODES) As Color ' boundary line  colour
     ''' <summary>
     ''' Unset name, info and shape entries are Nothing, not empty strings, so string calls on them
     ''' need a check first.
     ''' </summary>
-    Dim sgNodeName(10000) As String ' Name to display in node
-    Dim sgNodeInfo(10000) As String ' Name with additional info appended (e.g. for a URL a page title)
-    Dim sgNodeShape(10000) As String ' Shape for node
+    Dim sgNodeName(MAX_NODES) As String ' Name to display in node
+    Dim sgNodeInfo(MAX_NODES) As String ' Name with additional info appended (e.g. for a URL a page title)
+    Dim sgNodeShape(MAX_NODES) As String ' Shape for node
     ''' <summary>
     ''' Font entries start as Nothing until a font is assigned to that node.
     ''' </summary>
-    Dim fngNodeFont(10000) As Font ' The font of the text associated with a node
+    Dim fngNodeFont(MAX_NODES) As Font ' The font of the text associated with a node
     ''' <summary>
     ''' All entries start False, so no node is held in place until one is set.
     ''' </summary>
-    Dim bgPinNode(10000) As Boolean ' If true the node is held in position (used in drawing layout algorithms)
+    Dim bgPinNode(MAX_NODES) As Boolean ' If true the node is held in position (used in drawing layout algorithms)
 
 
     Dim igKeyCols As Integer = 1 ' Number of columns to divide the key into
@@ -92,17 +92,17 @@ Partial Public Class Network
     Dim bgArrowTwinsCalculated As Boolean = False
     ' are there arrows that connect the same two nodes (this slows things down a lot, so is only calculated when neessary)
 
-    Dim igArrowSource(50000) As Integer ' Source of arrow
+    Dim igArrowSource(MAX_ARROWS) As Integer ' Source of arrow
     ''' <summary>
     ''' The arrow arrays share one arrow index, 0 to 50000 (50001 slots), separate from the node
     ''' bound.
     ''' </summary>
-    Dim igArrowTarget(50000) As Integer ' Target of arrow
-    Dim igArrowTwin(50000) As Integer ' A second arrow with the same source and target (or target and source)
-    Dim igArrowDisplaceX(50000) As Integer ' Displacement of the arrow for drawing purposes
-    Dim igArrowDisplaceY(50000) As Integer ' Displacement of the arrow for drawing purposes
-    Dim fgArrowWidth(50000) As Single ' Width of the arrow line
-    Dim cgArrowColor(50000) As Color ' The color of the arrow
+    Dim igArrowTarget(MAX_ARROWS) As Integer ' Target of arrow
+    Dim igArrowTwin(MAX_ARROWS) As Integer ' A second arrow with the same source and target (or target and source)
+    Dim igArrowDisplaceX(MAX_ARROWS) As Integer ' Displacement of the arrow for drawing purposes
+    Dim igArrowDisplaceY(MAX_ARROWS) As Integer ' Displacement of the arrow for drawing purposes
+    Dim fgArrowWidth(MAX_ARROWS) As Single ' Width of the arrow line
+    Dim cgArrowColor(MAX_ARROWS) As Color ' The color of the arrow
 
     Dim igPrinterOffsetX As Integer = 0 ' Used for printing
     Dim igPrinterOffsetY As Integer = 0
