@@ -421,7 +421,7 @@ Class GraphStructureAnalysisEnvironment
         Try
             swOutfile = New IO.StreamWriter(sKeyFileName)
             For iNodeIndex = 1 To iNodeCount
-                swOutfile.WriteLine(CStr(iNodeIndex) & vbTab & CStr(sNodeLabels(iNodeIndex)))
+                swOutfile.WriteLine(CStr(iNodeIndex) & vbTab & sNodeLabels(iNodeIndex))
             Next iNodeIndex
             swOutfile.Close()
         Catch e As Exception
@@ -546,7 +546,6 @@ ByRef iLinkListCount As Integer, ByVal iNodeCount As Integer, ByRef bNodeConnect
     Private Sub ConvertTargetListToLinkList(ByVal iNodeCount As Integer, ByRef iLinkTargetList() As Integer, ByRef iLinkTargetListValue() As Integer, ByRef iLinkTargetListCount As Integer,
                                             ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer,
                                             ByRef iLinkListI() As Integer, ByRef iLinkListJ() As Integer, ByRef iLinkListValue() As Integer, ByRef iLinkListCount As Integer)
-        Dim iLinkListIndex As Integer
         Dim iNodeIndex As Integer
         Dim iLink As Integer
 
@@ -557,9 +556,8 @@ ByRef iLinkListCount As Integer, ByVal iNodeCount As Integer, ByRef bNodeConnect
             iLinkListValue = iLinkTargetListValue
 
             For iNodeIndex = 1 To iNodeCount
-                iLinkListIndex = iNodeLinksStart(iNodeIndex)
                 ' A node with no links has the range 0 to −1 and is skipped.
-                For iLink = iLinkListIndex To iNodeLinksEnd(iNodeIndex)
+                For iLink = iNodeLinksStart(iNodeIndex) To iNodeLinksEnd(iNodeIndex)
                     iLinkListI(iLink) = iNodeIndex
                 Next
             Next
@@ -574,7 +572,6 @@ ByRef iLinkTargetList() As Integer, ByRef iLinkTargetListValue() As Integer, ByR
 ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer, _
 ByRef iMatrix(,) As Integer)
         Dim iNodeIndex As Integer
-        Dim iLinkListIndex As Integer
         Dim iLink As Integer
 
 
@@ -582,8 +579,7 @@ ByRef iMatrix(,) As Integer)
             ReDim iMatrix(iNodeCount, iNodeCount)
 
             For iNodeIndex = 1 To iNodeCount
-                iLinkListIndex = iNodeLinksStart(iNodeIndex)
-                For iLink = iLinkListIndex To iNodeLinksEnd(iNodeIndex)
+                For iLink = iNodeLinksStart(iNodeIndex) To iNodeLinksEnd(iNodeIndex)
                     iMatrix(iNodeIndex, iLinkTargetList(iLink)) = iLinkTargetListValue(iLink)
                 Next
             Next
@@ -1867,11 +1863,9 @@ EndOfFile:
         Dim iLineCount As Integer
         Dim iCurrentFromNode As Integer
         Dim sBufferString As String
-        Dim iArraySize As Integer
         Dim sNodeLabel() As String
 
-        iArraySize = igGsaeDefaultMaxNodes
-        ReDim sNodeLabel(iArraySize)
+        ReDim sNodeLabel(igGsaeDefaultMaxNodes)
 
         Call FileOpen(1, sSourceKeyFile, OpenMode.Input)
         Do While Not EOF(1)

@@ -82,7 +82,7 @@ Partial Public class Network
         fWidthChange = CSng(Val(InputBox("Enter multiplier - e.g., 0.1 for 10% of current widths", , "0.1")))
         ' Val returns 0 for text without a leading number, so bad input reaches this confirmation
         ' too.
-        If CBool(fWidthChange = 0) Then
+        If fWidthChange = 0 Then
             Select Case MsgBox("Are you sure you want to change widths to 0?", MsgBoxStyle.YesNoCancel)
                 Case MsgBoxResult.No
                     Exit Sub
@@ -543,7 +543,7 @@ Partial Public class Network
         End If
 
         ' can't fit any closer
-        If CBool(fCurrentDist = fNewDist) Then Exit Sub
+        If fCurrentDist = fNewDist Then Exit Sub
 
         ' if n1 is a larger node than n2, then swap, so n2 is is bigger
         If f_NodeRadiusDrawn(iNode1) < f_NodeRadiusDrawn(iNode2) Then

@@ -136,7 +136,6 @@ Partial Public Class Network
         End If
 
         Dim i As Integer
-        Dim sLessFormName, sShortName As String
 
         iNameTrieCount = 0
 
@@ -144,11 +143,9 @@ Partial Public Class Network
             If sgNodeName(i) = "" Then
                 ' An unnamed node still gets its own entry, built from its number, so every node
                 ' from 1 to igNodeCount inserts one string into the trie.
-                sLessFormName = "z0z0z" & CStr(i)
-                i_GetTriePositionForString(sLessFormName, sName, iNameLessPtr, iNameMorePtr, iNameTrieCount, True)
+                i_GetTriePositionForString("z0z0z" & CStr(i), sName, iNameLessPtr, iNameMorePtr, iNameTrieCount, True)
             Else
-                sShortName = s_NodeNameOnly(i)
-                i_GetTriePositionForString(sShortName, sName, iNameLessPtr, iNameMorePtr, iNameTrieCount, True)
+                i_GetTriePositionForString(s_NodeNameOnly(i), sName, iNameLessPtr, iNameMorePtr, iNameTrieCount, True)
             End If
         Next i
     End Sub

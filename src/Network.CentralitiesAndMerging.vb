@@ -163,7 +163,6 @@ Partial Public Class Network
         ' Run centrality calculations on files in folder
 
         Dim sFilename As String
-        Dim sTextFile As String
 
         fbdFolders.Description = "Folder containing Pajek files"
         If (fbdFolders.ShowDialog() = Windows.Forms.DialogResult.OK) Then
@@ -171,8 +170,7 @@ Partial Public Class Network
             ' file of that name. A three-letter extension pattern in Directory.GetFiles also
             ' matches longer extensions that start with it, such as .netx.
             For Each sFilename In Directory.GetFiles(fbdFolders.SelectedPath, "*.net")
-                sTextFile = s_ChopFileNameExtension(sFilename) & "_cent.txt"
-                CalculateCentralitiesForSavedPajekNetwork(sFilename, sTextFile)
+                CalculateCentralitiesForSavedPajekNetwork(sFilename, s_ChopFileNameExtension(sFilename) & "_cent.txt")
             Next
         End If
     End Sub

@@ -236,9 +236,9 @@ Partial Public Class Network
         For iNode As Integer = 1 To igNodeCount + igInformationalNodes
 
             fNodeHalfWidth = f_NodeRadiusDrawn(iNode)
-            rectFront.X = CSng(iOffsetX + igNodeX(iNode) - fNodeHalfWidth)  '* Method for drawing nodes with Pajek co-ordinates
+            rectFront.X = iOffsetX + igNodeX(iNode) - fNodeHalfWidth  '* Method for drawing nodes with Pajek co-ordinates
             rectFront.Width = (2 * fNodeHalfWidth)
-            rectFront.Y = CSng(ioffsetY + igNodeY(iNode) - fNodeHalfWidth)
+            rectFront.Y = ioffsetY + igNodeY(iNode) - fNodeHalfWidth
             rectFront.Height = rectFront.Width
 
             ' Informational nodes are nudged left a bit
@@ -299,7 +299,7 @@ Partial Public Class Network
                 End If
 
                 If Not fngNodeFont(iNode) Is Nothing Then
-                    nodeFont = CType(fngNodeFont(iNode), Font)
+                    nodeFont = fngNodeFont(iNode)
                 Else
                     nodeFont = fntgDefaultFont
                 End If
@@ -370,7 +370,7 @@ Partial Public Class Network
 
                     ' The upper extent is raised because this text sits one font height plus 2 px
                     ' above the node centre.
-                    If igMinDrawnY > igNodeY(iNode) - nodeFont.Height - 2 Then igMinDrawnY = CInt(igNodeY(iNode) - nodeFont.Height - 2)
+                    If igMinDrawnY > igNodeY(iNode) - nodeFont.Height - 2 Then igMinDrawnY = igNodeY(iNode) - nodeFont.Height - 2
                     g.DrawString(sDrawLabel, nodeFont, nameBrush, CSng(igNodeX(iNode) + iOffsetX), CSng(igNodeY(iNode) + ioffsetY - nodeFont.Height - 2))
                 End If
             End If

@@ -684,7 +684,7 @@ Partial Public Class Network
             DrawArrows(e.Graphics, 0, 0)
             DrawNodes(e.Graphics, 0, 0)
 
-            sbpPrintDimensions.Text = "Print dimensions, x:" & igMinDrawnX.ToString & "-" & igMaxDrawnX.ToString & " pix, y: " & igMinDrawnY.ToString & "-" & igMaxDrawnY.ToString & " px x: " & Format(igMinDrawnX / igPxIn, "0.00").ToString & "-" & Format(igMaxDrawnX / igPxIn, "0.00").ToString & " in, y:" & Format(igMinDrawnY / igPxIn, "0.00").ToString & "-" & Format(igMaxDrawnY / igPxIn, "0.00") & " in"
+            sbpPrintDimensions.Text = "Print dimensions, x:" & igMinDrawnX.ToString & "-" & igMaxDrawnX.ToString & " pix, y: " & igMinDrawnY.ToString & "-" & igMaxDrawnY.ToString & " px x: " & Format(igMinDrawnX / igPxIn, "0.00") & "-" & Format(igMaxDrawnX / igPxIn, "0.00") & " in, y:" & Format(igMinDrawnY / igPxIn, "0.00") & "-" & Format(igMaxDrawnY / igPxIn, "0.00") & " in"
         Catch ex As Exception
             ' Any drawing error shows a message, and End then stops the whole application.
             MsgBox("System error trying to draw network - please report to Jordan Avery and email network file and explanation of what you were doing." & vbCrLf & vbCrLf & ex.Message)

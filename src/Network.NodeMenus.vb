@@ -456,13 +456,13 @@ Partial Public Class Network
             ' The stretch is anchored at the selection's top-left corner, so the new right edge is
             ' iXMin + factor*(iXMax-iXMin), checked against the form width less a 50-pixel margin.
             If iXMin + fStretchHorizontal * (iXMax - iXMin) > Me.Width - 50 Then
-                If MsgBox("The x coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iXMin + fStretchHorizontal * (iXMax - iXMin)).ToString & "=new height: Screen height=" & CInt(Me.Width - 50).ToString) <> MsgBoxResult.Yes Then
+                If MsgBox("The x coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iXMin + fStretchHorizontal * (iXMax - iXMin)).ToString & "=new height: Screen height=" & (Me.Width - 50).ToString) <> MsgBoxResult.Yes Then
                     ' don't want to stretch!
                     Exit Sub
                 End If
             End If
             If iYMin + fStretchVertical * (iYMax - iYMin) > Me.Height - 50 Then
-                If MsgBox("The Y coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iYMin + fStretchVertical * (iYMax - iYMin)).ToString & "=new height: Screen height=" & CInt(Me.Height - 50).ToString) <> MsgBoxResult.Yes Then
+                If MsgBox("The Y coordinate of at least one point will cause it to be stretched off the screen! Are you sure you want to continue?", MsgBoxStyle.YesNoCancel, (iYMin + fStretchVertical * (iYMax - iYMin)).ToString & "=new height: Screen height=" & (Me.Height - 50).ToString) <> MsgBoxResult.Yes Then
                     ' don't want to stretch!
                     Exit Sub
                 End If

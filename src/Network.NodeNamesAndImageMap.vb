@@ -424,11 +424,10 @@ Partial Public Class Network
                 iArrowTarget(I) = igArrowSource(I)
             End If
         Next I
-        Dim iStartItem As Integer = 1
         Dim iEdgeCount As Integer
         ' Duplicates are counted by comparing each pair with the one before it, so this relies on
         ' the sort leaving identical (source, target) pairs next to each other.
-        Sort.QuickSortNumbersWithNumbers(iArrowSource, iArrowTarget, iStartItem, igArrowCount)
+        Sort.QuickSortNumbersWithNumbers(iArrowSource, iArrowTarget, 1, igArrowCount)
         iEdgeCount = 1
         For I As Integer = 2 To igArrowCount
             If iArrowSource(I) = iArrowSource(I - 1) AndAlso iArrowTarget(I) = iArrowTarget(I - 1) Then

@@ -212,11 +212,9 @@ Partial Public Class Network
 
     Private Sub mnuRemoveLinesNarrowerThanNumber_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuRemoveLinesNarrowerThanNumber.Click
 
-        Dim fTemp As Double
         ' Val returns 0 for Cancel or for text with no leading number, so nothing is removed
         ' unless some width is negative. Val reads "." as the decimal point whatever the culture.
-        fTemp = Val(InputBox("Enter the minimum width of the arrows to draw", , "1"))
-        Call Me.RemoveLinesNarrowerThanNumber(fTemp)
+        Call Me.RemoveLinesNarrowerThanNumber(Val(InputBox("Enter the minimum width of the arrows to draw", , "1")))
         ShowGraphInfo()
         Me.Invalidate()
     End Sub

@@ -715,7 +715,7 @@ Partial Public Class Network
         ' Cancel stops; other text that is not numeric gives a threshold of 0.
         sReply = InputBox("Enter the minimum threshold >0 for community formation (eigenvalue)", "", "2")
         If sReply = "" Then Exit Sub
-        dThreshold = CDbl(Val(sReply))
+        dThreshold = Val(sReply)
 
         Call NewmanPartition(igNodeCount, dThreshold) 'Min eigenvalue too small, and small eigenvalues seemt to be the irrelevant ones...
     End Sub
