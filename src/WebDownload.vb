@@ -27,7 +27,6 @@ Public Class WebDownload
     Public Shared LocalSave As Boolean
     Private Shared igCharPos As Integer
     Private Shared sgBaseURL As String
-    Private Shared igPageUsesHTMLBaseCommand As Integer
     Public Shared IncludesRelativePaths As Boolean
     Public Shared DontCheckHeaders As Boolean
     Public Shared AugmentedCrawl As Boolean
@@ -205,7 +204,6 @@ Public Class WebDownload
 
         LinkCount = 0
         igCharPos = 0
-        igPageUsesHTMLBaseCommand = 0
         If sURL <> "" Then
             sgBaseURL = s_URLPath(sURL)
         Else
@@ -216,7 +214,6 @@ Public Class WebDownload
             igCharPos = iBase
             sTagArgument = s_TagArgument("href", sHTML)
             If InStr(sTagArgument, "http://", CompareMethod.Text) > 0 Then
-                igPageUsesHTMLBaseCommand = -1
                 sgBaseURL = sTagArgument
                 If Mid(sgBaseURL, Len(sgBaseURL)) <> "/" Then sgBaseURL = sgBaseURL & "/"
             End If
@@ -450,24 +447,12 @@ Public Class WebDownload
 
             If s_GetHostFromURL(sURL) = "" Then
                 IncludesRelativePaths = True
-                If igPageUsesHTMLBaseCommand Then
-                    If Mid(sURL, 1, 1) = "/" Then
-                        sURL = s_RootURL(sgBaseURL) & sURL
-                    Else
-                        sURL = sgBaseURL & sURL
-                    End If
+                ' A root-relative link keeps the host of the base (the base tag's, or else the
+                ' page's), and the scheme stays https only when the base starts with it.
+                If Mid(sURL, 1, 1) = "/" Then
+                    sURL = s_RootURL(sgBaseURL) & sURL
                 Else
-                    ' Without a base tag a root-relative link keeps the page's host, and the
-                    ' scheme stays https only when the base starts with it.
-                    If Mid(sURL, 1, 1) = "/" Then
-                        If sgBaseURL.IndexOf("https://") = 0 Then
-                            sURL = "https://" & s_GetHostFromURL(sgBaseURL) & sURL
-                        Else
-                            sURL = "http://" & s_GetHostFromURL(sgBaseURL) & sURL
-                        End If
-                    Else
-                        sURL = sgBaseURL & sURL
-                    End If
+                    sURL = sgBaseURL & sURL
                 End If
             End If
         End If
