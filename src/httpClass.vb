@@ -273,24 +273,4 @@ Public Class httpClass
         End If
     End Sub
 
-    Private Shared Function s_GetHostFromURL(ByRef sURL As String) As String
-        ' Strip the URL apart
-        Dim sWork As String = sURL
-        ' Get the URL of the form http:/x/y/z
-        ' Strip off the name server
-        If Not InStr(sWork, "http://") = 1 Then
-            ' Can't find http:// at the beginning, do not continue
-            s_GetHostFromURL = ""
-            Exit Function
-        End If
-        ' Mid is one based
-        sWork = Mid(sWork, InStr(sWork, "//") + 2)
-        If InStr(sWork, "/") = 0 Then
-            s_GetHostFromURL = sWork
-            ' e.g. only hostname
-            Exit Function
-        End If
-        s_GetHostFromURL = Microsoft.VisualBasic.Left(sWork, InStr(sWork, "/") - 1)
-    End Function
-
 End Class
