@@ -515,11 +515,9 @@ L0:
         ' "1.txt", name & "2.txt" and so on.
         Static iOneFile As Integer
         Dim bScriptMode As Boolean
-        Dim bStoredLeading As Boolean
         Dim bPrintLeading As Boolean
         Dim iAddABreak As Integer
         Dim iLastPrintedIndex As Integer
-        Dim iLoopUpTo As Integer
         Dim sTagName As String
         Dim o As StreamWriter
 
@@ -546,38 +544,7 @@ L0:
                     If bPrintLeading = False Then
                         ' If the text has more than one character, print it minus the last...
                         If igCharPos > iLastPrintedIndex + 1 Then
-                            ' Starting as True drops whitespace at the start of each text run.
-                            bStoredLeading = True
-                            For iLoopUpTo = iLastPrintedIndex + 1 To igCharPos - 1
-                                Select Case Mid(sHTML, iLoopUpTo, 1)
-                                    Case vbLf, vbCr, vbTab, " "
-                                        If bStoredLeading = False Then
-                                            bStoredLeading = True
-                                            ' Whitespace runs become single spaces, but after 20
-                                            ' spaces the next run becomes a line break, which
-                                            ' keeps lines short.
-                                            If iAddABreak = 20 Then
-                                                iAddABreak = 0
-                                                o.WriteLine()
-                                            Else
-                                                iAddABreak = iAddABreak + 1
-                                                o.Write(" ")
-                                            End If
-                                        End If
-                                    Case Else
-                                        o.Write(Mid(sHTML, iLoopUpTo, 1))
-                                        bStoredLeading = False
-                                End Select
-                            Next iLoopUpTo
-                            ' A run that wrote any space ends with a line break and resets the
-                            ' counter; a run with no inner whitespace ends with one space.
-                            If iAddABreak > 0 Then
-                                o.WriteLine()
-                                iAddABreak = 0
-                            ElseIf bStoredLeading = False Then
-                                o.Write(" ")
-                                bStoredLeading = True
-                            End If
+                            PrintTextRun(sHTML, iLastPrintedIndex + 1, igCharPos - 1, o, iAddABreak)
                         End If
                         iLastPrintedIndex = igCharPos
                     End If
@@ -604,35 +571,48 @@ L0:
             End If
         End While
 
-        ' Text after the last tag is written with the same whitespace collapsing.
+        ' Text after the last tag is written as a run of its own.
         If bScriptMode = False And bPrintLeading = False Then
-            bStoredLeading = True
-            For iLoopUpTo = iLastPrintedIndex + 1 To PageSize
-                Select Case Mid(sHTML, iLoopUpTo, 1)
-                    Case vbLf, vbCr, vbTab, " "
-                        If bStoredLeading = False Then
-                            bStoredLeading = True
-                            If iAddABreak = 20 Then
-                                iAddABreak = 0
-                                o.WriteLine()
-                            Else
-                                iAddABreak = iAddABreak + 1
-                                o.Write(" ")
-                            End If
-                        End If
-                    Case Else
-                        o.Write(Mid(sHTML, iLoopUpTo, 1))
-                        bStoredLeading = False
-                End Select
-            Next iLoopUpTo
-            If iAddABreak > 0 Then
-                o.WriteLine()
-            ElseIf bStoredLeading = False Then
-                o.Write(" ")
-            End If
+            PrintTextRun(sHTML, iLastPrintedIndex + 1, PageSize, o, iAddABreak)
         End If
 
         o.Close()
+    End Sub
+
+    ' Writes characters iFrom to iTo of sHTML, one text run, to o.
+    Private Shared Sub PrintTextRun(ByRef sHTML As String, ByVal iFrom As Integer, ByVal iTo As Integer, ByVal o As StreamWriter, ByRef iAddABreak As Integer)
+        ' Starting as True drops whitespace at the start of each text run.
+        Dim bStoredLeading As Boolean = True
+        Dim iLoopUpTo As Integer
+        For iLoopUpTo = iFrom To iTo
+            Select Case Mid(sHTML, iLoopUpTo, 1)
+                Case vbLf, vbCr, vbTab, " "
+                    If bStoredLeading = False Then
+                        bStoredLeading = True
+                        ' Whitespace runs become single spaces, but after 20
+                        ' spaces the next run becomes a line break, which
+                        ' keeps lines short.
+                        If iAddABreak = 20 Then
+                            iAddABreak = 0
+                            o.WriteLine()
+                        Else
+                            iAddABreak = iAddABreak + 1
+                            o.Write(" ")
+                        End If
+                    End If
+                Case Else
+                    o.Write(Mid(sHTML, iLoopUpTo, 1))
+                    bStoredLeading = False
+            End Select
+        Next iLoopUpTo
+        ' A run that wrote any space ends with a line break and resets the
+        ' counter; a run with no inner whitespace ends with one space.
+        If iAddABreak > 0 Then
+            o.WriteLine()
+            iAddABreak = 0
+        ElseIf bStoredLeading = False Then
+            o.Write(" ")
+        End If
     End Sub
 
     ' Goes through a hunk of HTML-text, removing the HTML Tags, as above.
