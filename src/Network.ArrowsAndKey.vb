@@ -374,6 +374,12 @@ Partial Public Class Network
         ' A warning is given only when informational nodes other than the title exist.
         If igInformationalNodes > 1 OrElse (igInformationalNodes = 1 AndAlso Not bgUseTitle) Then
             If MsgBox("This will override the current key. Continue anyway?", MsgBoxStyle.YesNoCancel) <> MsgBoxResult.Yes Then Exit Sub
+            ' The existing key is dropped, keeping only the title, as Remove Key does.
+            If bgUseTitle Then
+                igInformationalNodes = 1
+            Else
+                igInformationalNodes = 0
+            End If
         End If
         AddKey(False)
         Invalidate()

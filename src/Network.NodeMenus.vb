@@ -467,7 +467,7 @@ Partial Public Class Network
                     Exit Sub
                 End If
             End If
-            For iNode = 1 To igNodeCount
+            For iNode = 1 To igNodeCount + igInformationalNodes
                 If bgNodeSelected(iNode) Then
                     ' For example, iXMin 100, node x 150 and factor 2 give 100 + 2*50 = 200. The
                     ' Double result is rounded when stored in the Integer array.

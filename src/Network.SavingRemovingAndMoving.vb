@@ -509,6 +509,8 @@ Partial Public Class Network
                     sgNodeShape(iLastSavedNodePosition) = sgNodeShape(I)
                     fngNodeFont(iLastSavedNodePosition) = fngNodeFont(I)
                     igNodeBorderWidth(iLastSavedNodePosition) = igNodeBorderWidth(I)
+                    bgNodeSelected(iLastSavedNodePosition) = bgNodeSelected(I)
+                    sgNodeInfo(iLastSavedNodePosition) = sgNodeInfo(I)
 
                     For J = 1 To igArrowCount
                         If igArrowSource(J) = I Then igArrowSource(J) = iLastSavedNodePosition

@@ -232,14 +232,23 @@ Public Class NetworkTests
                    Dim frmNet As Network = frm_Loaded()
                    o_Call(frmNet, "mnuAddTitle_Click", Nothing, EventArgs.Empty)
                    o_Call(frmNet, "mnuAddKey_Click", Nothing, EventArgs.Empty)
-                   Assert.Equal({"Links between sites", "Universities", "1", "2"}, s_Names(frmNet).Skip(5).Take(4).ToArray())
+                   ' The new key replaces the loaded one and keeps the title
+                   Assert.Equal({"Links between sites", "1", "2"}, s_Names(frmNet).Skip(5).Take(3).ToArray())
+                   Assert.Equal(3, o_Field(frmNet, "igInformationalNodes"))
+                   ' Stretching selected key entries moves them
+                   Dim bSelected() As Boolean = o_Field(frmNet, "bgNodeSelected")
+                   bSelected(6) = True
+                   bSelected(7) = True
+                   o_Call(frmNet, "mnuStretchSelectedNodes_Click", Nothing, EventArgs.Empty)
+                   Assert.Equal(75, CType(o_Field(frmNet, "igNodeY"), Integer())(7))
+                   Array.Clear(bSelected, 0, bSelected.Length)
                    o_Call(frmNet, "mnuSaveAsPajek_Click", Nothing, EventArgs.Empty)
                    frmNet.Dispose()
-               End Sub, "Open=" & sNet, "OK=Links between sites", "Yes", "Save=" & sFolder & "keyed.net", "Yes")
+               End Sub, "Open=" & sNet, "OK=Links between sites", "Yes", "OK=1", "OK=2", "Save=" & sFolder & "keyed.net", "Yes")
         Dim sSaved() As String = File.ReadAllLines(sFolder & "keyed.net")
-        Assert.Equal("*Vertices 8", sSaved(0))
+        Assert.Equal("*Vertices 7", sSaved(0))
         Assert.StartsWith(" 5 ""[TITLE]Links between sites""", sSaved(5))
-        Assert.StartsWith(" 8 ""[KEY]2"" ellipse ic Blue", sSaved(8))
+        Assert.StartsWith(" 7 ""[KEY]2"" ellipse ic Blue", sSaved(7))
     End Sub
 
     <Fact>
@@ -338,6 +347,8 @@ Public Class NetworkTests
                        o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuAddNewNode_Click", Nothing, EventArgs.Empty)
                        o_Call(frmNet, "mnuDeletePopularSearchEnginesStats_Click", Nothing, EventArgs.Empty)
+                       ' The node moved into the deleted node's place keeps its own selection
+                       Assert.False(CType(o_Field(frmNet, "bgNodeSelected"), Boolean())(5))
                        o_Call(frmNet, "mnuNamePopularSites_Click", Nothing, EventArgs.Empty)
                        Assert.Equal({sHost & "c.html", "news.bbc.co.uk" & vbTab & "BBC News"}, s_Names(frmNet).Skip(4).Take(frmNet.igNodeCount - 3).ToArray())
                        frmNet.Dispose()
