@@ -112,7 +112,7 @@ Friend Class frmDataMiningSearch
                 Me.Cursor = Windows.Forms.Cursors.WaitCursor
 
                 ' Five filters fill slots 1 to 5. Slot 0 of both arrays is never read.
-                ExtractMatchingData(sInputFileName, True, colID, sColText, 5, True, sResultsFileName)
+                ExtractMatchingData(sInputFileName, iHeadingRowMarker, colID, sColText, 5, True, sResultsFileName)
                 Me.Text = "Finished!"
                 Me.Cursor = System.Windows.Forms.Cursors.Default
             End If

@@ -448,6 +448,8 @@ Partial Friend Class frmSearchEngine
 	Private Sub cmdGoTo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdGoTo.Click
 		Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 		igCurrentResultsStartPage = CInt(Val(Me.txtStart.Text))
+		' As with Previous, the start never goes below the first result.
+		If igCurrentResultsStartPage < 1 Then igCurrentResultsStartPage = 1
 		Call ShowResults(igCurrentResultsStartPage, RESULTS_PER_PAGE)
 		Me.Cursor = System.Windows.Forms.Cursors.Default
 	End Sub

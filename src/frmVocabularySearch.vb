@@ -86,10 +86,10 @@ Friend Class frmVocabularySearch
 
                 If InStr(sInputLine, sSearchText) > 0 Then
                     If chkMatchAtEndOnly.Checked = True Then
-                        ' The match must end just before the first tab. For example,
-                        ' "walking<tab>12" with "ing" gives 5 + 3 = 8, the tab's position. A line
-                        ' with no tab never matches.
-                        If (InStr(sInputLine, sSearchText) + Len(sSearchText)) = InStr(sInputLine, Chr(9)) Then
+                        ' The match must end just before the first tab, so the text is searched
+                        ' with the tab after it. For example, "walking<tab>12" with "ing" gives
+                        ' 5 + 3 = 8, the tab's position. A line with no tab never matches.
+                        If (InStr(sInputLine, sSearchText & Chr(9)) + Len(sSearchText)) = InStr(sInputLine, Chr(9)) Then
                             PrintLine(2, sInputLine)
                         End If
 

@@ -138,6 +138,7 @@ mnuDomainOperations_Click_err:
 		Call InitialiseSearchEngine(sgProjectDirectory)
 		sfdSaveFile.Title = "Enter a filename for the vocabulary and word frequency information."
 		sfdSaveFile.Filter = "Text (*.txt)|*.txt"
+		sfdSaveFile.FileName = ""
 		sfdSaveFile.ShowDialog()
 		' An empty name means nothing was chosen, so nothing is copied.
 		If sfdSaveFile.FileName = "" Then
@@ -173,6 +174,7 @@ mnuMakeIndex_Click_err:
         Call InitialiseSearchEngine(sgProjectDirectory)
         sfdSaveFile.Title = "Enter a filename for the vocabulary and word frequency information."
         sfdSaveFile.Filter = "Text (*.txt)|*.txt"
+        sfdSaveFile.FileName = ""
         sfdSaveFile.ShowDialog()
         If sfdSaveFile.FileName = "" Then
             MsgBox("No file name entered - page data not saved.", MsgBoxStyle.OkOnly)
@@ -196,8 +198,8 @@ mnuMakeIndex_Click_err:
 
         On Error GoTo mnuSearchEngine_Click_err
 
-        ' The current child is hidden, not closed, so it keeps its state.
-        Me.ActiveMdiChild.Hide()
+        ' The current child, if any, is hidden, not closed, so it keeps its state.
+        If Me.ActiveMdiChild IsNot Nothing Then Me.ActiveMdiChild.Hide()
         frmSearchEngine.DefInstance.Show()
         EnableAllMenusExcept(mnuSearchEngine)
 mnuSearchEngine_Click_exit:
@@ -214,8 +216,8 @@ mnuSearchEngine_Click_err:
         On Error GoTo mnuVectorAnalysis_Click_err
 
         frmVectorAnalysis.DefInstance.Hide()
-        ' Unlike the search engine item, this closes the current child.
-        Me.ActiveMdiChild.Close()
+        ' Unlike the search engine item, this closes the current child, if any.
+        If Me.ActiveMdiChild IsNot Nothing Then Me.ActiveMdiChild.Close()
         frmVectorAnalysis.DefInstance.Show()
         EnableAllMenusExcept(mnuVectorAnalysis)
 mnuVectorAnalysis_Click_exit:

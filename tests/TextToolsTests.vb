@@ -102,7 +102,10 @@ Public Class TextToolsTests
     Public Sub T3_SearchFindsTheTwoPagesAndPagesThroughThem()
         Dim sList As String = s_MakeProject("t3") & "matches.txt"
         RunIndexed(Sub()
+                       ' With the only child window closed, the menu item still opens the search screen
+                       mdiMainForm.DefInstance.ActiveMdiChild.Close()
                        mdiMainForm.DefInstance.mnuSearchEngine_Click(Nothing, EventArgs.Empty)
+                       Assert.IsType(Of frmSearchEngine)(mdiMainForm.DefInstance.ActiveMdiChild)
                        Dim frmSearch As frmSearchEngine = frmSearchEngine.DefInstance
                        frmSearch.txtWordToFind.Text = "Bicycles"
                        frmSearch.chkSaveResults.Checked = True
@@ -119,6 +122,9 @@ Public Class TextToolsTests
                        frmSearch.txtStart.Text = "2"
                        o_Call(frmSearch, "cmdGoTo_Click", Nothing, EventArgs.Empty)
                        Assert.Equal(sItems(4), frmSearch.lstProgress.Items(0))
+                       frmSearch.txtStart.Text = "-3"
+                       o_Call(frmSearch, "cmdGoTo_Click", Nothing, EventArgs.Empty)
+                       Assert.Equal(sItems(0), frmSearch.lstProgress.Items(0))
                        o_Call(frmSearch, "cmdCheckIndex_Click", Nothing, EventArgs.Empty)
                        Assert.Equal("Finished! Index is OK!", frmSearch.Text)
                    End Sub, "Save=" & sList)
@@ -133,8 +139,13 @@ Public Class TextToolsTests
                        ' The menu item shows this form modally; its button is pressed here.
                        frmVocabularySearch.DefInstance.txtSearchText.Text = "ycl"
                        o_Call(frmVocabularySearch.DefInstance, "cmdReportMatchingLines_Click", Nothing, EventArgs.Empty)
-                   End Sub, "Save=" & sOut)
+                       ' At the end only, a word holding the text twice ("alpha") is found too
+                       frmVocabularySearch.DefInstance.txtSearchText.Text = "a"
+                       frmVocabularySearch.DefInstance.chkMatchAtEndOnly.Checked = True
+                       o_Call(frmVocabularySearch.DefInstance, "cmdReportMatchingLines_Click", Nothing, EventArgs.Empty)
+                   End Sub, "Save=" & sOut, "Save=" & sProject & "found2.txt")
         Assert.Equal({"bicycle" & vbTab & "2", "cycling" & vbTab & "1"}, File.ReadAllLines(sOut))
+        Assert.Equal({"alpha" & vbTab & "1"}, File.ReadAllLines(sProject & "found2.txt"))
     End Sub
 
     <Fact>
@@ -144,8 +155,10 @@ Public Class TextToolsTests
                                     mdiMainForm.DefInstance.mnuWordCountForAllSites_Click(Nothing, EventArgs.Empty)
                                     mdiMainForm.DefInstance.mnuFullWordCountSummaryOfWholeProject_Click(Nothing, EventArgs.Empty)
                                     mdiMainForm.DefInstance.mnuSavePageWordFrequencyFile_Click(Nothing, EventArgs.Empty)
-                                End Sub, "OK", "Save=" & sProject & "summary", "Save=" & sProject & "pages.txt")
+                                    mdiMainForm.DefInstance.mnuFullWordCountSummaryOfWholeProject_Click(Nothing, EventArgs.Empty)
+                                End Sub, "OK", "Save=" & sProject & "summary", "Save=" & sProject & "pages.txt", "Cancel", "OK")
         Assert.Equal("There are 9 unique words, and 12 words in total in all sites.", lShown(0))
+        Assert.Equal("No file name entered - vocabulary not saved.", lShown.Last())
         Assert.Equal(9, File.ReadAllLines(sProject & "summary.txt.txt").Length)
         Assert.Contains("cat" & vbTab & "3" & vbTab & "2", File.ReadAllLines(sProject & "pages.txt"))
     End Sub
@@ -233,7 +246,12 @@ Public Class TextToolsTests
         Dim sOut As String = s_MakeProject("t8")
         RunIndexed(Sub()
                        MakeCorrelations(sOut)
+                       ' With every child window hidden, the menu item still opens the vector analysis screen
+                       For Each frmChild In mdiMainForm.DefInstance.MdiChildren
+                           frmChild.Hide()
+                       Next
                        mdiMainForm.DefInstance.mnuVectorAnalysis_Click(Nothing, EventArgs.Empty)
+                       Assert.IsType(Of frmVectorAnalysis)(mdiMainForm.DefInstance.ActiveMdiChild)
                        frmVectorAnalysis.DefInstance.txtSubsetOfDomains.Text = sOut & "groups.txt"
                        frmVectorAnalysis.DefInstance.txtResultsFileName.Text = sOut & "weights.txt"
                        o_Call(frmVectorAnalysis.DefInstance, "cmdReportWordWeightsForSet_Click", Nothing, EventArgs.Empty)
@@ -259,7 +277,7 @@ Public Class TextToolsTests
         File.WriteAllText(sOut & "a.txt", "key" & vbTab & "n" & vbCrLf & "k1" & vbTab & "5" & vbCrLf & "k2" & vbTab & "1" & vbCrLf)
         File.WriteAllText(sOut & "b.txt", "key" & vbTab & "w" & vbCrLf & "k1" & vbTab & "z" & vbCrLf & "k3" & vbTab & "q" & vbCrLf)
         ' The results files are chosen in Open dialogs, so they exist beforehand
-        For Each sName In {"any.txt", "common.txt", "extract.txt", "words.txt"}
+        For Each sName In {"any.txt", "common.txt", "extract.txt", "extract2.txt", "words.txt"}
             File.WriteAllText(sOut & sName, "")
         Next
         Dim lShown = RunIndexed(Sub()
@@ -277,16 +295,21 @@ Public Class TextToolsTests
                                     frmMining.txtCol4.Text = "0"
                                     frmMining.txtCol5.Text = "0"
                                     o_Call(frmMining, "cmdExtractMatchingData_Click", Nothing, EventArgs.Empty)
+                                    ' Without a heading line the first row is filtered like the others
+                                    frmMining.chkFile1HasHeadingLine.Checked = False
+                                    o_Call(frmMining, "cmdExtractMatchingData_Click", Nothing, EventArgs.Empty)
                                     frmMining.txtWordsToFind.Text = "cat bicycle "
                                     o_Call(frmMining, "cmdMakeWordFrequencyList_Click", Nothing, EventArgs.Empty)
                                 End Sub, "Open=" & sOut & "a.txt", "Open=" & sOut & "b.txt", "Open=" & sOut & "any.txt",
                                 "Open=" & sOut & "a.txt", "Open=" & sOut & "b.txt", "Open=" & sOut & "common.txt",
-                                "Open=" & sOut & "a.txt", "Open=" & sOut & "extract.txt", "OK", "Open=" & sOut & "words.txt", "OK")
+                                "Open=" & sOut & "a.txt", "Open=" & sOut & "extract.txt", "OK",
+                                "Open=" & sOut & "a.txt", "Open=" & sOut & "extract2.txt", "OK", "Open=" & sOut & "words.txt", "OK")
         Assert.Equal({"key" & vbTab & "n", "k1" & vbTab & "5", "k2" & vbTab & "1", "k1" & vbTab & "z", "k3" & vbTab & "q"}, File.ReadAllLines(sOut & "any.txt"))
         Assert.Equal({"key" & vbTab & "w" & vbTab & "key" & vbTab & "n", "k1" & vbTab & "z" & vbTab & "k1" & vbTab & "5", "k3" & vbTab & "q" & vbTab & vbTab, vbTab & vbTab & "k2" & vbTab & "1"},
                      File.ReadAllLines(sOut & "common.txt"))
         Assert.Equal("1 matching lines printed", lShown(8))
         Assert.Equal({"key" & vbTab & "n", "k1" & vbTab & "5"}, File.ReadAllLines(sOut & "extract.txt"))
+        Assert.Equal({"k1" & vbTab & "5"}, File.ReadAllLines(sOut & "extract2.txt"))
         Dim sWords() As String = File.ReadAllLines(sOut & "words.txt")
         Assert.Equal("ID" & vbTab & "URL" & vbTab & "Words" & vbTab & "cat" & vbTab & "bicycle", sWords(0))
         Assert.Equal({"0" & vbTab & "http://www.alpha.test/" & vbTab & "6" & vbTab & "2" & vbTab & "1", "0" & vbTab & "http://www.beta.test/" & vbTab & "3" & vbTab & "0" & vbTab & "1",
