@@ -482,9 +482,9 @@ Public Class frmNewBasicToolsInterface
     Private Sub cmdViewMainReportInExcel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMainReportInExcel.Click
         Try
             If sgMainReportsFiles(lstMainReports.SelectedIndex) = "page and link counts" Then
-                Shell(sgExcelLocation & """" & sgProjectMainInfoFolderAndPath & "\page and link counts.txt""", AppWinStyle.NormalFocus)
+                Shell(sgExcelLocation & " """ & sgProjectMainInfoFolderAndPath & "\page and link counts.txt""", AppWinStyle.NormalFocus)
             Else
-                Shell(sgExcelLocation & """" & sgProjectMainInfoFolderAndPath & "known\" & sgMainReportsFiles(lstMainReports.SelectedIndex) & ".txt""", AppWinStyle.NormalFocus)
+                Shell(sgExcelLocation & " """ & sgProjectMainInfoFolderAndPath & "known\" & sgMainReportsFiles(lstMainReports.SelectedIndex) & ".txt""", AppWinStyle.NormalFocus)
             End If
         Catch ex As Exception
             ' Any failure to start the program ends up here. After that the button stays disabled

@@ -109,9 +109,9 @@ Trap:
             If iFilesFound = 1 Then
                 dMostRecentDate = dFileDate
             Else
-                ' Keeps the smaller date, so the result is the oldest matching file. The first
+                ' Keeps the larger date, so the result is the newest matching file. The first
                 ' file seeds the value so the default date cannot win.
-                If dMostRecentDate > dFileDate Then
+                If dMostRecentDate < dFileDate Then
                     dMostRecentDate = dFileDate
                 End If
             End If

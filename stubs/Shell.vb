@@ -35,7 +35,7 @@ Module ShellStandIn
             Loop
             If File.Exists(sPathName) Then sProgram = sPathName
             If sProgram = "" Then
-                iPos = sPathName.IndexOfAny({" "c, """"c})
+                iPos = sPathName.IndexOf(" "c)
                 sProgram = If(iPos < 0, sPathName, sPathName.Substring(0, iPos))
             End If
             sRest = sPathName.Substring(sProgram.Length)

@@ -82,6 +82,12 @@ Public Class LinkToolsTests
                                                    Assert.Contains("site interlinking", frmTools.lstMainReports.Items.Cast(Of String))
                                                    Assert.DoesNotContain(frmTools.lstMainReports.Items.Cast(Of String), Function(s) s.StartsWith("Unknown"))
                                                    Click(frmTools, "mnuRecalculateLinkReports_Click")
+                                                   ' A processed link file newer than the extra reports has them rebuilt
+                                                   File.SetLastWriteTime(sData & "proj/link results/known/file/" & ALPHA & ".txt", Now.AddDays(-1))
+                                                   File.SetLastWriteTime(sData & "proj/link results/known/file/" & BETA & ".txt", Now.AddHours(1))
+                                                   File.WriteAllText(sKnown & "file/all links.txt", "")
+                                                   o_Call(frmTools, "ShowAllInformationOnReportsWithCurrentOptionsTab")
+                                                   Assert.NotEmpty(s_Lines(sKnown & "file/all links.txt"))
                                                    CloseForms()
                                                End Sub, "Yes", YES_HOME, "Yes")
         Assert.Equal(3, lShown.Count)
@@ -154,6 +160,9 @@ Public Class LinkToolsTests
                    frmTools.lstMainReports.SelectedItem = "site interlinking"
                    Click(frmTools, "cmdViewMainReport_Click")
                    Click(frmTools, "cmdViewMainReportInExcel_Click")
+                   ' A location typed in the options form has no trailing space
+                   sgExcelLocation = sgExcelLocation.TrimEnd()
+                   Click(frmTools, "cmdViewMainReportInExcel_Click")
                    frmTools.lstMainReports.SelectedItem = "Selected external links with counts"
                    Click(frmTools, "cmdViewAsHTML_Click")
                    frmTools.lstReportsWithCurrentOptions.SelectedItem = "random links 20 per site"
@@ -165,7 +174,7 @@ Public Class LinkToolsTests
                    frmTools.lstProcessedLinkStructureFiles.SelectedItem = ALPHA
                    CloseForms()
                End Sub, "Yes", YES_HOME)
-        Dim lLog As List(Of String) = s_LogLines(sLog, 8)
+        Dim lLog As List(Of String) = s_LogLines(sLog, 9)
         ' Notepad and Excel name the file that they found; Excel counts its lines
         Dim s_Found = Function(sGiven As String) sGiven & " -> " & sGiven.Replace("\", "/")
         Dim sInterlinking As String = sInfo & "known\site interlinking.txt"
@@ -175,6 +184,7 @@ Public Class LinkToolsTests
                                "Notepad " & s_Found(sData & "proj\link results\" & BETA & ".txt"), "Notepad " & s_Found(sData & "proj\link results\known\file\" & ALPHA & ".txt")}
             Assert.Contains(sExpected, lLog)
         Next
+        Assert.Equal(2, lLog.Where(Function(l) l.StartsWith("Excel " & s_Found(sInterlinking))).Count)
         Dim sHTML As String = File.ReadAllText(sData & "proj/info/known/Selected external links with counts.htm")
         Assert.Contains("Table 1 Links from alpha.example</h2>", sHTML)
         Assert.Contains("<tr><td>2</td><td><a href=""http://beta.example/"">", sHTML)
