@@ -71,16 +71,13 @@ Public Class WebDownload
     End Sub
 
     Public Shared Function s_META(ByRef sName As String, ByRef sHTML As String) As String
-        Dim iFirst As Integer = 1
         Dim iNameEnd As Integer = i_FindTagArgumentNameEnd(sHTML, 1, "META", "NAME")
         Dim sTagArg As String
         While iNameEnd > 0
             sTagArg = s_GetTagArgument(iNameEnd, sHTML)
             ' Comparison is case-insensitive under Option Compare Text; the CONTENT search starts
-            ' just past the previous NAME hit (or at 1), so it returns the first CONTENT found
-            ' from there.
-            If sTagArg = sName Or sTagArg = "DC." & sName Then Return s_FindTagArgument(sHTML, iFirst, "META", "CONTENT")
-            iFirst = iNameEnd + 1
+            ' at the "<" of the matched tag, so it returns that tag's CONTENT.
+            If sTagArg = sName Or sTagArg = "DC." & sName Then Return s_FindTagArgument(sHTML, InStrRev(sHTML, "<", iNameEnd), "META", "CONTENT")
             iNameEnd = i_FindTagArgumentNameEnd(sHTML, iNameEnd + 1, "META", "NAME")
         End While
         Return ""

@@ -218,7 +218,7 @@ Public Class CrawlerTests
     Public Sub C4KeywordsCountedFromPagesIntoTable()
         Using site As New LocalSite(New Dictionary(Of String, String) From {
                 {"pets.html", "<html><head><meta name=""keywords"" content=""cats, dogs, cats, cats""></head><body>The cat sat. A cat (cat) and a dog.</body></html>"},
-                {"more.html", "<html><head><meta name=""keywords"" content=""dogs""></head><body>Catalogue of dogs</body></html>"}})
+                {"more.html", "<html><head><meta http-equiv=""Content-Type"" content=""text/html""><meta name=""keywords"" content=""dogs""></head><body>Catalogue of dogs</body></html>"}})
             Dim sFolder As String = s_NewFolder("c4")
             File.WriteAllText(sFolder & "urls.txt", "Pets" & vbCrLf & site.sgRoot & "pets.html" & vbCrLf & site.sgRoot & "more.html" & vbCrLf)
             File.WriteAllText(sFolder & "keywords.txt", "Cat" & vbCrLf & vbCrLf & "dog" & vbCrLf)
