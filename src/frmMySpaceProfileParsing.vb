@@ -138,6 +138,7 @@ Friend Class frmMySpaceProfileParsing
         Dim sJunk() As String
 
         ofdOpenFile.Title = "Select comments file to split - must be in standard form."
+        ofdOpenFile.FileName = ""
         ofdOpenFile.ShowDialog()
         If ofdOpenFile.FileName <> "" Then
             sComments = ofdOpenFile.FileName
@@ -238,6 +239,7 @@ Friend Class frmMySpaceProfileParsing
         Dim sCommentLengthDistributionFileWords As String
 
         ofdOpenFile.Title = "Select a text file with one comment (or other single user text) per line. It will be parsed to create a vocabulary and word frequency analysis."
+        ofdOpenFile.FileName = ""
         ofdOpenFile.ShowDialog()
         If ofdOpenFile.FileName <> "" Then
             sFile = ofdOpenFile.FileName
@@ -537,6 +539,7 @@ Friend Class frmMySpaceProfileParsing
         Dim sStatsFile As String
 
         ofdOpenFile.Title = "Select a text file with one comment (or other single user text) per line. It will be parsed for various stats."
+        ofdOpenFile.FileName = ""
         ofdOpenFile.ShowDialog()
         If ofdOpenFile.FileName <> "" Then
             sFile = ofdOpenFile.FileName
@@ -622,6 +625,7 @@ Friend Class frmMySpaceProfileParsing
         Dim sSubListFile As String
 
         ofdOpenFile.Title = "Select a text file with one comment (or other single user text) per line. It will be parsed for various stats."
+        ofdOpenFile.FileName = ""
         ofdOpenFile.ShowDialog()
         If ofdOpenFile.FileName <> "" Then
             sFile = ofdOpenFile.FileName
@@ -686,6 +690,7 @@ Friend Class frmMySpaceProfileParsing
         Dim sCommentersFile As String
 
         ofdOpenFile.Title = "Select a text file with MySpace comments produced by SocSciBot 4."
+        ofdOpenFile.FileName = ""
         ofdOpenFile.ShowDialog()
         If ofdOpenFile.FileName <> "" Then
             sCommentsFile = ofdOpenFile.FileName

@@ -212,7 +212,9 @@ Public Class MySpaceTests
     Public Sub M8_TextStatisticsWithAKindOfLineMissing()
         Dim sFolder As String = s_NewFolder("m8")
         Dim sFile As String = s_TabFile(sFolder, "list.txt", "Hello there.", "all lower", "  ")
-        l_Click("cmdReportListTextStats", Nothing, "Open=" & sFile)
+        ' Cancel at the next button's dialog leaves the file chosen before unprocessed
+        l_Click("cmdMakeSubLists", Sub(frm) o_Call(frm, "cmdReportListTextStats_Click", Nothing, EventArgs.Empty), "Open=" & sFile, "Cancel")
+        Assert.False(File.Exists(sFolder & "list_sublists.txt"))
         Assert.Equal({"Number of lines 3", "Number of non-null (non-whitespace, excluding escaped chars) |2", "Number all upper case |0|0.00",
                       "Number all lower case |1|50.00", "Number ending in full stop, quotes, ! or ? |1|50.00", "Number starting with a letter of the alphabet |2|100.00",
                       "Number starting with an upper case letter of the alphabet (% of those starting with a letter) |1|50.00"}.Select(AddressOf t),
