@@ -48,7 +48,12 @@ Module modLinkList
 
       ' Any code that adds or loads links must reset this flag, or the sort will be skipped.
       If bgLinkListIsSorted = False Then
-         QuickSortNumbersWithNumbers(igLinkListSource, igLinkListTarget, 1, igLinkListLinkCount)
+         ' The counts are moved with the pairs that they belong to.
+         If igLinkListCountsUsed Then
+            QuickSortNumbersWith2NumbersAscending(igLinkListSource, igLinkListTarget, igLinkListCount, 1, igLinkListLinkCount)
+         Else
+            QuickSortNumbersWithNumbers(igLinkListSource, igLinkListTarget, 1, igLinkListLinkCount)
+         End If
          bgLinkListIsSorted = True
       End If
 

@@ -532,11 +532,10 @@ Module zPARSEURL
         Dim fSixBits As Double
         Dim sOriginalCopy As String = sOriginalString
         Select Case Len(sOriginalString) Mod 3
-            ' The "=" characters are added to the input and encoded as data, not written as output
-            ' padding. Every 3 input characters give 4 output characters, none of them "=": "a" is
-            ' encoded as "a==", giving "YT09".
-            Case 1 : sOriginalString = sOriginalString & "=="
-            Case 2 : sOriginalString = sOriginalString & "="
+            ' Characters of code 0 fill the last group of 3. The output characters made from them alone
+            ' are replaced by "=" padding below, so "a" gives "YQ==".
+            Case 1 : sOriginalString = sOriginalString & Chr(0) & Chr(0)
+            Case 2 : sOriginalString = sOriginalString & Chr(0)
             Case 0 'noop
         End Select
         ' After padding the length is a multiple of 3, so this division is exact.
@@ -720,6 +719,7 @@ Module zPARSEURL
             sOriginalString = Mid(sOriginalString, 4)
         Next iCharsLooper
         sOriginalString = sOriginalCopy
+        If Len(sOriginalCopy) Mod 3 > 0 Then sBase64 = Left(sBase64, Len(sBase64) - 3 + Len(sOriginalCopy) Mod 3) & StrDup(3 - Len(sOriginalCopy) Mod 3, "=")
         Return sBase64
     End Function
 
