@@ -83,6 +83,7 @@ Friend Class frmDataMiningSearch
 
         ofdOpenFile.Title = "Enter a name for the existing file of data"
         ofdOpenFile.Filter = "Text (*.txt)|*.txt"
+        ofdOpenFile.FileName = ""
         ofdOpenFile.ShowDialog()
         ' An empty FileName is treated as a cancelled dialog.
         If ofdOpenFile.FileName = "" Then
@@ -239,6 +240,7 @@ Friend Class frmDataMiningSearch
         End If
         If optCheckPagesInFile.Checked = True Then
             ofdOpenFile.Title = "Select a file listing URLs or IDs, one per line"
+            ofdOpenFile.FileName = ""
             ofdOpenFile.ShowDialog()
             If ofdOpenFile.FileName = "" Then
                 MsgBox("Sorry, a file name was needed")
@@ -332,6 +334,7 @@ Friend Class frmDataMiningSearch
 
         ofdOpenFile.Title = "Enter a name for the first file of data"
         ofdOpenFile.Filter = "Text (*.txt)|*.txt"
+        ofdOpenFile.FileName = ""
         ofdOpenFile.ShowDialog()
         If ofdOpenFile.FileName = "" Then
             MsgBox("Sorry, a file name was needed")
@@ -414,6 +417,7 @@ Friend Class frmDataMiningSearch
 
         ofdOpenFile.Title = "Enter a name for the first file of data"
         ofdOpenFile.Filter = "Text (*.txt)|*.txt"
+        ofdOpenFile.FileName = ""
         ofdOpenFile.ShowDialog()
         If ofdOpenFile.FileName = "" Then
             MsgBox("Sorry, a file name was needed")

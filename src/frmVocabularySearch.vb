@@ -61,6 +61,7 @@ Friend Class frmVocabularySearch
         sSearchText = txtSearchText.Text
 
         sfdSaveFile.Title = "Select file to store the results in"
+        sfdSaveFile.FileName = ""
         sfdSaveFile.ShowDialog()
 
         If System.IO.File.Exists(sfdSaveFile.FileName) Then

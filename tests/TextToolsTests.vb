@@ -135,15 +135,18 @@ Public Class TextToolsTests
     Public Sub T4_VocabularySearchSavesTheMatchingWords()
         Dim sProject As String = s_MakeProject("t4")
         Dim sOut As String = sProject & "found.txt"
-        RunIndexed(Sub()
-                       ' The menu item shows this form modally; its button is pressed here.
-                       frmVocabularySearch.DefInstance.txtSearchText.Text = "ycl"
-                       o_Call(frmVocabularySearch.DefInstance, "cmdReportMatchingLines_Click", Nothing, EventArgs.Empty)
-                       ' At the end only, a word holding the text twice ("alpha") is found too
-                       frmVocabularySearch.DefInstance.txtSearchText.Text = "a"
-                       frmVocabularySearch.DefInstance.chkMatchAtEndOnly.Checked = True
-                       o_Call(frmVocabularySearch.DefInstance, "cmdReportMatchingLines_Click", Nothing, EventArgs.Empty)
-                   End Sub, "Save=" & sOut, "Save=" & sProject & "found2.txt")
+        Dim lShown = RunIndexed(Sub()
+                                    ' The menu item shows this form modally; its button is pressed here.
+                                    frmVocabularySearch.DefInstance.txtSearchText.Text = "ycl"
+                                    o_Call(frmVocabularySearch.DefInstance, "cmdReportMatchingLines_Click", Nothing, EventArgs.Empty)
+                                    ' At the end only, a word holding the text twice ("alpha") is found too
+                                    frmVocabularySearch.DefInstance.txtSearchText.Text = "a"
+                                    frmVocabularySearch.DefInstance.chkMatchAtEndOnly.Checked = True
+                                    o_Call(frmVocabularySearch.DefInstance, "cmdReportMatchingLines_Click", Nothing, EventArgs.Empty)
+                                    ' Cancel at the save dialog writes nothing and asks nothing more
+                                    o_Call(frmVocabularySearch.DefInstance, "cmdReportMatchingLines_Click", Nothing, EventArgs.Empty)
+                                End Sub, "Save=" & sOut, "Save=" & sProject & "found2.txt", "Cancel")
+        Assert.Equal(3, lShown.Count)
         Assert.Equal({"bicycle" & vbTab & "2", "cycling" & vbTab & "1"}, File.ReadAllLines(sOut))
         Assert.Equal({"alpha" & vbTab & "1"}, File.ReadAllLines(sProject & "found2.txt"))
     End Sub
@@ -298,16 +301,19 @@ Public Class TextToolsTests
                                     ' Without a heading line the first row is filtered like the others
                                     frmMining.chkFile1HasHeadingLine.Checked = False
                                     o_Call(frmMining, "cmdExtractMatchingData_Click", Nothing, EventArgs.Empty)
+                                    ' Cancel at the data file dialog stops there
+                                    o_Call(frmMining, "cmdExtractMatchingData_Click", Nothing, EventArgs.Empty)
                                     frmMining.txtWordsToFind.Text = "cat bicycle "
                                     o_Call(frmMining, "cmdMakeWordFrequencyList_Click", Nothing, EventArgs.Empty)
                                 End Sub, "Open=" & sOut & "a.txt", "Open=" & sOut & "b.txt", "Open=" & sOut & "any.txt",
                                 "Open=" & sOut & "a.txt", "Open=" & sOut & "b.txt", "Open=" & sOut & "common.txt",
                                 "Open=" & sOut & "a.txt", "Open=" & sOut & "extract.txt", "OK",
-                                "Open=" & sOut & "a.txt", "Open=" & sOut & "extract2.txt", "OK", "Open=" & sOut & "words.txt", "OK")
+                                "Open=" & sOut & "a.txt", "Open=" & sOut & "extract2.txt", "OK", "Cancel", "OK", "Open=" & sOut & "words.txt", "OK")
         Assert.Equal({"key" & vbTab & "n", "k1" & vbTab & "5", "k2" & vbTab & "1", "k1" & vbTab & "z", "k3" & vbTab & "q"}, File.ReadAllLines(sOut & "any.txt"))
         Assert.Equal({"key" & vbTab & "w" & vbTab & "key" & vbTab & "n", "k1" & vbTab & "z" & vbTab & "k1" & vbTab & "5", "k3" & vbTab & "q" & vbTab & vbTab, vbTab & vbTab & "k2" & vbTab & "1"},
                      File.ReadAllLines(sOut & "common.txt"))
         Assert.Equal("1 matching lines printed", lShown(8))
+        Assert.Equal("Sorry, a file name was needed", lShown(13))
         Assert.Equal({"key" & vbTab & "n", "k1" & vbTab & "5"}, File.ReadAllLines(sOut & "extract.txt"))
         Assert.Equal({"k1" & vbTab & "5"}, File.ReadAllLines(sOut & "extract2.txt"))
         Dim sWords() As String = File.ReadAllLines(sOut & "words.txt")
