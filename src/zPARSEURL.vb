@@ -532,8 +532,8 @@ Module zPARSEURL
         Dim fSixBits As Double
         Dim sOriginalCopy As String = sOriginalString
         Select Case Len(sOriginalString) Mod 3
-            ' Characters of code 0 fill the last group of 3. The output characters made from them alone
-            ' are replaced by "=" padding below, so "a" gives "YQ==".
+            ' Characters of code 0 fill the last group of 3. The output characters made from them
+            ' alone are replaced by "=" padding below, so "a" gives "YQ==".
             Case 1 : sOriginalString = sOriginalString & Chr(0) & Chr(0)
             Case 2 : sOriginalString = sOriginalString & Chr(0)
             Case 0 'noop
