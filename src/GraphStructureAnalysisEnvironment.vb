@@ -1096,12 +1096,13 @@ ByRef iNodeLinksStart() As Integer, ByRef iNodeLinksEnd() As Integer)
                         If sSplitLine(0) <> "" Then
                             iNodeI = CInt(Val(sSplitLine(0)))
                             iNodeJ = CInt(Val(sSplitLine(1)))
-                            ' Example: 0.5 becomes 5 and 1 becomes 10.
-                            If UBound(sSplitLine) > 1 Then iLinkValue = CInt(Val(sSplitLine(2)) * 10) Else iLinkValue = 10 ' link values 0 to 10
+                            ' Values are read as written, as in the *Matrix branch below and as
+                            ' SaveMatrixAsPajekFile writes them. An arc without one has value 1.
+                            If UBound(sSplitLine) > 1 Then iLinkValue = CInt(Val(sSplitLine(2))) Else iLinkValue = 1
                         Else
                             iNodeI = CInt(Val(sSplitLine(1)))
                             iNodeJ = CInt(Val(sSplitLine(2)))
-                            If UBound(sSplitLine) > 2 Then iLinkValue = CInt(Val(sSplitLine(3)) * 10) Else iLinkValue = 10 ' link values 0 to 10
+                            If UBound(sSplitLine) > 2 Then iLinkValue = CInt(Val(sSplitLine(3))) Else iLinkValue = 1
                         End If
                         iLinkListCount += 1
                         If iLinkListCount = iMaxSizeLinkList Then

@@ -422,5 +422,10 @@ Public Class NetworkTests
                                 frmNet.Dispose()
                             End Sub, "Open=" & sMatrix, "Open=" & sNoWidths, "Open=" & sBad)
         Assert.Equal("Cannot process this type of Pajek Matrix or file error, sorry!", lShown.Last())
+        ' The analysis loader reads arc values as written, so a saved copy keeps them
+        Dim sArcs As String = s_Write(sFolder, "arcs.net", "*Vertices 2" & vbCrLf & "1 ""a""" & vbCrLf & "2 ""b""" & vbCrLf & "*Arcs" & vbCrLf & "1 2 3" & vbCrLf)
+        Ui.Run(Sub() Call New Network().GSAE.LoadMatrixFileAndSaveInNewFormat(New OpenFileDialog, New SaveFileDialog, "", New ProgressBar),
+               "Open=" & sArcs, "Save=" & sFolder & "copy.net", "Yes")
+        Assert.Equal(" 1 2 3", File.ReadAllLines(sFolder & "copy.net").Last())
     End Sub
 End Class
