@@ -158,9 +158,11 @@ Public Class TextToolsTests
                                     mdiMainForm.DefInstance.mnuWordCountForAllSites_Click(Nothing, EventArgs.Empty)
                                     mdiMainForm.DefInstance.mnuFullWordCountSummaryOfWholeProject_Click(Nothing, EventArgs.Empty)
                                     mdiMainForm.DefInstance.mnuSavePageWordFrequencyFile_Click(Nothing, EventArgs.Empty)
+                                    mdiMainForm.DefInstance.mnuSavePageWordFrequencyFile_Click(Nothing, EventArgs.Empty)
                                     mdiMainForm.DefInstance.mnuFullWordCountSummaryOfWholeProject_Click(Nothing, EventArgs.Empty)
-                                End Sub, "OK", "Save=" & sProject & "summary", "Save=" & sProject & "pages.txt", "Cancel", "OK")
+                                End Sub, "OK", "Save=" & sProject & "summary", "Cancel", "OK", "Save=" & sProject & "pages.txt", "Cancel", "OK")
         Assert.Equal("There are 9 unique words, and 12 words in total in all sites.", lShown(0))
+        Assert.Equal("No file name entered - page data not saved.", lShown(3))
         Assert.Equal("No file name entered - vocabulary not saved.", lShown.Last())
         Assert.Equal(9, File.ReadAllLines(sProject & "summary.txt.txt").Length)
         Assert.Contains("cat" & vbTab & "3" & vbTab & "2", File.ReadAllLines(sProject & "pages.txt"))
@@ -305,15 +307,20 @@ Public Class TextToolsTests
                                     o_Call(frmMining, "cmdExtractMatchingData_Click", Nothing, EventArgs.Empty)
                                     frmMining.txtWordsToFind.Text = "cat bicycle "
                                     o_Call(frmMining, "cmdMakeWordFrequencyList_Click", Nothing, EventArgs.Empty)
+                                    ' Cancel at the page list dialog stops there
+                                    frmMining.optCheckPagesInFile.Checked = True
+                                    o_Call(frmMining, "cmdMakeWordFrequencyList_Click", Nothing, EventArgs.Empty)
                                 End Sub, "Open=" & sOut & "a.txt", "Open=" & sOut & "b.txt", "Open=" & sOut & "any.txt",
                                 "Open=" & sOut & "a.txt", "Open=" & sOut & "b.txt", "Open=" & sOut & "common.txt",
                                 "Open=" & sOut & "a.txt", "Open=" & sOut & "extract.txt", "OK",
-                                "Open=" & sOut & "a.txt", "Open=" & sOut & "extract2.txt", "OK", "Cancel", "OK", "Open=" & sOut & "words.txt", "OK")
+                                "Open=" & sOut & "a.txt", "Open=" & sOut & "extract2.txt", "OK", "Cancel", "OK", "Open=" & sOut & "words.txt", "OK", "Cancel", "OK")
         Assert.Equal({"key" & vbTab & "n", "k1" & vbTab & "5", "k2" & vbTab & "1", "k1" & vbTab & "z", "k3" & vbTab & "q"}, File.ReadAllLines(sOut & "any.txt"))
         Assert.Equal({"key" & vbTab & "w" & vbTab & "key" & vbTab & "n", "k1" & vbTab & "z" & vbTab & "k1" & vbTab & "5", "k3" & vbTab & "q" & vbTab & vbTab, vbTab & vbTab & "k2" & vbTab & "1"},
                      File.ReadAllLines(sOut & "common.txt"))
         Assert.Equal("1 matching lines printed", lShown(8))
         Assert.Equal("Sorry, a file name was needed", lShown(13))
+        Assert.StartsWith("Select a file listing URLs or IDs", lShown(lShown.Count - 2))
+        Assert.Equal("Sorry, a file name was needed", lShown.Last())
         Assert.Equal({"key" & vbTab & "n", "k1" & vbTab & "5"}, File.ReadAllLines(sOut & "extract.txt"))
         Assert.Equal({"k1" & vbTab & "5"}, File.ReadAllLines(sOut & "extract2.txt"))
         Dim sWords() As String = File.ReadAllLines(sOut & "words.txt")
